@@ -248,7 +248,7 @@
     ''' High-resolution measurement numbers share units with the CDTA key left after Mod 1000, e.g.
     ''' 1005 looks up key 5.
     ''' </summary>
-    Public ReadOnly Property Units(ByVal Measurement As Integer) As Object
+    Default Public ReadOnly Property Units(ByVal Measurement As Integer) As Object
         Get
             Dim KeyToUse As Integer
 

@@ -197,3 +197,22 @@ Public Class AdtaLookup
 #End Region
 
 End Class
+
+''' <summary>
+''' The 4.00 record: interval, time and six activity counts per cage, 780 bytes.
+''' </summary>
+<Serializable, StructLayoutAttribute(LayoutKind.Sequential)> Public Structure AdtaRecord
+    Public Interval As Integer
+    Public Timestamp As Date
+    <VBFixedArray(31)> Public XTotal() As Integer
+    <VBFixedArray(31)> Public XAmbulatory() As Integer
+    <VBFixedArray(31)> Public YTotal() As Integer
+    <VBFixedArray(31)> Public YAmbulatory() As Integer
+    <VBFixedArray(31)> Public ZTotal() As Integer
+    <VBFixedArray(31)> Public ZAmbulatory() As Integer
+End Structure
+
+<Serializable, StructLayoutAttribute(LayoutKind.Sequential)> Public Structure AdtaRecordV410
+    Public Info As RecordInfo
+    Public Record As AdtaRecord
+End Structure

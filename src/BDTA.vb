@@ -280,7 +280,34 @@ End Class
 
         Return bNewRecord
     End Function
-    Public ReadOnly Property Units(ByVal Measurement As BdtaMeasurementsEnum) As Object
+    ''' <summary>
+    ''' Stores one bout under its cage (the record's channel) and balance (the record's source, 1
+    ''' for files before 5.22); returns progress in percent, or -1 for a record that cannot be read.
+    ''' </summary>
+    Public Overrides Function LoadRecord(ByVal intRecord As Integer, ByVal FileNumber As Integer) As Single
+        Dim Meas As BdtaData.BdtaMeasurement
+        If Not GetRecord(intRecord, FileNumber) Then Return -1
+        If Not C.Data.Subjects.Contains(brRecord.Channel) Then Return -1
+        With brRecord
+            Meas.Accumulated = .Accumulated
+            Meas.Weight = .Weight
+            Meas.StartTime = .StartTime
+            Meas.EndTime = .EndTime
+            Meas.DateTime = .DateTime
+            Meas.Duration = .Duration
+            Meas.Interval = .Interval
+            Meas.Decimals = .Decimals
+            Meas.Source = "Balance " & .Source
+            Meas.Units = C.Header.MiscConfig.MassUnits
+            If FirstSample = Nothing Or .StartTime < FirstSample Then FirstSample = .StartTime
+            For Each Balance As EquipBalance In Equipment.Balance.Values
+                If Balance.Cage = .Channel And Balance.Channel = .Source Then bdAllData.AssignBalance(.Channel, .Source, Balance)
+            Next
+            bdAllData.AddMeasurement(.Channel, .Source, .Count, Meas)
+        End With
+        Return CSng(intRecord * 100 / intRecordCount)
+    End Function
+    Default Public ReadOnly Property Units(ByVal Measurement As BdtaMeasurementsEnum) As Object
         Get
             ' Same Mod 1000 unit key mapping as ADTA.Units.
             Dim KeyToUse As Integer = Measurement Mod 1000
@@ -293,3 +320,43 @@ End Class
         End Get
     End Property
 End Class
+
+''' <summary>
+''' The first 128-byte record of a BDTA file.
+''' </summary>
+<Serializable()> Public Structure BdtaHeader
+    Dim Info As RecordInfo
+End Structure
+
+''' <summary>
+''' One feeding bout of one balance channel.
+''' </summary>
+Public Structure BdtaRecord
+    Dim Interval As Integer
+    Dim Count As Integer
+    Dim Channel As Short
+    Dim DateTime As Date
+    Dim StartTime As Date
+    Dim EndTime As Date
+    Dim Duration As Integer
+    Dim Weight As Single
+    Dim Accumulated As Single
+End Structure
+
+''' <summary>
+''' From 5.22 a bout also carries its number of decimals and the codes of its source and units.
+''' </summary>
+Public Structure BdtaRecordV522
+    Dim Interval As Integer
+    Dim Count As Integer
+    Dim Channel As Short
+    Dim DateTime As Date
+    Dim StartTime As Date
+    Dim EndTime As Date
+    Dim Duration As Integer
+    Dim Weight As Single
+    Dim Accumulated As Single
+    Dim Decimals As Short
+    Dim Source As Short
+    Dim Units As Short
+End Structure

@@ -364,7 +364,7 @@ Public Class BoxPlotForm
                     _Subjects.Add(New Bench.SubjectAddress(File, Cage))
                     ' The node key is the cage number as text. The constructors look subjects up
                     ' with Cage.ToString.
-                    treeSubjects.Nodes(File).Nodes.Add(Cage, Bench.DataFiles.C(File).Header.CageConfig(Cage).SubjectID, "Subject", "Subject")
+                    treeSubjects.Nodes(File).Nodes.Add(Cage.ToString, Bench.DataFiles.C(File).Header.CageConfig(Cage).SubjectID, "Subject", "Subject")
                 Next
             ElseIf DataMode = DataType.Label Then
                 Dim labelI As Integer
@@ -763,9 +763,9 @@ Public Class BoxPlotForm
             g.DrawRectangle(Pens.Black, MarkMean - notchSpan / 2, ToY(Col.Stat.ThirdQ), notchSpan, Math.Abs(ToY(Col.Stat.ThirdQ) - ToY(Col.Stat.Median)))
 
             g.DrawLine(Pens.Black, MarkMean, ToY(Col.Stat.ThirdQ), MarkMean, ToY(Col.Stat.Max))
-            g.DrawLine(Pens.Black, MarkMean - notchSpan / 2 * 0.5, ToY(Col.Stat.Max), MarkMean + notchSpan / 2 * 0.5, ToY(Col.Stat.Max))
+            g.DrawLine(Pens.Black, MarkMean - notchSpan / 2 * 0.5F, ToY(Col.Stat.Max), MarkMean + notchSpan / 2 * 0.5F, ToY(Col.Stat.Max))
             g.DrawLine(Pens.Black, MarkMean, ToY(Col.Stat.FirstQ), MarkMean, ToY(Col.Stat.Min))
-            g.DrawLine(Pens.Black, MarkMean - notchSpan / 2 * 0.5, ToY(Col.Stat.Min), MarkMean + notchSpan / 2 * 0.5, ToY(Col.Stat.Min))
+            g.DrawLine(Pens.Black, MarkMean - notchSpan / 2 * 0.5F, ToY(Col.Stat.Min), MarkMean + notchSpan / 2 * 0.5F, ToY(Col.Stat.Min))
             If Col.Stat.Mean >= yMin And Col.Stat.Mean <= yMax Then
                 If chkStdDev.Enabled And chkStdDev.Checked Then
                     ' The std dev bar is clipped at the bottom axis. The bar is only drawn while

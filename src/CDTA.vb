@@ -162,6 +162,51 @@ Public Class CDTA
 
 #End Region
 
+  ''' <summary>
+  ''' A new file starts on the default schedule of 12 hours light and 12 hours dark.
+  ''' </summary>
+  Public Sub New(ByVal Parent As DataFileCollection)
+    MyBase.New(Parent)
+    strExtension = ".CDTA"
+    timeLightDuration = #12:00:00 PM#
+    timeDarkDuration = #12:00:00 PM#
+  End Sub
+
+  ''' <summary>
+  ''' Reads the file's header record (a RecordInfo with version and record count, through the
+  ''' translator), its trailer, subjects, measurements and balances; records are read later by
+  ''' LoadRecord. A file that cannot be translated or has no trailer stays invalid.
+  ''' </summary>
+  Public Overrides Sub SetFile(ByVal strFilename As String)
+    Dim intFile As Integer
+    Me.strFilename = strFilename
+    Me.strFileKey = MakeFileKey(New FileInfo(strFilename).Name)
+    Me.boolValidFile = False
+    Me.cdAllData = New CdtaData(Me.dataFiles)
+    Me.ldTable = New Dictionary(Of Integer, SortedList(Of Integer, AmbientLightEnum))
+    ReDim Me.chHeader.CageConfig(31)
+    For intFile = 0 To 31
+      Me.chHeader.CageConfig(intFile) = New CageConfig(True)
+    Next
+    Me.ctTranslator = New Babel.CdtaTranslator
+    If Not Me.ctTranslator.Translate(strFilename) Then Exit Sub
+    intFile = FreeFile()
+    FileOpen(intFile, Me.ctTranslator.TempFile, OpenMode.Binary, OpenAccess.Read)
+    FileGet(intFile, Me.recInfo)
+    FileClose(intFile)
+    Me.ctTranslator.KillTemp()
+    Me.sngVersion = Me.recInfo.Version
+    Me.CalculateRecords()
+    Me.intRecordCount = Me.recInfo.NumRecords
+    Me.boolValidFile = True
+    Me.ReadTrailer()
+    If Not Me.boolValidFile Then Exit Sub
+    Me.ReadEnabledSubjects()
+    Me.ReadEnabledMeasurements()
+    Me.dataFiles.Equipment(Me.strFileKey) = New cEquipment(Me.dataFiles, Me.strFileKey)
+    Me.ReadEquipment()
+  End Sub
+
   Private Sub ReadTrailer()
     Dim StartExp As Boolean = False
     Dim trailerFile As FileStream = New FileStream(Me.strFilename, FileMode.Open, FileAccess.Read)

@@ -119,7 +119,10 @@
         End Get
     End Property
 
-    Public Sub New()
+    Private _DataFiles As DataFileCollection 'The collection whose palette colours new subjects
+
+    Public Sub New(ByVal Parent As DataFileCollection)
+        _DataFiles = Parent
         _Measurement = New Dictionary(Of CdtaMeasurementsEnum, CdtaSubjects)
         _Subjects = New List(Of Integer)
 
@@ -165,7 +168,7 @@
         _Labels.Add(intCageNum, New List(Of String))
 
         'Add the default color
-        _Colors.Add(intCageNum, Bench.DataFiles.NextDefaultColor)
+        _Colors.Add(intCageNum, _DataFiles.NextDefaultColor)
 
     End Sub
     ''' <summary>

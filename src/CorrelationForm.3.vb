@@ -34,7 +34,7 @@ Partial Public Class CorrelationForm
                         _Subjects.Add(New Bench.SubjectAddress(File, intSubject))
                         ' The node key is the subject index as text, and the shown text is its
                         ' SubjectID.
-                        treeSubjects.Nodes(File).Nodes.Add(intSubject, _
+                        treeSubjects.Nodes(File).Nodes.Add(intSubject.ToString, _
                                                            Bench.DataFiles.C(File).Header.CageConfig(intSubject).SubjectID, "Subject", "Subject")
                     Next
                 ElseIf DataMode = DataType.Label Then

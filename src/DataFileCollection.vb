@@ -631,7 +631,7 @@ Public Class DataFileCollection
         ''' Unknown, or any other value, gives the shortest of the four lists, which is the count
         ''' usable across all of them.
         ''' </summary>
-        ReadOnly Property Records(Optional ByVal LD As CLAX.AmbientLightEnum = AmbientLightEnum.Unknown) As Integer
+        Default ReadOnly Property Records(ByVal LD As CLAX.AmbientLightEnum) As Integer
             Get
                 Select Case LD
                     Case AmbientLightEnum.Light : Return _LightValue.Count

@@ -129,3 +129,20 @@ Public Class FdtaData
 
 End Class
 #End Region 'class FdtaData
+
+''' <summary>
+''' One record: interval, time and per cage and feeder the status, weight and accumulated
+''' weight, 1548 bytes.
+''' </summary>
+<Serializable()> Public Structure FdtaRecord
+    Public Interval As Integer
+    Public TimeStamp As Date
+    <VBFixedArray(31, 3)> Public Status(,) As Single
+    <VBFixedArray(31, 3)> Public Weight(,) As Single
+    <VBFixedArray(31, 3)> Public Accumulated(,) As Single
+End Structure
+
+<Serializable()> Public Structure FdtaRecordV410
+    Public Info As RecordInfo
+    Public Record As FdtaRecord
+End Structure

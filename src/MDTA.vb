@@ -278,31 +278,31 @@ Public Class MDTA
 						.AddTimestamp(intCage, intRecord, mrRecord.DateTime(intCage))
 						' Measurements not enabled by ReadEnabledMeasurements are ignored by
 						' AddValue, so every field can be passed here unconditionally.
-						.AddValue(mrRecord.AmbientLight.Item(intCage), MdtaMeasurementsEnum.AmbientLight, intCage, intRecord)
-						.AddValue(mrRecord.BarometricPressure.Item(intCage), MdtaMeasurementsEnum.BarometricPressure, intCage, intRecord)
+						.AddValue(mrRecord.AmbientLight(intCage), MdtaMeasurementsEnum.AmbientLight, intCage, intRecord)
+						.AddValue(mrRecord.BarometricPressure(intCage), MdtaMeasurementsEnum.BarometricPressure, intCage, intRecord)
 
-						.AddValue(mrRecord.RelativeHumidity.Sample.Item(intCage), MdtaMeasurementsEnum.RelativeHumidity_Sample, intCage, intRecord)
-						.AddValue(mrRecord.RelativeHumidity.Reference.Item(intCage), MdtaMeasurementsEnum.RelativeHumidity_Reference, intCage, intRecord)
-						.AddValue(mrRecord.RelativeHumidity.Purge.Item(intCage), MdtaMeasurementsEnum.RelativeHumidity_Purge, intCage, intRecord)
-						.AddValue(mrRecord.RelativeHumidity.Ambient.Item(intCage), MdtaMeasurementsEnum.RelativeHumidity_Ambient, intCage, intRecord)
+						.AddValue(mrRecord.RelativeHumidity.Sample(intCage), MdtaMeasurementsEnum.RelativeHumidity_Sample, intCage, intRecord)
+						.AddValue(mrRecord.RelativeHumidity.Reference(intCage), MdtaMeasurementsEnum.RelativeHumidity_Reference, intCage, intRecord)
+						.AddValue(mrRecord.RelativeHumidity.Purge(intCage), MdtaMeasurementsEnum.RelativeHumidity_Purge, intCage, intRecord)
+						.AddValue(mrRecord.RelativeHumidity.Ambient(intCage), MdtaMeasurementsEnum.RelativeHumidity_Ambient, intCage, intRecord)
 
-						.AddValue(mrRecord.Temperature.Sample.Item(intCage), MdtaMeasurementsEnum.Temperature_Sample, intCage, intRecord)
-						.AddValue(mrRecord.Temperature.Reference.Item(intCage), MdtaMeasurementsEnum.Temperature_Reference, intCage, intRecord)
-						.AddValue(mrRecord.Temperature.Purge.Item(intCage), MdtaMeasurementsEnum.Temperature_Purge, intCage, intRecord)
-						.AddValue(mrRecord.Temperature.Ambient.Item(intCage), MdtaMeasurementsEnum.Temperature_Ambient, intCage, intRecord)
+						.AddValue(mrRecord.Temperature.Sample(intCage), MdtaMeasurementsEnum.Temperature_Sample, intCage, intRecord)
+						.AddValue(mrRecord.Temperature.Reference(intCage), MdtaMeasurementsEnum.Temperature_Reference, intCage, intRecord)
+						.AddValue(mrRecord.Temperature.Purge(intCage), MdtaMeasurementsEnum.Temperature_Purge, intCage, intRecord)
+						.AddValue(mrRecord.Temperature.Ambient(intCage), MdtaMeasurementsEnum.Temperature_Ambient, intCage, intRecord)
 
-						.AddValue(mrRecord.DewPointTemp.Sample.Item(intCage), MdtaMeasurementsEnum.DewPointTemp_Sample, intCage, intRecord)
-						.AddValue(mrRecord.DewPointTemp.Reference.Item(intCage), MdtaMeasurementsEnum.DewPointTemp_Reference, intCage, intRecord)
-						.AddValue(mrRecord.DewPointTemp.Purge.Item(intCage), MdtaMeasurementsEnum.DewPointTemp_Purge, intCage, intRecord)
-						.AddValue(mrRecord.DewPointTemp.Ambient.Item(intCage), MdtaMeasurementsEnum.DewPointTemp_Ambient, intCage, intRecord)
+						.AddValue(mrRecord.DewPointTemp.Sample(intCage), MdtaMeasurementsEnum.DewPointTemp_Sample, intCage, intRecord)
+						.AddValue(mrRecord.DewPointTemp.Reference(intCage), MdtaMeasurementsEnum.DewPointTemp_Reference, intCage, intRecord)
+						.AddValue(mrRecord.DewPointTemp.Purge(intCage), MdtaMeasurementsEnum.DewPointTemp_Purge, intCage, intRecord)
+						.AddValue(mrRecord.DewPointTemp.Ambient(intCage), MdtaMeasurementsEnum.DewPointTemp_Ambient, intCage, intRecord)
 
-						.AddValue(mrRecord.CIBus.Item(intCage), MdtaMeasurementsEnum.CIBus, intCage, intRecord)
+						.AddValue(mrRecord.CIBus(intCage), MdtaMeasurementsEnum.CIBus, intCage, intRecord)
 
-						.AddValue(mrRecord.EnclosureTemp.Item(intCage), MdtaMeasurementsEnum.EnclosureTemp, intCage, intRecord)
-						.AddValue(mrRecord.EnclosureSetpoint.Item(intCage), MdtaMeasurementsEnum.EnclosureSetPoint, intCage, intRecord)
-						.AddValue(mrRecord.EnclosureHue.Item(intCage), MdtaMeasurementsEnum.EnclosureHue, intCage, intRecord)
-						.AddValue(mrRecord.EnclosureSaturation.Item(intCage), MdtaMeasurementsEnum.EnclosureSaturation, intCage, intRecord)
-						.AddValue(mrRecord.EnclosureLightness.Item(intCage), MdtaMeasurementsEnum.EnclosureLightness, intCage, intRecord)
+						.AddValue(mrRecord.EnclosureTemp(intCage), MdtaMeasurementsEnum.EnclosureTemp, intCage, intRecord)
+						.AddValue(mrRecord.EnclosureSetpoint(intCage), MdtaMeasurementsEnum.EnclosureSetPoint, intCage, intRecord)
+						.AddValue(mrRecord.EnclosureHue(intCage), MdtaMeasurementsEnum.EnclosureHue, intCage, intRecord)
+						.AddValue(mrRecord.EnclosureSaturation(intCage), MdtaMeasurementsEnum.EnclosureSaturation, intCage, intRecord)
+						.AddValue(mrRecord.EnclosureLightness(intCage), MdtaMeasurementsEnum.EnclosureLightness, intCage, intRecord)
 					End If
 				Next
 

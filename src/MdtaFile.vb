@@ -37,4 +37,26 @@ Public Structure MdtaRecordV402
     <VBFixedArray(31)> Dim BarometricPressure() As Single 'Dimension = (0 To 31)
     <VBFixedArray(31)> Dim AmbientLight() As Boolean  'Dimension = (0 To 31)
     <VBFixedArray(31)> Dim CIBus() As Boolean  'Dimension = (0 To 31)
+
+    ''' <summary>
+    ''' Sizes every array to its 32 cages.
+    ''' </summary>
+    Public Sub New(ByVal InitArrays As Boolean)
+        If InitArrays Then
+            ReDim DateTime(31), BarometricPressure(31), AmbientLight(31), CIBus(31)
+            RelativeHumidity = New EnvironmentSensors(True)
+            Temperature = New EnvironmentSensors(True)
+            DewPointTemp = New EnvironmentSensors(True)
+        End If
+    End Sub
+End Structure
+
+''' <summary>
+''' The header in the first record slot of an MDTA file, read from the translator's temp file.
+''' </summary>
+<Serializable()> Public Structure MdtaHeader
+    Dim Name As String
+    Dim DateTime As Date
+    Dim Comments As String
+    Dim EnvironmentLabel As MeasurementColumnLabel
 End Structure

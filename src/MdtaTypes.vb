@@ -61,6 +61,18 @@ Public Structure MdtaRecordV420
     <VBFixedArray(31)> Dim AmbientLight() As Byte
     <VBFixedArray(31)> Dim CIBus() As Byte
 
+    ''' <summary>
+    ''' Sizes every array to its 32 cages.
+    ''' </summary>
+    Public Sub New(ByVal InitArrays As Boolean)
+        If InitArrays Then
+            ReDim DateTime(31), BarometricPressure(31), AmbientLight(31), CIBus(31)
+            RelativeHumidity = New EnvironmentSensors(True)
+            Temperature = New EnvironmentSensors(True)
+            DewPointTemp = New EnvironmentSensors(True)
+        End If
+    End Sub
+
     Public Sub ConvertV402(ByVal RecV402 As MdtaRecordV402)
         DateTime = RecV402.DateTime
         RelativeHumidity = RecV402.RelativeHumidity
@@ -103,6 +115,19 @@ Public Structure MdtaRecordV502
     <VBFixedArray(31)> Dim EnclosureHue() As Double
     <VBFixedArray(31)> Dim EnclosureSaturation() As Double
     <VBFixedArray(31)> Dim EnclosureLightness() As Double
+
+    ''' <summary>
+    ''' Sizes every array to its 32 cages.
+    ''' </summary>
+    Public Sub New(ByVal InitArrays As Boolean)
+        If InitArrays Then
+            ReDim DateTime(31), BarometricPressure(31), AmbientLight(31), CIBus(31)
+            RelativeHumidity = New EnvironmentSensors(True)
+            Temperature = New EnvironmentSensors(True)
+            DewPointTemp = New EnvironmentSensors(True)
+            ReDim EnclosureTemp(31), EnclosureSetpoint(31), EnclosureHue(31), EnclosureSaturation(31), EnclosureLightness(31)
+        End If
+    End Sub
 
     ''' <summary>
     ''' Neither conversion sets the enclosure fields.

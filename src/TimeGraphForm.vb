@@ -131,7 +131,7 @@ Public Class TimeGraphForm
                 If Subj.File <> File Then Continue For
                 ' Subjects are found by their SubjectID text. With duplicate IDs, IndexOf returns
                 ' the first.
-                Loc = chklstSubjects.Items.IndexOf(Bench.DataFiles(Subj.File).Header.CageConfig(Subj.Cage).SubjectID)
+                Loc = chklstSubjects.Items.IndexOf(Bench.DataFiles.C(Subj.File).Header.CageConfig(Subj.Cage).SubjectID)
                 If Loc <> -1 Then chklstSubjects.SetItemChecked(Loc, True)
             Next
         End If
@@ -477,7 +477,7 @@ Public Class TimeGraphForm
     Private Sub File_Selected(ByVal sender As Object, ByVal e As EventArgs) Handles cboFiles.SelectedIndexChanged
         strCurrentFile = cboFiles.SelectedItem
         If DataMode = DataType.Subject Then
-            SubjectColors = Bench.DataFiles(strCurrentFile).Data.Colors
+            SubjectColors = Bench.DataFiles.C(strCurrentFile).Data.Colors
         Else
             SubjectColors = Bench.DataFiles.InitializePalette()
         End If
@@ -706,7 +706,7 @@ Public Class TimeGraphForm
             Item.Visible = False
         Next
 
-        For Each SubjectIndex As Integer In Bench.DataFiles(strCurrentFile).Data.Subjects
+        For Each SubjectIndex As Integer In Bench.DataFiles.C(strCurrentFile).Data.Subjects
             _Subjects.Add(SubjectIndex)
         Next
 
@@ -714,7 +714,7 @@ Public Class TimeGraphForm
         Dim Index, SubjectLoc As Integer
         Dim Tag As String
         If DataMode = DataType.Subject Then
-            Master = Bench.DataFiles(strCurrentFile)
+            Master = Bench.DataFiles.C(strCurrentFile)
             With Master
                 For Each Index In .Data.Subjects
                     chklstSubjects.Items.Add(.Header.CageConfig(Index).SubjectID)
@@ -745,7 +745,7 @@ Public Class TimeGraphForm
         If optDataSubjects.Checked Then
             DataMode = DataType.Subject
             intCurrentSubjects.Clear()
-            SubjectColors = Bench.DataFiles(strCurrentFile).Data.Colors
+            SubjectColors = Bench.DataFiles.C(strCurrentFile).Data.Colors
             optXSample.Enabled = True
             optXTime.Enabled = True
             chkLabelEnvelopes.Enabled = False
@@ -756,7 +756,7 @@ Public Class TimeGraphForm
             ' Tag mode forces the sample-number axis and disables the filters.
             DataMode = DataType.Label
             strCurrentLabels.Clear()
-            SubjectColors = InitializePalette()
+            SubjectColors = Bench.DataFiles.InitializePalette()
             optXSample.Enabled = False
             optXTime.Enabled = False
             optXSample.Checked = True
@@ -1135,7 +1135,7 @@ Public Class TimeGraphForm
                 If intCurrentSubjects.Count > 0 Then
                     tmpTitle = tmpTitle & " for Subject" & IIf(intCurrentSubjects.Count > 1, "s ", " ")
                     For Each Value As Integer In intCurrentSubjects.Values
-                        tmpTitle = tmpTitle & Bench.DataFiles(strCurrentFile).Header.CageConfig(Value).SubjectID & ", "
+                        tmpTitle = tmpTitle & Bench.DataFiles.C(strCurrentFile).Header.CageConfig(Value).SubjectID & ", "
                     Next
                 End If
             End If
