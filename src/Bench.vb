@@ -163,7 +163,7 @@ Public Class Bench
     Public Sub SetAnalysisButtons(ByVal boolNew As Boolean)
         mnuNewView.Enabled = boolNew
         mnuNewStat.Enabled = boolNew
-        mnuNewMeal.Enabled = boolNew
+        mnuNewTimeGraph.Enabled = boolNew
         mnuNewBoxPlot.Enabled = boolNew
         mnuNewHistogram.Enabled = boolNew
         mnuNewCorrelation.Enabled = boolNew
@@ -175,7 +175,7 @@ Public Class Bench
         tbNewHistogram.Enabled = boolNew
         tbNewCorrelation.Enabled = boolNew
 
-        mnuNewTimeGraph.Enabled = DataFiles.B.Count > 0 And boolNew
+        mnuNewMeal.Enabled = DataFiles.B.Count > 0 And boolNew
         tbNewMeal.Enabled = DataFiles.B.Count > 0 And boolNew
     End Sub
     Public Sub NewWorkbench()
