@@ -168,14 +168,15 @@ Public Class CDTA
   Public Sub New(ByVal Parent As DataFileCollection)
     MyBase.New(Parent)
     strExtension = ".CDTA"
-    timeLightDuration = #12:00:00 PM#
-    timeDarkDuration = #12:00:00 PM#
+    timeLightDuration = Today.AddHours(12)
+    timeDarkDuration = Today.AddHours(12)
   End Sub
 
   ''' <summary>
   ''' Reads the file's header record (a RecordInfo with version and record count, through the
-  ''' translator), its trailer, subjects, measurements and balances; records are read later by
-  ''' LoadRecord. A file that cannot be translated or has no trailer stays invalid.
+  ''' translator), its trailer, measurements, subjects (which get a slot in each measurement) and
+  ''' balances; records are read later by LoadRecord. A file that cannot be translated or has no
+  ''' trailer stays invalid.
   ''' </summary>
   Public Overrides Sub SetFile(ByVal strFilename As String)
     Dim intFile As Integer
@@ -201,8 +202,8 @@ Public Class CDTA
     Me.boolValidFile = True
     Me.ReadTrailer()
     If Not Me.boolValidFile Then Exit Sub
-    Me.ReadEnabledSubjects()
     Me.ReadEnabledMeasurements()
+    Me.ReadEnabledSubjects()
     Me.dataFiles.Equipment(Me.strFileKey) = New cEquipment(Me.dataFiles, Me.strFileKey)
     Me.ReadEquipment()
   End Sub
