@@ -226,8 +226,8 @@ Public Class MainForm
                 gridFileInfo.Rows.Add(infoText)
 
                 infoText(0) = "Reference Method"
-                ' Only "EVRYN" shows the every-N form; any other method shows "Once".
-                If Bench.DataFiles.C(DBData).Header.MiscConfig.RefMethod = "EVRYN" Then
+                ' Only "EVERYN", the method ReadHeader defaults to, shows the every-N form; any other method shows "Once".
+                If Bench.DataFiles.C(DBData).Header.MiscConfig.RefMethod = "EVERYN" Then
                     infoText(1) = "Every " & Bench.DataFiles.C(DBData).Header.MiscConfig.RefN & " Samples"
                 Else
                     infoText(1) = "Once"
