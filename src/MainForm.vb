@@ -226,7 +226,7 @@ Public Class MainForm
                 gridFileInfo.Rows.Add(infoText)
 
                 infoText(0) = "Reference Method"
-                ' Only "EVERYN", the method ReadHeader defaults to, shows the every-N form; any other method shows "Once".
+                ' Only "EVERYN" (ReadHeader's default) shows the every-N form; others show "Once".
                 If Bench.DataFiles.C(DBData).Header.MiscConfig.RefMethod = "EVERYN" Then
                     infoText(1) = "Every " & Bench.DataFiles.C(DBData).Header.MiscConfig.RefN & " Samples"
                 Else
