@@ -150,7 +150,7 @@ Partial Class MainForm
         'openDataFile
         '
         Me.openDataFile.AddExtension = False
-        Me.openDataFile.Filter = "CLAMS Data Files (*.CDTA)|*.cdta"
+        Me.openDataFile.Filter = "CLAMS Data Files (*.CDTA)|*.cdta;*.CDTA"
         Me.openDataFile.Multiselect = True
         Me.openDataFile.Title = "Open CLAMS Data File"
         '
