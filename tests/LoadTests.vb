@@ -17,7 +17,9 @@ Public Class LoadTests
         Assert.Equal(3, C.RecordCount)
         Assert.Equal("Mouse2", C.Header.CageConfig(1).SubjectID)
         Assert.True(B.tbNewView.Enabled)
-        Assert.Equal(3, C.LightDarkTable(0).Count)
+        Assert.Equal(AmbientLightEnum.Light, C.LightDarkTable(1)(3))
+        Assert.Equal(1, B.DataFiles.Equipment("run").Balance("A01-01").Address)
+        Assert.Equal(0, B.DataFiles.Equipment("run").Balance("A01-01").Cage)
     End Sub
 
     <Fact>
