@@ -54,6 +54,41 @@ Public Class BoxPlotForm
 
     Private Shared _TypeCount As Integer = 0
 
+    ''' <summary>
+    ''' DataForm has already shown the form. The lists are made before InitializeComponent, because
+    ''' the designer's settings already raise handlers that use them (LightDark_Changed,
+    ''' Scale_Changed). The form opens in subject mode on the first measurement.
+    ''' </summary>
+    Public Sub New()
+        _Files = New List(Of String)
+        _Measurements = New List(Of Integer)
+        _Subjects = New List(Of CLAX.Bench.SubjectAddress)
+        _Columns = New Dictionary(Of Object, Column)
+        _Data = New Dictionary(Of CLAX.Bench.SubjectAddress, SortedList(Of Integer, Single))
+        _CurrentSubjects = New List(Of CLAX.Bench.SubjectAddress)
+        _CurrentLabels = New Dictionary(Of String, List(Of String))
+        Palette = Bench.DataFiles.InitializePalette()
+
+        ' This call is required by the Windows Form Designer.
+        InitializeComponent()
+        _TypeCount += 1
+        strTitle = "Box Plot " & _TypeCount
+        Text = strTitle
+        Name = Text
+
+        ' Only measurements stored in .CDTA, .MDTA, .ADTA or .FDTA files are offered.
+        ' _Measurements is kept parallel to the combo items by index.
+        For Each Measure As Integer In Bench.AllMeasurements
+            Select Case Bench.MeasurementFile(Measure)
+                Case ".CDTA", ".MDTA", ".ADTA", ".FDTA"
+                    cboMeasurement.Items.Add(Bench.MeasurementName(Measure))
+                    _Measurements.Add(Measure)
+            End Select
+        Next
+        optDataSubjects.Checked = True
+        If cboMeasurement.Items.Count > 0 Then cboMeasurement.SelectedIndex = 0
+    End Sub
+
     Public Sub New(ByVal Subjects As List(Of Bench.SubjectAddress), ByVal Measurement As Integer, Optional ByVal LightDark As CLAX.AmbientLightEnum = AmbientLightEnum.Unknown)
         Me.New
         Me.optDataSubjects.Checked = True
@@ -116,7 +151,7 @@ Public Class BoxPlotForm
         CloseDrawer(New Object, New EventArgs)
     End Sub
 
-    Private Sub Form_Resizing(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form_Resizing(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         cmdGraphSize.Top = picGraph.Top + picGraph.Height / 2 - cmdGraphSize.Height / 2
         cmdGraphSize.Left = picGraph.Left + picGraph.Width / 2 - cmdGraphSize.Width / 2
         cmdGraphSize.Text = "Graph Size: " & picGraph.Width & " x " & picGraph.Height

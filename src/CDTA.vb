@@ -790,8 +790,9 @@ Public Class CDTA
     ' A Static local in an instance method keeps one counter per instance across calls. It counts
     ' the records skipped so far, so intAdjustedRecord stays contiguous. If record 1 of records 0
     ' to 2 is skipped, record 2 is stored as dataset 1. This only holds when each record is loaded
-    ' once, in ascending order.
-    Static recordCount As Integer = 0
+    ' once, in ascending order. It has no initializer: that would add a flag object which Mono
+    ' cannot serialize, and Integer starts at 0 anyway.
+    Static recordCount As Integer
 
     Dim sngPercentage As Single
     Dim strTempString As String

@@ -107,6 +107,58 @@ Public Class TimeGraphForm
     Private Hotspots As Dictionary(Of Rectangle, List(Of EventData))
 
     ''' <summary>
+    ''' DataForm has already shown the form. The lists are made before InitializeComponent, because
+    ''' the designer's settings already raise handlers that use them (Filter_Changed, XMax_Changed).
+    ''' Selecting the first file fills the measurement list and checklist through File_Selected.
+    ''' </summary>
+    Public Sub New()
+        _Measurements = New List(Of Integer)
+        _Subjects = New List(Of Integer)
+        _Data = New Dictionary(Of Integer, DataFileCollection.Samples)
+        _LabelData = New Dictionary(Of String, SortedList(Of Integer, List(Of Single)))
+        _LightList = New SortedList(Of Date, AmbientLightEnum)
+        intCurrentSubjects = New Dictionary(Of Integer, Integer)
+        strCurrentLabels = New Dictionary(Of Integer, String)
+        Hotspots = New Dictionary(Of Rectangle, List(Of EventData))
+        SubjectLabels = New Dictionary(Of Integer, ToolStripStatusLabel)
+
+        ' This call is required by the Windows Form Designer.
+        InitializeComponent()
+        _TypeCount += 1
+        strTitle = "Time Graph " & _TypeCount
+        Text = strTitle
+        Name = Text
+
+        ' No drag, no crosshair anchor and no legend-hovered subject or tag yet.
+        xZoom1 = -1 : xZoom2 = -1 : yZoom1 = -1 : yZoom2 = -1
+        xOffset1 = -1 : xOffset2 = -1 : yOffset1 = -1 : yOffset2 = -1
+        Crosshair.Anchor = New Point(-1, -1)
+        intActiveSubject = -1
+        strActiveLabel = ""
+
+        ' One legend label for each of the 32 cages or tags. The Name holds the index, which
+        ' Legend_MouseEnter reads as the subject.
+        For Idx As Integer = 0 To 31
+            SubjectLabels.Add(Idx, New ToolStripStatusLabel)
+            With SubjectLabels(Idx)
+                .Name = Idx.ToString
+                .Visible = False
+                AddHandler .MouseEnter, AddressOf Legend_MouseEnter
+                AddHandler .MouseLeave, AddressOf Legend_MouseLeave
+                AddHandler .Click, AddressOf Legend_Click
+            End With
+            StatusBar.Items.Add(SubjectLabels(Idx))
+        Next
+
+        For Each File As String In Bench.DataFiles.C.Keys
+            cboFiles.Items.Add(File)
+        Next
+        If cboFiles.Items.Count > 0 Then
+            cboFiles.SelectedIndex = 0
+            optDataSubjects.Checked = True
+        End If
+    End Sub
+    ''' <summary>
     ''' Selecting the file fires File_Selected, which fills the measurement list and checklist. The
     ''' form is closed when the file does not offer the measurement. Subjects from other files are
     ''' skipped.
@@ -190,20 +242,20 @@ Public Class TimeGraphForm
         End If
         cmdGraphSize.Text = "Graph Size: " & picGraph.Width & " x " & picGraph.Height
     End Sub
-    Private Sub Resizing(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Resizing(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Resize
         ' Centres the size button on the graph. Example: graph top 195, height 155, button height
         ' 23 gives 195 + 77.5 - 11.5 = 261.
         cmdGraphSize.Top = (picGraph.Top + picGraph.Height / 2) - (cmdGraphSize.Height / 2)
         cmdGraphSize.Left = (picGraph.Left + picGraph.Width / 2) - (cmdGraphSize.Width / 2)
         cmdGraphSize.Text = "Graph Size: " & picGraph.Width & " x " & picGraph.Height
     End Sub
-    Private Sub ResizeBeginning(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ResizeBeginning(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.ResizeBegin
         cmdGraphSize.Top = (picGraph.Top + picGraph.Height / 2) - (cmdGraphSize.Height / 2)
         cmdGraphSize.Left = (picGraph.Left + picGraph.Width / 2) - (cmdGraphSize.Width / 2)
         cmdGraphSize.BringToFront()
         cmdGraphSize.Visible = True
     End Sub
-    Private Sub ResizeEnding(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ResizeEnding(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.ResizeEnd
         cmdGraphSize.Visible = False
     End Sub
 
@@ -917,6 +969,46 @@ Public Class TimeGraphForm
         GetData(intCurrentMeasurement, True)
         picGraph.Refresh()
     End Sub
+    ''' <summary>
+    ''' Centred moving average over Points samples (odd). Near the ends the window shrinks evenly to
+    ''' the samples there are on both sides, so the first and last values are kept. The keys are
+    ''' the sample numbers 1 to n. Example: 1, 2, 6, 4, 5 over 3 points gives 1, 3, 4, 5, 5.
+    ''' </summary>
+    Friend Shared Function MovingAverage(ByVal Values As IList(Of Single), ByVal Points As Integer) As SortedList(Of Integer, Single)
+        Dim Result As New SortedList(Of Integer, Single)
+        Dim Half As Integer
+        Dim Total As Single
+        For Idx As Integer = 0 To Values.Count - 1
+            Half = Math.Min(Points \ 2, Math.Min(Idx, Values.Count - 1 - Idx))
+            Total = 0
+            For Offset As Integer = -Half To Half
+                Total += Values(Idx + Offset)
+            Next
+            Result.Add(Idx + 1, Total / (2 * Half + 1))
+        Next
+        Return Result
+    End Function
+    ''' <summary>
+    ''' Savitzky-Golay smoothing: each value becomes the quadratic (equally cubic) least-squares fit
+    ''' over a centred window of 2m + 1 = Points samples, by the convolution weights
+    ''' (3(3m^2 + 3m - 1) - 15i^2) / ((2m - 1)(2m + 1)(2m + 3)) for i = -m to m. Example: 5 points
+    ''' weigh -3, 12, 17, 12, -3 over 35. Near the ends the window shrinks as in MovingAverage; at 3
+    ''' points or fewer the fit passes through every value, so the first and last are kept.
+    ''' </summary>
+    Friend Shared Function SavitzkyAndGolay(ByVal Values As IList(Of Single), ByVal Points As Integer) As SortedList(Of Integer, Single)
+        Dim Result As New SortedList(Of Integer, Single)
+        Dim Half As Integer
+        Dim Total As Double
+        For Idx As Integer = 0 To Values.Count - 1
+            Half = Math.Min(Points \ 2, Math.Min(Idx, Values.Count - 1 - Idx))
+            Total = 0
+            For Offset As Integer = -Half To Half
+                Total += (3 * (3 * Half * Half + 3 * Half - 1) - 15 * Offset * Offset) * Values(Idx + Offset)
+            Next
+            Result.Add(Idx + 1, Total / ((2 * Half - 1) * (2 * Half + 1) * (2 * Half + 3)))
+        Next
+        Return Result
+    End Function
 #End Region
 
 #Region "Plotting Information"
@@ -1061,6 +1153,95 @@ Public Class TimeGraphForm
             Next
             If strActiveLabel <> "" Then DrawLabel(g, strActiveLabel, False)
         End If
+    End Sub
+    ''' <summary>
+    ''' Joins the subject's samples from xMin to xMax, placed by sample number or by time. The
+    ''' legend-hovered subject is drawn twice as wide. With events shown, each .CDTA record that has
+    ''' logged events gets a ring on the line, and the ring's rectangle goes into Hotspots for the
+    ''' MouseMove tooltips.
+    ''' </summary>
+    Private Sub DrawSubject(ByVal g As Graphics, ByVal Subject As Integer)
+        Dim SubjectPen As New Pen(Color.FromArgb(SubjectColors(Subject)), IIf(Subject = intActiveSubject, 2, 1))
+        Dim LastPoint, ThisPoint As Point
+        Dim First As Boolean = True
+        Dim Spot As Rectangle
+        ' The clip keeps zoomed lines off the axes, but leaves room for whole points on the edges.
+        Dim Plot As Rectangle = Space
+        Plot.Inflate(3, 3)
+        g.SetClip(Plot)
+        With _Data(Subject)
+            For Each Sample As Integer In .Value.Keys
+                If Sample < xMin Or Sample > xMax Then Continue For
+                If XAxis = XAxisMode.Time Then
+                    If Not .Timestamp.ContainsKey(Sample) Then Continue For
+                    ThisPoint = New Point(ToX(.Timestamp(Sample)), ToY(.Value(Sample)))
+                Else
+                    ThisPoint = New Point(ToX(Sample), ToY(.Value(Sample)))
+                End If
+                If Not First Then g.DrawLine(SubjectPen, LastPoint, ThisPoint)
+                If chkDrawPoints.Checked Then g.FillRectangle(SubjectPen.Brush, ThisPoint.X - 2, ThisPoint.Y - 2, 5, 5)
+                If chkDisplayEvents.Checked And strCurrentExtension = ".CDTA" Then
+                    If Bench.DataFiles.C(strCurrentFile).Data(Subject, Sample).Count > 0 Then
+                        Spot = New Rectangle(ThisPoint.X - 4, ThisPoint.Y - 4, 9, 9)
+                        g.DrawEllipse(Pens.Black, Spot)
+                        If Not Hotspots.ContainsKey(Spot) Then Hotspots.Add(Spot, New List(Of EventData))
+                        ' The hovered subject is drawn twice, so its events are added only once.
+                        For Each EventItem As EventData In Bench.DataFiles.C(strCurrentFile).Data(Subject, Sample)
+                            If Not Hotspots(Spot).Contains(EventItem) Then Hotspots(Spot).Add(EventItem)
+                        Next
+                    End If
+                End If
+                LastPoint = ThisPoint
+                First = False
+            Next
+        End With
+        g.ResetClip()
+    End Sub
+    ''' <summary>
+    ''' Draws the mean, at each sample, of the subjects carrying the tag. With envelopes on, the
+    ''' band between their lowest and highest values is shaded, or for the printer outlined with
+    ''' dashes, since the translucent shade may not print. The legend-hovered tag is drawn twice as
+    ''' wide.
+    ''' </summary>
+    Private Sub DrawLabel(ByVal g As Graphics, ByVal Label As String, ByVal ForPrinter As Boolean)
+        Dim LabelColor As Color = Color.FromArgb(SubjectColors(Bench.AllLabels.IndexOf(Label)))
+        Dim LabelPen As New Pen(LabelColor, IIf(Label = strActiveLabel, 2, 1))
+        Dim EnvelopePen As New Pen(LabelColor)
+        Dim MeanLine, TopLine, BottomLine As New List(Of Point)
+        Dim Total As Single
+        EnvelopePen.DashStyle = Drawing2D.DashStyle.Dash
+        For Each Frame As Integer In _LabelData(Label).Keys
+            If Frame < xMin Or Frame > xMax Then Continue For
+            Total = 0
+            For Each Value As Single In _LabelData(Label)(Frame)
+                Total += Value
+            Next
+            MeanLine.Add(New Point(ToX(Frame), ToY(Total / _LabelData(Label)(Frame).Count)))
+            TopLine.Add(New Point(ToX(Frame), ToY(_LabelData(Label)(Frame).Max)))
+            BottomLine.Add(New Point(ToX(Frame), ToY(_LabelData(Label)(Frame).Min)))
+        Next
+        ' DrawLines needs at least two points.
+        If MeanLine.Count < 2 Then Return
+        Dim Plot As Rectangle = Space
+        Plot.Inflate(3, 3)
+        g.SetClip(Plot)
+        If chkLabelEnvelopes.Checked Then
+            If ForPrinter Then
+                g.DrawLines(EnvelopePen, TopLine.ToArray)
+                g.DrawLines(EnvelopePen, BottomLine.ToArray)
+            Else
+                BottomLine.Reverse()
+                TopLine.AddRange(BottomLine)
+                g.FillPolygon(New SolidBrush(Color.FromArgb(48, LabelColor)), TopLine.ToArray)
+            End If
+        End If
+        g.DrawLines(LabelPen, MeanLine.ToArray)
+        If chkDrawPoints.Checked Then
+            For Each Mean As Point In MeanLine
+                g.FillRectangle(LabelPen.Brush, Mean.X - 2, Mean.Y - 2, 5, 5)
+            Next
+        End If
+        g.ResetClip()
     End Sub
 
     ''' <summary>
