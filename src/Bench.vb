@@ -479,7 +479,7 @@ Public Class Bench
                 End If
             Case DataFormType.Histogram ' same
                 If Files.Count > 0 Then
-                    Dim Histogram As New HistogramForm(Labels, Measurement, Files(0))
+                    Dim Histogram As New HistogramForm(New Dictionary(Of String, List(Of String)) From {{Files(0), Labels}}, Measurement)
                 Else
                     Dim Histogram As New HistogramForm(Labels, Measurement, AmbientLightEnum.GlucoseMolarFromCalibration)
                 End If

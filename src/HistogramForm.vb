@@ -97,11 +97,44 @@ Public Class HistogramForm
         End Set
     End Property
 
+    Public Sub New()
+        ' The tables are made before InitializeComponent, because its default radio, check and
+        ' up-down settings already raise the handlers that fill and draw them.
+        _Bins = New Dictionary(Of Integer, Dictionary(Of Bench.SubjectAddress, Integer))
+        _TagBins = New Dictionary(Of Integer, SortedList(Of String, Integer))
+        _LDBins = New Dictionary(Of Integer, SortedDictionary(Of AmbientLightEnum, Integer))
+        _TagTotals = New Dictionary(Of String, Integer)
+        _LDTotals = New Dictionary(Of AmbientLightEnum, Integer)
+        _Data = New Dictionary(Of Bench.SubjectAddress, DataFileCollection.Samples)
+        _Subjects = New List(Of Bench.SubjectAddress)
+        _CurrentSubjects = New List(Of Bench.SubjectAddress)
+        _CurrentTags = New Dictionary(Of String, List(Of String))
+        _Measurements = New List(Of Integer)
+        LegendButtons = New Dictionary(Of Object, Button)
+        SubjectColors = Bench.DataFiles.InitializePalette()
+        timerDelay = New System.Windows.Forms.Timer
+        ' Nothing is highlighted at first.
+        subjActive.Cage = -1
+        strActiveTag = ""
+        strUnits = ""
+
+        InitializeComponent()
+        _TypeCount += 1
+
+        ' _Measurements runs parallel to the combo box items.
+        For Each Measure As Integer In Bench.AllMeasurements
+            cboMeasurements.Items.Add(Bench.MeasurementName(Measure))
+            _Measurements.Add(Measure)
+        Next
+        ' Added before any node is ticked, so each tick goes through SubjectTag_CheckChanged and
+        ' builds the selection.
+        AddHandler treeSubjects.AfterCheck, AddressOf SubjectTag_CheckChanged
+        ' Selecting the first measurement loads the data, so subjects can be ticked at once.
+        If cboMeasurements.Items.Count > 0 Then cboMeasurements.SelectedIndex = 0
+    End Sub
+
     Public Sub New(Subjects As List(Of Bench.SubjectAddress), Measurement As Integer, Optional LightDark As AmbientLightEnum = AmbientLightEnum.All)
         MyClass.New()
-        ' Added before the nodes are ticked below, so each tick goes through
-        ' SubjectTag_CheckChanged and builds the selection.
-        AddHandler treeSubjects.AfterCheck, AddressOf SubjectTag_CheckChanged
         Dim sbjIndividual As Bench.SubjectAddress
         optDataSubjects.Checked = True
         If LightDark = AmbientLightEnum.Light Then
@@ -128,7 +161,6 @@ Public Class HistogramForm
 
     Public Sub New(Labels As List(Of String), Measurement As Integer, Optional LightDark As AmbientLightEnum = AmbientLightEnum.All)
         MyClass.New()
-        AddHandler treeSubjects.AfterCheck, AddressOf SubjectTag_CheckChanged
         Dim tagIndivdual As TreeNode, strLabel As String
         optDataLabels.Checked = True
         If LightDark = AmbientLightEnum.Light Then
@@ -150,7 +182,6 @@ Public Class HistogramForm
 
     Public Sub New(LabelsByFile As Dictionary(Of String, List(Of String)), Measurement As Integer, Optional LightDark As AmbientLightEnum = AmbientLightEnum.All)
         MyClass.New()
-        AddHandler treeSubjects.AfterCheck, AddressOf SubjectTag_CheckChanged
         Dim strFile As String, strLabel As String
         optDataLabels.Checked = True
         If LightDark = AmbientLightEnum.Light Then
@@ -200,21 +231,21 @@ Public Class HistogramForm
         tbClose.Enabled = False
     End Sub
 
-    Private Sub Resizing(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Resizing(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         ' Centers the size badge over the graph.
         cmdGraphSize.Top = CInt(picGraph.Top + picGraph.Height / 2 - cmdGraphSize.Height / 2)
         cmdGraphSize.Left = CInt(picGraph.Left + picGraph.Width / 2 - cmdGraphSize.Width / 2)
         cmdGraphSize.Text = "Graph Size: " & picGraph.Width & " x " & picGraph.Height
     End Sub
 
-    Private Sub ResizeBeginning(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ResizeBeginning(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.ResizeBegin
         cmdGraphSize.Top = CInt(picGraph.Top + picGraph.Height / 2 - cmdGraphSize.Height / 2)
         cmdGraphSize.Left = CInt(picGraph.Left + picGraph.Width / 2 - cmdGraphSize.Width / 2)
         cmdGraphSize.BringToFront()
         cmdGraphSize.Visible = True
     End Sub
 
-    Private Sub ResizeEnding(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ResizeEnding(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.ResizeEnd
         cmdGraphSize.Visible = False
     End Sub
 
@@ -382,6 +413,14 @@ Public Class HistogramForm
         SetTimer(TimerType.Legend, 400)
     End Sub
 
+    Private Sub Legend_MouseLeave(sender As Object, e As EventArgs)
+        ' A pinned item stays highlighted when the mouse leaves it.
+        If StickyLegend Then Exit Sub
+        subjActive.Cage = -1
+        strActiveTag = ""
+        SetTimer(TimerType.Legend, 400)
+    End Sub
+
     Private Sub Legend_Click(sender As Object, e As EventArgs)
         Dim tmp As Color, but As Button = New Button
         ' Pinning is not offered in separate light/dark mode, where the drawn series are Light and
@@ -503,6 +542,40 @@ Public Class HistogramForm
             Next strTag
         End If
         treeSubjects.ExpandAll()
+    End Sub
+
+    'Tick or untick a subject or a tag in the tree
+    Private Sub SubjectTag_CheckChanged(sender As Object, e As TreeViewEventArgs)
+        Dim Subject As Bench.SubjectAddress
+        If e.Node.Level = 0 Then
+            ' A file node passes its tick to its children, and each child raises its own AfterCheck.
+            For Each Node As TreeNode In e.Node.Nodes
+                Node.Checked = e.Node.Checked
+            Next
+            Exit Sub
+        End If
+        If DataMode = DataType.Subject Then
+            ' The node key is the cage number and the parent key is the file, as in PopulateTree.
+            Subject = New Bench.SubjectAddress(e.Node.Parent.Name, CInt(e.Node.Name))
+            If e.Node.Checked And Not _CurrentSubjects.Contains(Subject) Then
+                _CurrentSubjects.Add(Subject)
+                LegendButtons.Add(Subject, LegendButton(e.Node.Text, Subject))
+                LegendButtons(Subject).Parent = FlowLayoutPanel1
+            ElseIf Not e.Node.Checked And _CurrentSubjects.Contains(Subject) Then
+                _CurrentSubjects.Remove(Subject)
+                LegendButtons(Subject).Parent = Nothing
+                LegendButtons.Remove(Subject)
+                ' An unticked subject can no longer hold the highlight or the pin.
+                If subjActive.Equals(Subject) Then StickyLegend = False : subjActive.Cage = -1
+            End If
+        ElseIf DataMode = DataType.Tag Then
+            If e.Node.Checked Then
+                If Not _CurrentTags(e.Node.Parent.Name).Contains(e.Node.Name) Then _CurrentTags(e.Node.Parent.Name).Add(e.Node.Name)
+            Else
+                _CurrentTags(e.Node.Parent.Name).Remove(e.Node.Name)
+            End If
+        End If
+        FillBins()
     End Sub
 
     Private Sub GetData()
@@ -1245,6 +1318,21 @@ Public Class HistogramForm
                 halfwidth -= newY
             Next Tag
         End If
+    End Sub
+
+    'Marks the axis of each shown tail bin, whose width is not to the scale of the regular bins
+    Private Sub DrawTailSquiggles(g As Graphics)
+        Dim j, intY As Integer
+        Dim Centers As New List(Of Integer)
+        intY = Space.Y + Space.Height
+        If LowTail Then Centers.Add(CInt(ToX(LOW_TAIL) + intLowWidth / 2))
+        If HighTail Then Centers.Add(CInt(ToX(HIGH_TAIL) + intHighWidth / 2))
+        For Each j In Centers
+            ' Two S-shaped strokes cut the axis, with a white gap between them.
+            g.FillRectangle(Brushes.White, j - 3, intY - 1, 6, 3)
+            g.DrawBezier(Pens.Black, j - 3, intY - 6, j + 1, intY - 2, j - 7, intY + 2, j - 3, intY + 6)
+            g.DrawBezier(Pens.Black, j + 3, intY - 6, j + 7, intY - 2, j - 1, intY + 2, j + 3, intY + 6)
+        Next j
     End Sub
 
     Private Function ToY(value As Single) As Integer

@@ -77,9 +77,9 @@ Public Class MainForm
                 'Check that the matching .CDTA file exists
                 Dim DBData As String
                 Dim DBDataExtension As String = FI.Extension.ToUpper
-                ' The key checked below is the file name with the upper-cased extension text
+                ' The key checked below is the file name with its extension, in whatever case,
                 ' removed.
-                Dim DBDataNoExtension As String = Replace(FI.Name, DBDataExtension, "")
+                Dim DBDataNoExtension As String = Replace(FI.Name, FI.Extension, "")
                 ' Companion files open through the .CDTA beside them, e.g. "run1.bdta" leads to
                 ' "run1.CDTA". The cut uses the extension's length, so its case does not matter
                 ' here.
