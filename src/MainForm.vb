@@ -589,6 +589,7 @@ Public Class MainForm
                 ' (1, 0) is the same cell as COL_SETCOLOR, ROW_SETCOLOR.
                 gridSubjectInfo(1, 0).Style.BackColor = colorPicker.Color
                 gridSubjectInfo(1, 0).Style.SelectionBackColor = colorPicker.Color
+                Bench.DirtyFlag = True
             End If
         End If
     End Sub

@@ -88,4 +88,44 @@ Public Class BenchTests
         Assert.Empty(Dialogs.Answer(Sub() B.Main.CommandLineOpen(Companion)))
     End Sub
 
+    <Fact>
+    Public Sub ExperimentSettingsShowAsATreeAndSaveAsText()
+        Dim Folder As String = TestData.NewFolder()
+        Dim B As Bench = TestData.LoadBench(TestData.WriteCdta(Folder, "config"))
+        Dim Saved As String = Path.Combine(Folder, "saved.EXP")
+        With B.Main
+            .treeFiles.SelectedNode = .treeFiles.Nodes("config").Nodes(".EXP")
+            Assert.Equal("CAGE A02", .treeConfig.Nodes(0).LastNode.Text)
+            Assert.Equal("SUBJECTMASS = 30", .treeConfig.Nodes(0).LastNode.LastNode.Text)
+            Dialogs.Answer(Sub() .tbSaveConfig.PerformClick(), , Saved)
+        End With
+        Assert.Equal(B.DataFiles.C("config").EXP, File.ReadAllText(Saved))
+    End Sub
+
+    <Fact>
+    Public Sub RemoveExperimentTakesItOffBothTreesAndTheBench()
+        Dim B As Bench = TestData.LoadBench(TestData.WriteCdta(TestData.NewFolder(), "removed"))
+        With B.Main
+            .treeFiles.SelectedNode = .treeFiles.Nodes("removed").Nodes(".CDTA")
+            .tbRemoveFile.PerformClick()
+            Assert.False(.treeFiles.Nodes.ContainsKey("removed"))
+            Assert.False(.treeSubjects.Nodes.ContainsKey("removed"))
+        End With
+        Assert.Empty(B.DataFiles.C)
+        Assert.Empty(B.AllSubjects)
+        Assert.False(B.tbNewView.Enabled)
+        Assert.True(B.DirtyFlag)
+    End Sub
+
+    <Fact>
+    Public Sub CloseAllClosesTheAnalysisWindowsButNotTheManager()
+        Dim B As Bench = TestData.LoadBench(TestData.WriteCdta(TestData.NewFolder(), "windows"))
+        B.tbNewView.PerformClick()
+        Assert.Single(B.DataForms)
+        B.miWindowsCloseAll.PerformClick()
+        Assert.Empty(B.DataForms)
+        Assert.True(B.Main.Visible)
+        Assert.True(B.Main.grpCustomMeasurement.Enabled)
+    End Sub
+
 End Class
