@@ -194,11 +194,17 @@
             For Each intSubject In C.Data.Subjects
                 If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Act_XAmbulatory) Then
                     ad.AddValue(aRecord.XAmbulatory(intSubject), AdtaMeasurementsEnum.HiRes_XAmbulatory, intSubject, intRecord)
+                End If
+
+                If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Act_XTotal) Then
                     ad.AddValue(aRecord.XTotal(intSubject), AdtaMeasurementsEnum.HiRes_XTotal, intSubject, intRecord)
                 End If
 
                 If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Act_YAmbulatory) Then
                     ad.AddValue(aRecord.YAmbulatory(intSubject), AdtaMeasurementsEnum.HiRes_YAmbulatory, intSubject, intRecord)
+                End If
+
+                If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Act_YTotal) Then
                     ad.AddValue(aRecord.YTotal(intSubject), AdtaMeasurementsEnum.HiRes_YTotal, intSubject, intRecord)
                 End If
 
@@ -268,12 +274,16 @@
     ''' </summary>
     Private Sub ReadEnabledMeasurements()
         If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Act_XTotal) Then
-            adAllData.AddMeasurement(AdtaMeasurementsEnum.HiRes_XAmbulatory, C.Data.Units(CdtaMeasurementsEnum.Act_XAmbulatory))
             adAllData.AddMeasurement(AdtaMeasurementsEnum.HiRes_XTotal, C.Data.Units(CdtaMeasurementsEnum.Act_XTotal))
         End If
+        If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Act_XAmbulatory) Then
+            adAllData.AddMeasurement(AdtaMeasurementsEnum.HiRes_XAmbulatory, C.Data.Units(CdtaMeasurementsEnum.Act_XAmbulatory))
+        End If
         If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Act_YTotal) Then
-            adAllData.AddMeasurement(AdtaMeasurementsEnum.HiRes_YAmbulatory, C.Data.Units(CdtaMeasurementsEnum.Act_YAmbulatory))
             adAllData.AddMeasurement(AdtaMeasurementsEnum.HiRes_YTotal, C.Data.Units(CdtaMeasurementsEnum.Act_YTotal))
+        End If
+        If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Act_YAmbulatory) Then
+            adAllData.AddMeasurement(AdtaMeasurementsEnum.HiRes_YAmbulatory, C.Data.Units(CdtaMeasurementsEnum.Act_YAmbulatory))
         End If
         If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Act_ZTotal) Then
             adAllData.AddMeasurement(AdtaMeasurementsEnum.HiRes_ZTotal, C.Data.Units(CdtaMeasurementsEnum.Act_ZTotal))

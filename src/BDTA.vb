@@ -282,7 +282,8 @@ End Class
     End Function
     ''' <summary>
     ''' Stores one bout under its cage (the record's channel) and balance (the record's source, 1
-    ''' for files before 5.22); returns progress in percent, or -1 for a record that cannot be read.
+    ''' for files before 5.22), in the units of that balance's Bout_Scale measurement; returns
+    ''' progress in percent, or -1 for a record that cannot be read.
     ''' </summary>
     Public Overrides Function LoadRecord(ByVal intRecord As Integer, ByVal FileNumber As Integer) As Single
         Dim Meas As BdtaData.BdtaMeasurement
@@ -298,7 +299,7 @@ End Class
             Meas.Interval = .Interval
             Meas.Decimals = .Decimals
             Meas.Source = "Balance " & .Source
-            Meas.Units = C.Header.MiscConfig.MassUnits
+            Meas.Units = Units(BdtaMeasurementsEnum.Bout_Scale_1 - 1 + .Source)
             If FirstSample = Nothing Or .StartTime < FirstSample Then FirstSample = .StartTime
             For Each Balance As EquipBalance In Equipment.Balance.Values
                 If Balance.Cage = .Channel And Balance.Channel = .Source Then bdAllData.AssignBalance(.Channel, .Source, Balance)

@@ -538,8 +538,12 @@ Public Class DataFileCollection
             AddQueue()
         End If
     End Sub
+    ''' <summary>
+    ''' A sibling whose load failed, e.g. because its CDTA is no longer loaded, is dropped like a
+    ''' cancelled one. The same holds for the MDTA, ADTA and FDTA handlers below.
+    ''' </summary>
     Private Sub BdtaLoader_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bLoader.RunWorkerCompleted
-        If Not e.Cancelled Then
+        If Not e.Cancelled And e.Error Is Nothing Then
             Dim thisBDTA As BDTA
             thisBDTA = e.Result
             _B.Add(thisBDTA.Filekey, thisBDTA)
@@ -552,7 +556,7 @@ Public Class DataFileCollection
     End Sub
 
     Private Sub MdtaLoader_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles mLoader.RunWorkerCompleted
-        If Not e.Cancelled Then
+        If Not e.Cancelled And e.Error Is Nothing Then
             Dim thisMDTA As MDTA
             thisMDTA = e.Result
             _M.Add(thisMDTA.Filekey, thisMDTA)
@@ -564,7 +568,7 @@ Public Class DataFileCollection
 
     End Sub
     Private Sub aLoader_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles aLoader.RunWorkerCompleted
-        If Not e.Cancelled Then
+        If Not e.Cancelled And e.Error Is Nothing Then
             Dim thisADTA As ADTA
             thisADTA = e.Result
             thisADTA.ReadLightDarkTable()
@@ -577,7 +581,7 @@ Public Class DataFileCollection
 
     End Sub
     Private Sub fLoader_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles fLoader.RunWorkerCompleted
-        If Not e.Cancelled Then
+        If Not e.Cancelled And e.Error Is Nothing Then
             Dim thisFDTA As FDTA
             thisFDTA = e.Result
             thisFDTA.ReadLightDarkTable()

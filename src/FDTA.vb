@@ -181,8 +181,7 @@ Public Class FDTA : Inherits DataFile
 
             For Each intCage As Integer In C.Data.Subjects
 
-                ' The check here is on Feed_Weight_n, but the measurement was registered under
-                ' Feed_Accumulated_n, so AddValue only stores the value when both keys exist. Unit
+                ' AddValue stores only the measurements ReadEnabledMeasurements registered. Unit
                 ' n uses index n - 1 in the second dimension.
                 If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Feed_Weight_1) Then
                     fd.AddValue(fRecord.Accumulated(intCage, 0), _
@@ -227,6 +226,8 @@ Public Class FDTA : Inherits DataFile
         If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Feed_Accumulated_1) Then
             fdAllData.AddMeasurement(FdtaMeasurementsEnum.HiRes_Feed_Accumulated_1, _
                                      C.Data.Units(CdtaMeasurementsEnum.Feed_Accumulated_1))
+        End If
+        If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Feed_Weight_1) Then
             fdAllData.AddMeasurement(FdtaMeasurementsEnum.HiRes_Feed_Weight_1, _
                                      C.Data.Units(CdtaMeasurementsEnum.Feed_Weight_1))
         End If
@@ -234,6 +235,8 @@ Public Class FDTA : Inherits DataFile
         If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Feed_Accumulated_2) Then
             fdAllData.AddMeasurement(FdtaMeasurementsEnum.HiRes_Feed_Accumulated_2, _
                                      C.Data.Units(CdtaMeasurementsEnum.Feed_Accumulated_2))
+        End If
+        If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Feed_Weight_2) Then
             fdAllData.AddMeasurement(FdtaMeasurementsEnum.HiRes_Feed_Weight_2, _
                                      C.Data.Units(CdtaMeasurementsEnum.Feed_Weight_2))
         End If
@@ -241,6 +244,8 @@ Public Class FDTA : Inherits DataFile
         If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Feed_Accumulated_3) Then
             fdAllData.AddMeasurement(FdtaMeasurementsEnum.HiRes_Feed_Accumulated_3, _
                                      C.Data.Units(CdtaMeasurementsEnum.Feed_Accumulated_3))
+        End If
+        If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Feed_Weight_3) Then
             fdAllData.AddMeasurement(FdtaMeasurementsEnum.HiRes_Feed_Weight_3, _
                                      C.Data.Units(CdtaMeasurementsEnum.Feed_Weight_3))
         End If
@@ -248,6 +253,8 @@ Public Class FDTA : Inherits DataFile
         If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Feed_Accumulated_4) Then
             fdAllData.AddMeasurement(FdtaMeasurementsEnum.HiRes_Feed_Accumulated_4, _
                                      C.Data.Units(CdtaMeasurementsEnum.Feed_Accumulated_4))
+        End If
+        If C.Data.Measurement.ContainsKey(CdtaMeasurementsEnum.Feed_Weight_4) Then
             fdAllData.AddMeasurement(FdtaMeasurementsEnum.HiRes_Feed_Weight_4, _
                                      C.Data.Units(CdtaMeasurementsEnum.Feed_Weight_4))
         End If
