@@ -6,7 +6,7 @@ Partial Public Class CorrelationForm
     ''' </summary>
     Private Shared _TypeCount As Integer = 0
 
-    Private WithEvents timerDelay As System.Windows.Forms.Timer
+    Private WithEvents timerDelay As New System.Windows.Forms.Timer
     Public Overrides ReadOnly Property TypeCount() As Integer
         Get
             Return _TypeCount
@@ -37,7 +37,49 @@ Partial Public Class CorrelationForm
             tbYTimeGraph.Enabled = BOO
         End Set
     End Property
+    Public Sub New()
+        ' DataForm's constructor has already shown the window, so its Load event has passed
+        ' before these controls exist. The setup is started from here instead.
+        InitializeComponent()
+        Form_Load(Me, New System.EventArgs)
+    End Sub
     Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        _TypeCount += 1
+        strTitle = "Correlation " & _TypeCount
+        Text = strTitle
+        Name = Text
+
+        SubjectColors = Bench.DataFiles.InitializePalette()
+
+        ' -1 marks no active legend entry, no chosen measurement and no drag in progress.
+        subjectActive = New Bench.SubjectAddress("", -1)
+        labelActive = ""
+        intXMeasurement = -1
+        intYMeasurement = -1
+        xZoom1 = -1 : xZoom2 = -1 : yZoom1 = -1 : yZoom2 = -1
+        xOffset1 = -1 : xOffset2 = -1 : yOffset1 = -1 : yOffset2 = -1
+        TrendOffset = New Point(-1, -1)
+
+        intDotSize = trackDotSize.Value
+        intDotOpacity = trackDotOpacity.Value
+        optColorNone.Checked = True
+        chkPearson.Checked = True
+        chkRSquared.Checked = True
+        chkBestEquation.Checked = True
+        chkBestLine.Checked = True
+
+        ' Both boxes share _Measurements, and GetData reads only .CDTA and .MDTA measurements.
+        For Each Measurement As Integer In Bench.AllMeasurements
+            Select Case Bench.MeasurementFile(Measurement)
+                Case ".CDTA", ".MDTA"
+                    cboX.Items.Add(Bench.MeasurementName(Measurement))
+                    cboY.Items.Add(Bench.MeasurementName(Measurement))
+                    _Measurements.Add(Measurement)
+            End Select
+        Next
+
+        ' Raises DataMode_Changed, which fills the tree.
+        optDataSubjects.Checked = True
         SizeGraph()
     End Sub
     Private Sub CloseDrawer(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbClose.Click
@@ -86,13 +128,13 @@ Partial Public Class CorrelationForm
             Thinking = False
         End If
     End Sub
-    Private Sub Form_Resizing(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form_Resizing(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         ' The VB "/" gives a Double, which is rounded when assigned to the integer Top and Left.
         cmdGraphSize.Top = picGraph.Top + picGraph.Height / 2 - cmdGraphSize.Height / 2
         cmdGraphSize.Left = picGraph.Left + picGraph.Width / 2 - cmdGraphSize.Width / 2
         cmdGraphSize.Text = "Graph Size: " & picGraph.Width & " x " & picGraph.Height
     End Sub
-    Private Sub Form_ResizeBeginning(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form_ResizeBeginning(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ResizeBegin
         ' Thinking is held True for the whole resize drag. ResizeEnding clears it and redraws
         ' once.
         Thinking = True
@@ -102,10 +144,35 @@ Partial Public Class CorrelationForm
         cmdGraphSize.BringToFront()
         cmdGraphSize.Visible = True
     End Sub
-    Private Sub Form_ResizeEnding(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form_ResizeEnding(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ResizeEnd
         Thinking = False
         cmdGraphSize.Visible = False
         picGraph.Refresh()
+    End Sub
+    Private Sub Graph_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picGraph.MouseDown
+        ' Left of the plot is the y axis and below it the x axis. There a left drag zooms that
+        ' axis and a right drag pans it. Inside the plot a left drag moves the trend box.
+        If e.X < Space.X And e.Y > Space.Y And e.Y < Space.Y + Space.Height Then
+            If e.Button = Windows.Forms.MouseButtons.Left Then
+                yZoom1 = e.Y
+            ElseIf e.Button = Windows.Forms.MouseButtons.Right Then
+                yOffMax = yMax
+                yOffMin = yMin
+                yOffset1 = e.Y
+                picGraph.Cursor = Cursors.SizeNS
+            End If
+        ElseIf e.X > Space.X And e.X < Space.X + Space.Width And e.Y > Space.Y + Space.Height Then
+            If e.Button = Windows.Forms.MouseButtons.Left Then
+                xZoom1 = e.X
+            ElseIf e.Button = Windows.Forms.MouseButtons.Right Then
+                xOffMax = xMax
+                xOffMin = xMin
+                xOffset1 = e.X
+                picGraph.Cursor = Cursors.SizeWE
+            End If
+        ElseIf e.Button = Windows.Forms.MouseButtons.Left And TrendSpace.Contains(e.Location) Then
+            TrendOffset = New Point(e.X - TrendSpace.X, e.Y - TrendSpace.Y)
+        End If
     End Sub
     Private Sub Graph_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picGraph.MouseMove
         Dim yDif As Single
@@ -158,6 +225,32 @@ Partial Public Class CorrelationForm
             End If
         End If
     End Sub
+    Private Sub Graph_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picGraph.MouseUp
+        Dim sngMax, sngMin As Single
+
+        If e.Button = Windows.Forms.MouseButtons.Left Then
+            ' The marks are cleared before the new limits are set, so the repaints those raise
+            ' no longer draw the band.
+            If yZoom1 <> yZoom2 And yZoom1 <> -1 And yZoom2 <> -1 Then
+                sngMax = Math.Max(FromY(yZoom1), FromY(yZoom2))
+                sngMin = Math.Min(FromY(yZoom1), FromY(yZoom2))
+                yZoom1 = -1 : yZoom2 = -1
+                numYMax.Value = Math.Min(sngMax, numYMax.Maximum)
+                numYMin.Value = Math.Max(sngMin, numYMin.Minimum)
+            ElseIf xZoom1 <> xZoom2 And xZoom1 <> -1 And xZoom2 <> -1 Then
+                sngMax = Math.Max(FromX(xZoom1), FromX(xZoom2))
+                sngMin = Math.Min(FromX(xZoom1), FromX(xZoom2))
+                xZoom1 = -1 : xZoom2 = -1
+                numXMax.Value = Math.Min(sngMax, numXMax.Maximum)
+                numXMin.Value = Math.Max(sngMin, numXMin.Minimum)
+            End If
+            xZoom1 = -1 : xZoom2 = -1 : yZoom1 = -1 : yZoom2 = -1
+            TrendOffset = New Point(-1, -1)
+        ElseIf e.Button = Windows.Forms.MouseButtons.Right Then
+            picGraph.Cursor = Cursors.Default
+            xOffset1 = -1 : xOffset2 = -1 : yOffset1 = -1 : yOffset2 = -1
+        End If
+    End Sub
     Private Sub UpdateTitle()
         ' The Y measurement is named first, then X.
         Dim DocName As String = cboY.Text & " vs " & cboX.Text
@@ -205,6 +298,13 @@ Partial Public Class CorrelationForm
         End If
 
         SetTimer(TimerType.Dot, 400)
+    End Sub
+    Private Sub Legend_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' A pinned entry stays active when the pointer leaves it.
+        If StickyLegend Then Exit Sub
+        subjectActive = New Bench.SubjectAddress("", -1)
+        labelActive = ""
+        picGraph.Refresh()
     End Sub
     Private Sub Legend_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim Temp As Color

@@ -69,6 +69,81 @@ Partial Public Class CorrelationForm
 
         End Sub
 
+        ''' <summary>
+        ''' Switches the tree between subjects and tags
+        ''' </summary>
+        Private Sub DataMode_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles optDataSubjects.CheckedChanged, optDataLabels.CheckedChanged
+            If optDataSubjects.Checked Then
+                DataMode = DataType.Subject
+            ElseIf optDataLabels.Checked Then
+                DataMode = DataType.Label
+            Else
+                Exit Sub
+            End If
+
+            ' The legend of the other mode goes with the tree, so no entry stays active or pinned.
+            StickyLegend = False
+            subjectActive = New Bench.SubjectAddress("", -1)
+            labelActive = ""
+            PopulateTree()
+            CheckSubjectRules()
+            GetData(False)
+            picGraph.Refresh()
+        End Sub
+
+        ''' <summary>
+        ''' Adds or removes the checked subject or tag and redraws with it
+        ''' </summary>
+        Private Sub TreeNode_Checked(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles treeSubjects.AfterCheck
+            If e.Node.Level = 0 Then
+                ' A file checks or clears each of its subjects or tags, and each of those redraws.
+                For Each Node As TreeNode In e.Node.Nodes
+                    Node.Checked = e.Node.Checked
+                Next
+                Exit Sub
+            End If
+
+            If DataMode = DataType.Subject Then
+                Dim Subject As New Bench.SubjectAddress(e.Node.Parent.Name, CInt(e.Node.Name))
+                If e.Node.Checked Then
+                    If Not _CurrentSubjects.Contains(Subject) Then
+                        _CurrentSubjects.Add(Subject)
+                        LegendButtons.Add(Subject, LegendButton(e.Node.Text, Subject))
+                        LegendButtons(Subject).Parent = flowLegend
+                    End If
+                ElseIf _CurrentSubjects.Remove(Subject) Then
+                    LegendButtons(Subject).Parent = Nothing
+                    LegendButtons.Remove(Subject)
+                    If subjectActive.Equals(Subject) Then
+                        StickyLegend = False
+                        subjectActive = New Bench.SubjectAddress("", -1)
+                    End If
+                End If
+            ElseIf DataMode = DataType.Label Then
+                If e.Node.Checked Then
+                    If Not _CurrentLabels(e.Node.Parent.Name).Contains(e.Node.Name) Then _CurrentLabels(e.Node.Parent.Name).Add(e.Node.Name)
+                Else
+                    _CurrentLabels(e.Node.Parent.Name).Remove(e.Node.Name)
+                End If
+                ' Every subject of a file carrying one of that file's checked tags is shown.
+                _CurrentSubjects.Clear()
+                For Each File As String In _CurrentLabels.Keys
+                    For Each intSubject As Integer In Bench.DataFiles.C(File).Data.Labels.Keys
+                        For Each strLabel As String In _CurrentLabels(File)
+                            If Bench.DataFiles.C(File).Data.Labels(intSubject).Contains(strLabel) Then
+                                _CurrentSubjects.Add(New Bench.SubjectAddress(File, intSubject))
+                                Exit For
+                            End If
+                        Next
+                    Next
+                Next
+            End If
+
+            CheckSubjectRules()
+            GetData(False)
+            picGraph.Refresh()
+        End Sub
+
 #End Region
 
 #Region " Data Selection "

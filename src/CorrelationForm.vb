@@ -56,27 +56,27 @@ Partial Public Class CorrelationForm
     Private intDotSize As Integer
     Private intDotOpacity As Integer
     Private strTitle As String
-    Private _Files As List(Of String)
-    Private _Measurements As List(Of Integer)
-    Private _Subjects As List(Of Bench.SubjectAddress)
+    Private _Files As New List(Of String)
+    Private _Measurements As New List(Of Integer)
+    Private _Subjects As New List(Of Bench.SubjectAddress)
     ''' <summary>
     ''' Each subject maps to its own SortedList, which keeps entries in ascending Integer key order
     ''' whatever order they are added in. Adding an existing key with Add throws, while assigning
     ''' through the indexer replaces the value.
     ''' </summary>
-    Private _XData As Dictionary(Of Bench.SubjectAddress, SortedList(Of Integer, Single))
+    Private _XData As New Dictionary(Of Bench.SubjectAddress, SortedList(Of Integer, Single))
     ''' <summary>
     ''' Keyed the same way as _XData, but nothing in the type ties the two together, so a subject or
     ''' key present in one may be absent from the other.
     ''' </summary>
-    Private _YData As Dictionary(Of Bench.SubjectAddress, SortedList(Of Integer, Single))
+    Private _YData As New Dictionary(Of Bench.SubjectAddress, SortedList(Of Integer, Single))
     ''' <summary>
     ''' Dictionary enumeration order is not guaranteed, so any fixed order for labels has to come
     ''' from a sort rather than from this collection.
     ''' </summary>
     Private _LabelData As Dictionary(Of String, Dictionary(Of Integer, List(Of Single)))
-    Private _CurrentSubjects As List(Of Bench.SubjectAddress)
-    Private _CurrentLabels As Dictionary(Of String, List(Of String))
+    Private _CurrentSubjects As New List(Of Bench.SubjectAddress)
+    Private _CurrentLabels As New Dictionary(Of String, List(Of String))
     Private subjectActive As Bench.SubjectAddress
     Private labelActive As String
     Private boolStickyLegend As Boolean
@@ -113,8 +113,8 @@ Partial Public Class CorrelationForm
     Private xZoom2 As Single ' Zoomed value at right edge of x-axis
     Private xOffset1 As Integer  'Offset from left edge of x-axis to measured point in pixels
     Private xOffset2 As Integer  'Offset from right edge of x-axis to measured point in pixels
-    Private xOffMin As Integer ' Offset for Minimum x-axis value
-    Private xOffMax As Integer
+    Private xOffMin As Single ' Offset for Minimum x-axis value
+    Private xOffMax As Single
     Private yMax As Single
     Private yMin As Single
     Private ySpan As Single
@@ -138,8 +138,8 @@ Partial Public Class CorrelationForm
     Private SubjectColors As Dictionary(Of Integer, Integer)
 
     'Legend
-    Private LegendButtons As Dictionary(Of Bench.SubjectAddress, Button)
-    Private LabelLegendButtons As Dictionary(Of String, Button)
+    Private LegendButtons As New Dictionary(Of Bench.SubjectAddress, Button)
+    Private LabelLegendButtons As New Dictionary(Of String, Button)
 
     Private ttDelay As TimerType
 
