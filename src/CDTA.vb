@@ -180,14 +180,15 @@ Public Class CDTA
   ''' </summary>
   Public Overrides Sub SetFile(ByVal strFilename As String)
     Dim intFile As Integer
+    Dim intCage As Integer
     Me.strFilename = strFilename
     Me.strFileKey = MakeFileKey(New FileInfo(strFilename).Name)
     Me.boolValidFile = False
     Me.cdAllData = New CdtaData(Me.dataFiles)
     Me.ldTable = New Dictionary(Of Integer, SortedList(Of Integer, AmbientLightEnum))
     ReDim Me.chHeader.CageConfig(31)
-    For intFile = 0 To 31
-      Me.chHeader.CageConfig(intFile) = New CageConfig(True)
+    For intCage = 0 To 31
+      Me.chHeader.CageConfig(intCage) = New CageConfig(True)
     Next
     Me.ctTranslator = New Babel.CdtaTranslator
     If Not Me.ctTranslator.Translate(strFilename) Then Exit Sub

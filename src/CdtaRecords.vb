@@ -30,19 +30,6 @@ Public Structure CdtaRecord
     <VBFixedArray(31)> Dim Temperature() As TemperatureData
     <VBFixedArray(31)> Dim UDT() As UDTData
     <VBFixedArray(32)> Dim Marker() As MarkerData
-
-    Public Sub New(ByVal InitArrays As Boolean)
-        If InitArrays Then
-            ReDim DateTime(31), Metabolic(31), Feed(31), Urine(31), Drink(31), Activity(31), Temperature(31), UDT(31), Marker(32)
-            For i As Integer = 0 To 31
-                Feed(i) = New FeedData(True)
-                Urine(i) = New UrineData(True)
-                Drink(i) = New DrinkData(True)
-                Temperature(i) = New TemperatureData(True)
-                UDT(i) = New UDTData(True)
-            Next
-        End If
-    End Sub
 End Structure
 
 ''' <summary>

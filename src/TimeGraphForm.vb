@@ -1165,6 +1165,7 @@ Public Class TimeGraphForm
         Dim LastPoint, ThisPoint As Point
         Dim First As Boolean = True
         Dim Spot As Rectangle
+        Dim Events As List(Of EventData)
         ' The clip keeps zoomed lines off the axes, but leaves room for whole points on the edges.
         Dim Plot As Rectangle = Space
         Plot.Inflate(3, 3)
@@ -1181,12 +1182,13 @@ Public Class TimeGraphForm
                 If Not First Then g.DrawLine(SubjectPen, LastPoint, ThisPoint)
                 If chkDrawPoints.Checked Then g.FillRectangle(SubjectPen.Brush, ThisPoint.X - 2, ThisPoint.Y - 2, 5, 5)
                 If chkDisplayEvents.Checked And strCurrentExtension = ".CDTA" Then
-                    If Bench.DataFiles.C(strCurrentFile).Data(Subject, Sample).Count > 0 Then
+                    Events = Bench.DataFiles.C(strCurrentFile).Data(Subject, Sample)
+                    If Events.Count > 0 Then
                         Spot = New Rectangle(ThisPoint.X - 4, ThisPoint.Y - 4, 9, 9)
                         g.DrawEllipse(Pens.Black, Spot)
                         If Not Hotspots.ContainsKey(Spot) Then Hotspots.Add(Spot, New List(Of EventData))
                         ' The hovered subject is drawn twice, so its events are added only once.
-                        For Each EventItem As EventData In Bench.DataFiles.C(strCurrentFile).Data(Subject, Sample)
+                        For Each EventItem As EventData In Events
                             If Not Hotspots(Spot).Contains(EventItem) Then Hotspots(Spot).Add(EventItem)
                         Next
                     End If

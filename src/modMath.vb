@@ -32,9 +32,10 @@ Public Module modMath
         For Each v As Single In Sorted
             Sum += v
         Next
-        Result.Mean = CSng(Sum / Result.N)
+        Dim Mean As Double = Sum / Result.N
+        Result.Mean = CSng(Mean)
         For Each v As Single In Sorted
-            SumSq += (v - Sum / Result.N) ^ 2
+            SumSq += (v - Mean) ^ 2
         Next
         If Result.N > 1 Then Result.StdDev = CSng(Math.Sqrt(SumSq / (Result.N - 1)))
         Result.FirstQ = Quantile(Sorted, 0.25)

@@ -63,7 +63,7 @@ Public Module SiblingData
         Dim FileName As String = Path.Combine(Folder, Name & ".BDTA")
         Dim Header As BdtaHeader
         Dim iFile As Integer = FreeFile()
-        Header.Info = Info(RecordInfo.FileType.Bouts, 128, 2)
+        Header.Info = TestData.Info(RecordInfo.FileType.Bouts, 128, 2)
         FileOpen(iFile, FileName, OpenMode.Random, OpenAccess.Write, OpenShare.Default, 128)
         FilePut(iFile, Header, 1)
         For Cage As Integer = 0 To 1
@@ -93,10 +93,10 @@ Public Module SiblingData
         Dim FileName As String = Path.Combine(Folder, Name & ".ADTA")
         Dim iFile As Integer = FreeFile()
         FileOpen(iFile, FileName, OpenMode.Random, OpenAccess.Write, OpenShare.Default, 1564)
-        FilePut(iFile, Info(RecordInfo.FileType.Activity, 1564, 3), 1)
+        FilePut(iFile, TestData.Info(RecordInfo.FileType.Activity, 1564, 3), 1)
         For Dataset As Integer = 1 To 3
             Dim Rec As New AdtaRecordV493(True)
-            Rec.Info = Info(RecordInfo.FileType.Activity, 1564, 3)
+            Rec.Info = TestData.Info(RecordInfo.FileType.Activity, 1564, 3)
             Rec.Interval = Dataset
             Rec.Timestamp = TestData.Time(0, Dataset)
             For Cage As Integer = 0 To 1
@@ -115,10 +115,10 @@ Public Module SiblingData
         Dim FileName As String = Path.Combine(Folder, Name & ".FDTA")
         Dim iFile As Integer = FreeFile()
         FileOpen(iFile, FileName, OpenMode.Random, OpenAccess.Write, OpenShare.Default, 1564)
-        FilePut(iFile, Info(RecordInfo.FileType.Feed, 1564, 3), 1)
+        FilePut(iFile, TestData.Info(RecordInfo.FileType.Feed, 1564, 3), 1)
         For Dataset As Integer = 1 To 3
             Dim Rec As FdtaRecordV410
-            Rec.Info = Info(RecordInfo.FileType.Feed, 1564, 3)
+            Rec.Info = TestData.Info(RecordInfo.FileType.Feed, 1564, 3)
             Rec.Record.Interval = Dataset
             Rec.Record.TimeStamp = TestData.Time(0, Dataset)
             ReDim Rec.Record.Status(31, 3), Rec.Record.Weight(31, 3), Rec.Record.Accumulated(31, 3)
@@ -129,14 +129,6 @@ Public Module SiblingData
         Next
         FileClose(iFile)
         Return FileName
-    End Function
-
-    Private Function Info(ByVal Type As RecordInfo.FileType, ByVal RecordSize As Integer, ByVal NumRecords As Integer) As RecordInfo
-        Info.Type = Type
-        Info.Version = 5.58
-        Info.RecordSize = RecordSize
-        Info.NumRecords = NumRecords
-        Info.Frequency = 1
     End Function
 
 End Module

@@ -37,14 +37,9 @@ Public Module TestData
     ''' </summary>
     Public Function WriteCdta(ByVal Folder As String, Optional ByVal Name As String = "run", Optional ByVal WithTrailer As Boolean = True) As String
         Dim FileName As String = Path.Combine(Folder, Name & ".CDTA")
-        Dim Info As RecordInfo
         Dim iFile As Integer = FreeFile()
         FileOpen(iFile, FileName, OpenMode.Random, OpenAccess.Write, OpenShare.Default, 10544)
-        Info.Type = RecordInfo.FileType.CLAMS
-        Info.Version = 5.58
-        Info.RecordSize = 10544
-        Info.NumRecords = 3
-        FilePut(iFile, Info, 1)
+        FilePut(iFile, Info(RecordInfo.FileType.CLAMS, 10544, 3), 1)
         For Dataset As Integer = 1 To 3
             Dim Rec As New CdtaRecordV558(True)
             For Cage As Integer = 0 To 31
@@ -81,6 +76,17 @@ Public Module TestData
             Writer.Flush()
         End Using
         Return FileName
+    End Function
+
+    ''' <summary>
+    ''' The RecordInfo that version 5.58 files start with.
+    ''' </summary>
+    Public Function Info(ByVal Type As RecordInfo.FileType, ByVal RecordSize As Integer, ByVal NumRecords As Integer) As RecordInfo
+        Info.Type = Type
+        Info.Version = 5.58
+        Info.RecordSize = RecordSize
+        Info.NumRecords = NumRecords
+        Info.Frequency = 1
     End Function
 
     ''' <summary>
