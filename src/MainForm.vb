@@ -497,6 +497,10 @@ Public Class MainForm
                 output = Bench.DataFiles.C(DBData).INI
                 saveFile.Title = "Save Configuration File"
                 saveFile.Filter = "Configuration File (*.INI)|*.INI"
+            Case ".START"
+                output = Bench.DataFiles.C(DBData).STARTUP
+                saveFile.Title = "Save Startup Configuration"
+                saveFile.Filter = "Startup Configuration (*.EXP)|*.EXP"
         End Select
 
         If saveFile.ShowDialog = DialogResult.OK Then

@@ -93,13 +93,17 @@ Public Class BenchTests
         Dim Folder As String = TestData.NewFolder()
         Dim B As Bench = TestData.LoadBench(TestData.WriteCdta(Folder, "config"))
         Dim Saved As String = Path.Combine(Folder, "saved.EXP")
+        Dim StartupSaved As String = Path.Combine(Folder, "startup.EXP")
         With B.Main
             .treeFiles.SelectedNode = .treeFiles.Nodes("config").Nodes(".EXP")
             Assert.Equal("CAGE A02", .treeConfig.Nodes(0).LastNode.Text)
             Assert.Equal("SUBJECTMASS = 30", .treeConfig.Nodes(0).LastNode.LastNode.Text)
             Dialogs.Answer(Sub() .tbSaveConfig.PerformClick(), , Saved)
+            .treeFiles.SelectedNode = .treeFiles.Nodes("config").Nodes(".START")
+            Dialogs.Answer(Sub() .tbSaveConfig.PerformClick(), , StartupSaved)
         End With
         Assert.Equal(B.DataFiles.C("config").EXP, File.ReadAllText(Saved))
+        Assert.Equal("[STARTUP]" & vbCrLf & "MODE=AUTO" & vbCrLf, File.ReadAllText(StartupSaved))
     End Sub
 
     <Fact>

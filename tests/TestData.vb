@@ -33,7 +33,7 @@ Public Module TestData
 
     ''' <summary>
     ''' A version 5.58 .CDTA: a RecordInfo in slot 1, three records, an empty slot, then the text
-    ''' trailer with the EXP (cages 0 and 1 enabled of 32, six measurements) and INI blocks.
+    ''' trailer with the EXP (cages 0 and 1 enabled of 32, six measurements), INI and STARTUP blocks.
     ''' </summary>
     Public Function WriteCdta(ByVal Folder As String, Optional ByVal Name As String = "run", Optional ByVal WithTrailer As Boolean = True) As String
         Dim FileName As String = Path.Combine(Folder, Name & ".CDTA")
@@ -72,7 +72,8 @@ Public Module TestData
                 "[CAGE A01]" & vbCrLf & "ENA=YES" & vbCrLf & "SUBJECTID=Mouse1" & vbCrLf & "SUBJECTMASS=25" & vbCrLf &
                 "[CAGE A02]" & vbCrLf & "ENA=YES" & vbCrLf & "SUBJECTID=Mouse2" & vbCrLf & "SUBJECTMASS=30" & vbCrLf &
                 ":EXP END:" & vbCrLf & ":INI START:" & vbCrLf & "[MISC]" & vbCrLf & "NUMBEROFCHANNELS=32" & vbCrLf & "GROUPSIZE=32" & vbCrLf & "OXYMAXENA=YES" & vbCrLf &
-                "[BALANCE A01-01]" & vbCrLf & "TYPE=FEED" & vbCrLf & "ADR=1" & vbCrLf & ":INI END:" & vbCrLf & ":TRAILER END:" & vbCrLf)
+                "[BALANCE A01-01]" & vbCrLf & "TYPE=FEED" & vbCrLf & "ADR=1" & vbCrLf & ":INI END:" & vbCrLf &
+                ":STARTUP START:" & vbCrLf & "[STARTUP]" & vbCrLf & "MODE=AUTO" & vbCrLf & ":STARTUP END:" & vbCrLf & ":TRAILER END:" & vbCrLf)
             Writer.Flush()
         End Using
         Return FileName
