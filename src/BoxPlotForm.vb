@@ -970,12 +970,14 @@ Public Class BoxPlotForm
     Private Sub PrintPreview(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuPrintPreview.Click
         Dim dlgPreview As New PrintPreviewDialog
         dlgPreview.Document = myDoc
+        myDoc.PrintController = New Drawing.Printing.StandardPrintController
         dlgPreview.ShowDialog()
     End Sub
 
     Private Sub PrintGraph(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuPrint.Click
         Dim dlgPrint As New PrintDialog
         dlgPrint.Document = myDoc
+        myDoc.PrintController = New Drawing.Printing.StandardPrintController
         If dlgPrint.ShowDialog = Windows.Forms.DialogResult.OK Then
             myDoc.Print()
         End If

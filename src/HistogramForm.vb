@@ -1433,6 +1433,7 @@ Public Class HistogramForm
     Private Sub PrintPreview(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuPrintPreview.Click
         Dim PrintPreviewDialog1 As PrintPreviewDialog = New PrintPreviewDialog
         PrintPreviewDialog1.Document = myDoc
+        myDoc.PrintController = New Drawing.Printing.StandardPrintController
         PrintPreviewDialog1.ShowDialog()
     End Sub
 
@@ -1440,6 +1441,7 @@ Public Class HistogramForm
         Dim PrintDialog1 As PrintDialog = New PrintDialog
 
         PrintDialog1.Document = myDoc
+        myDoc.PrintController = New Drawing.Printing.StandardPrintController
         If PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             myDoc.Print()
         End If

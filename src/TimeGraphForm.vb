@@ -1544,11 +1544,13 @@ Public Class TimeGraphForm
     Private Sub PrintPreview(ByVal sender As Object, ByVal e As EventArgs) Handles tmnuPrintPreview.Click
         Dim tmpDialog As New PrintPreviewDialog
         tmpDialog.Document = myDoc
+        myDoc.PrintController = New Drawing.Printing.StandardPrintController
         tmpDialog.ShowDialog()
     End Sub
     Private Sub PrintGraph(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuPrint.Click
         Dim tmpDialog As New PrintDialog
         tmpDialog.Document = myDoc
+        myDoc.PrintController = New Drawing.Printing.StandardPrintController
         If tmpDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             myDoc.Print()
         End If
