@@ -51,13 +51,16 @@
 
         ' Version 4.1 and later store count and size in a leading info record; older files derive
         ' them from the file length.
-        If C.Version >= 4.1 Then
+        If CInt(C.Version * 100) >= 410 Then
             intFileNumber = FreeFile()
             ' LockWrite lets other readers share the file but blocks writers while the info record
             ' is read.
             FileOpen(intFileNumber, strFilename, OpenMode.Random, OpenAccess.Read, OpenShare.LockWrite)
-            FileGet(intFileNumber, recInfo)
-            FileClose(intFileNumber)
+            Try
+                FileGet(intFileNumber, recInfo)
+            Finally
+                FileClose(intFileNumber)
+            End Try
             intRecordCount = Me.recInfo.NumRecords
             intRecordSize = recInfo.RecordSize
         Else
@@ -140,13 +143,14 @@
                 ' Scaling to an integer rounds away Single error: 4.93 * 100 may come out as
                 ' 492.99997, which converts to 493.
                 If CType(Me.sngVersion * 100, Integer) >= 493 Then
-                    ' intRecord is zero-based while FileGet positions start at 1.
+                    ' Slot 1 holds the record information, so record intRecord is at slot
+                    ' intRecord + 1.
                     FileGet(FileNumber, arecData493, intRecord + 1)
                 ElseIf sngVersion >= 4.88 Then
                     FileGet(FileNumber, arecData488, intRecord + 1)
                     arecData493 = UpdateRecord(arecData488)
                 Else
-                    If sngVersion >= 4.1 Then
+                    If CInt(sngVersion * 100) >= 410 Then
                         'ADTA Version 4.10
                         FileGet(FileNumber, arecData410, intRecord + 1)
                         ' A 4.10 record wraps a 4.00 record, so both older versions share one

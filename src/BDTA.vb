@@ -212,8 +212,11 @@ End Class
 
         intFileNumber = FreeFile()
         FileOpen(intFileNumber, Me.strFilename, OpenMode.Binary, OpenAccess.Read, OpenShare.LockWrite)
-        FileGet(intFileNumber, bhHeader)
-        FileClose(intFileNumber)
+        Try
+            FileGet(intFileNumber, bhHeader)
+        Finally
+            FileClose(intFileNumber)
+        End Try
 
         CalculateRecords()
 

@@ -247,12 +247,18 @@ Public Class Bench
 
         Try
             formatter.Serialize(myStream, DataFiles)
+            myStream.Flush()
+            DirtyFlag = False
         Catch ex As Exception
             MessageBox.Show("Couldn't Save?" + vbNewLine + ex.Message, "Error in Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            myStream.Close()
+            ' After a failed write, e.g. on a full disk, closing fails on the same unwritten bytes;
+            ' the message above has told of it.
+            Try
+                myStream.Close()
+            Catch ex As Exception
+            End Try
         End Try
-        DirtyFlag = False
 
 
         AddHandler DataFiles.AllDone, AddressOf DataFiles_AllDone
@@ -287,6 +293,7 @@ Public Class Bench
     Public Sub OpenWorkbench(ByVal Filename As String)
         Dim myStream As IO.FileStream
         Dim formatter = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+        formatter.Binder = New DatabenchBinder
         Try
             myStream = New IO.FileStream(Filename, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.None)
         Catch ex As Exception
@@ -782,4 +789,35 @@ Public Class Bench
     Private Sub DEBUGBREAKPOINT_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
 
     End Sub
+
+    ''' <summary>
+    ''' Only lets the program's own types, and the framework's generic collections of them, be read
+    ''' from a databench file
+    ''' </summary>
+    Private Class DatabenchBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+
+        ''' <summary>
+        ''' Called for every type named in the stream. Throwing here aborts the whole Deserialize
+        ''' call.
+        ''' </summary>
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            Dim found As Type = Type.GetType(typeName & ", " & assemblyName, False)
+            If found Is Nothing OrElse Not Allowed(found) Then
+                Throw New System.Runtime.Serialization.SerializationException("Unexpected data in databench file.")
+            End If
+            Return found
+        End Function
+
+        ''' <summary>
+        ''' A non-generic type of the program, a primitive, String or Date, an array of these, or a
+        ''' System.Collections.Generic type whose generic arguments are all allowed.
+        ''' </summary>
+        Private Function Allowed(ByVal found As Type) As Boolean
+            If found.IsArray Then Return Allowed(found.GetElementType)
+            If found.Assembly Is GetType(Bench).Assembly Then Return Not found.IsGenericType
+            If found.IsPrimitive Or found Is GetType(String) Or found Is GetType(Date) Then Return True
+            Return found.IsGenericType AndAlso found.Namespace = "System.Collections.Generic" AndAlso found.GetGenericArguments.All(AddressOf Allowed)
+        End Function
+    End Class
 End Class

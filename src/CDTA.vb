@@ -215,11 +215,11 @@ Public Class CDTA
     Dim trailerReader As StreamReader = New StreamReader(trailerFile)
     Dim strBuffer As String
     Dim lngTrailerPos As Long
-    If (Me.sngVersion > 4.11) Then
+    If (CInt(Me.sngVersion * 100) > 411) Then
       ' The trailer begins right after the records. Versions above 4.11 skip two records beyond
       ' intRecordCount, older ones skip one. Example: 100 records of 10544 bytes at version 5
-      ' gives (102 * 10544) + 1 = 1075489. intRecordCount comes from CalculateRecords, which
-      ' divides the whole file length, trailer included, by the record size.
+      ' gives (102 * 10544) + 1 = 1075489. intRecordCount is the record count of the file's
+      ' record information, read by SetFile.
       lngTrailerPos = ((Me.intRecordCount + 2) * Me.intRecordSize) + 1
     Else
       lngTrailerPos = ((Me.intRecordCount + 1) * Me.intRecordSize) + 1
@@ -303,7 +303,11 @@ Public Class CDTA
         strBuffer = trailerReader.ReadLine
         If trailerReader.EndOfStream Then
           trailerReader.Close()
+          outputWriter.Close()
           trailerFile.Close()
+          outputFile.Close()
+          FileIO.FileSystem.DeleteFile(strInputFilename)
+          FileIO.FileSystem.DeleteFile(strTempIniFilename)
           Return
         End If
       Loop While strBuffer <> ":INI END:"
@@ -343,12 +347,15 @@ Public Class CDTA
             Return
           End If
         Loop While strBuffer <> ":STARTUP END:"
+        outputWriter.Close()
+        outputFile.Close()
       End If
       Me.ReadHeader(strInputFilename, strTempIniFilename)
       ' Failed deletes are ignored so they do not abort loading.
       Try
         FileIO.FileSystem.DeleteFile(strInputFilename)
         FileIO.FileSystem.DeleteFile(strTempIniFilename)
+        If StartExp Then FileIO.FileSystem.DeleteFile(strTempExpFilename)
       Catch ex As Exception
       End Try
     Else
@@ -1022,7 +1029,7 @@ Public Class CDTA
         ElseIf (CInt(Me.sngVersion * 100) >= 493) And (CInt(Me.sngVersion * 100) < 558) Then
           FileGet(FileNumber, V4_93, (intRecord + 1))
           ctrfData = Me.UpdateRecord493(V4_93)
-        ElseIf (Me.sngVersion >= 4.1) Then
+        ElseIf (CInt(Me.sngVersion * 100) >= 410) Then
           FileGet(FileNumber, V4_1, (intRecord + 1))
           ctrfData = Me.UpdateRecord(V4_1.Record)
         Else

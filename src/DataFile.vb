@@ -1,8 +1,8 @@
 Option Strict On
 
 ''' <summary>
-''' Binary serialization skips the constructor, so the NonSerialized current record comes back as 0,
-''' not NO_RECORD, after deserialization.
+''' Binary serialization skips the constructor, so the NonSerialized current record is set back to
+''' NO_RECORD once the file is deserialized.
 ''' </summary>
 <System.Serializable()> _
     Public MustInherit Class DataFile
@@ -26,6 +26,11 @@ Option Strict On
         'Current record (current = last loaded/edited record)
         <NonSerialized()> _
         Protected intCurrentRecord As Integer
+
+        <System.Runtime.Serialization.OnDeserialized()> _
+        Private Sub SetNoRecord(ByVal context As System.Runtime.Serialization.StreamingContext)
+            intCurrentRecord = NO_RECORD
+        End Sub
 
         Protected MustOverride Sub CalculateRecords()
         Public MustOverride Sub SetFile(ByVal strFilename As String)

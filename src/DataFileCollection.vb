@@ -165,10 +165,13 @@ Public Class DataFileCollection
 
         Dim tmpFile As IO.FileInfo
         Dim Filename As String
-        ' While a BDTA or CDTA load runs, return without dequeuing. Its completed handler calls
-        ' AddQueue again and takes the next file then.
+        ' While any load runs, return without dequeuing. Its completed handler calls AddQueue
+        ' again and takes the next file then.
         If bLoader.IsBusy Then Return
         If cLoader.IsBusy Then Return
+        If mLoader.IsBusy Then Return
+        If aLoader.IsBusy Then Return
+        If fLoader.IsBusy Then Return
         If _Waiting.Count = 0 Then
 
             RaiseEvent AllDone("Done Loading")
@@ -311,38 +314,41 @@ Public Class DataFileCollection
         iFile = FreeFile()
         FileOpen(iFile, thisCDTA.Filename, OpenMode.Random, OpenAccess.Read, OpenShare.LockWrite, thisCDTA.RecordSize)
 
-        For i = 1 To thisCDTA.RecordCount
-            If cLoader.CancellationPending Then
-                FileClose(iFile)
-                e.Cancel = True
-                Return
-            End If
-            ' LoadRecord returns the progress percentage, or -1 for a record it skips. A skip
-            ' keeps the last progress so the bar does not jump back.
-            CurrentProgress = thisCDTA.LoadRecord(i, iFile)
-            If CurrentProgress = -1 Then
-                SkipCount += 1
-                CurrentProgress = LastProgress
-            Else
-                ' Record i is the (i - SkipCount)th loaded record. A failed lookup is swallowed
-                ' and FirstLoad stays False, so the next loaded record tries again.
-                If Not FirstLoad And thisCDTA.Version >= 4.1 Then
-                    Try
-                        thisCDTA.SetStartTime(thisCDTA.Data.Timestamps.Item(thisCDTA.Data.Subjects(0)).Item(i - SkipCount))
-                        FirstLoad = True
-                    Catch tmpException
-                    End Try
+        Try
+            For i = 1 To thisCDTA.RecordCount
+                If cLoader.CancellationPending Then
+                    FileClose(iFile)
+                    e.Cancel = True
+                    Return
                 End If
-            End If
+                ' LoadRecord returns the progress percentage, or -1 for a record it skips. A skip
+                ' keeps the last progress so the bar does not jump back.
+                CurrentProgress = thisCDTA.LoadRecord(i, iFile)
+                If CurrentProgress = -1 Then
+                    SkipCount += 1
+                    CurrentProgress = LastProgress
+                Else
+                    ' Record i is the (i - SkipCount)th loaded record. A failed lookup is swallowed
+                    ' and FirstLoad stays False, so the next loaded record tries again.
+                    If Not FirstLoad And CInt(thisCDTA.Version * 100) >= 410 Then
+                        Try
+                            thisCDTA.SetStartTime(thisCDTA.Data.Timestamps.Item(thisCDTA.Data.Subjects(0)).Item(i - SkipCount))
+                            FirstLoad = True
+                        Catch tmpException
+                        End Try
+                    End If
+                End If
 
-            ' Reports only when progress has moved more than one point, which limits UI messages.
-            ' For example, 1.5 reports 1, and the next report needs more than 2.5.
-            If (CurrentProgress - LastProgress > 1.0) Then
-                cLoader.ReportProgress(Math.Floor(CurrentProgress))
-                LastProgress = CurrentProgress
-            End If
-        Next
-        FileClose(iFile)
+                ' Reports only when progress has moved more than one point, which limits UI messages.
+                ' For example, 1.5 reports 1, and the next report needs more than 2.5.
+                If (CurrentProgress - LastProgress > 1.0) Then
+                    cLoader.ReportProgress(Math.Floor(CurrentProgress))
+                    LastProgress = CurrentProgress
+                End If
+            Next
+        Finally
+            FileClose(iFile)
+        End Try
 
         ' RecCount counts only the records actually loaded.
         thisCDTA.RecCount = thisCDTA.RecordCount - SkipCount
@@ -371,25 +377,28 @@ Public Class DataFileCollection
 
         FileOpen(iFile, thisBDTA.Filename, OpenMode.Random, OpenAccess.Read, OpenShare.LockWrite, thisBDTA.RecordSize)
 
-        For i = 1 To thisBDTA.RecordCount
-            If bLoader.CancellationPending Then
-                FileClose(iFile)
-                e.Cancel = True
-                Return
-            End If
-            CurrentProgress = thisBDTA.LoadRecord(i, iFile)
+        Try
+            For i = 1 To thisBDTA.RecordCount
+                If bLoader.CancellationPending Then
+                    FileClose(iFile)
+                    e.Cancel = True
+                    Return
+                End If
+                CurrentProgress = thisBDTA.LoadRecord(i, iFile)
 
-            If CurrentProgress = -1 Then
-                SkipCount += 1
-                CurrentProgress = LastProgress
-            End If
+                If CurrentProgress = -1 Then
+                    SkipCount += 1
+                    CurrentProgress = LastProgress
+                End If
 
-            If (CurrentProgress - LastProgress > 1.0) Then
-                bLoader.ReportProgress(Math.Floor(CurrentProgress))
-                LastProgress = CurrentProgress
-            End If
-        Next
-        FileClose(iFile)
+                If (CurrentProgress - LastProgress > 1.0) Then
+                    bLoader.ReportProgress(Math.Floor(CurrentProgress))
+                    LastProgress = CurrentProgress
+                End If
+            Next
+        Finally
+            FileClose(iFile)
+        End Try
         thisBDTA.RecCount = thisBDTA.RecordCount - SkipCount
         e.Result = thisBDTA
     End Sub
@@ -411,25 +420,28 @@ Public Class DataFileCollection
         iFile = FreeFile()
 
         FileOpen(iFile, thisMDTA.Filename, OpenMode.Random, OpenAccess.Read, OpenShare.LockWrite, thisMDTA.RecordSize)
-        For i = 1 To thisMDTA.RecordCount
-            If mLoader.CancellationPending Then
-                FileClose(iFile)
-                e.Cancel = True
-                Return
-            End If
-            CurrentProgress = thisMDTA.LoadRecord(i, iFile)
-            ' Unlike the CDTA and BDTA loaders, -1 ends the load here instead of skipping one
-            ' record, and RecCount is not set.
-            If CurrentProgress = -1 Then
-                Exit For
-            End If
+        Try
+            For i = 1 To thisMDTA.RecordCount
+                If mLoader.CancellationPending Then
+                    FileClose(iFile)
+                    e.Cancel = True
+                    Return
+                End If
+                CurrentProgress = thisMDTA.LoadRecord(i, iFile)
+                ' Unlike the CDTA and BDTA loaders, -1 ends the load here instead of skipping one
+                ' record, and RecCount is not set.
+                If CurrentProgress = -1 Then
+                    Exit For
+                End If
 
-            If (CurrentProgress - LastProgress > 1.0) Then
-                mLoader.ReportProgress(Math.Floor(CurrentProgress))
-                LastProgress = CurrentProgress
-            End If
-        Next
-        FileClose(iFile)
+                If (CurrentProgress - LastProgress > 1.0) Then
+                    mLoader.ReportProgress(Math.Floor(CurrentProgress))
+                    LastProgress = CurrentProgress
+                End If
+            Next
+        Finally
+            FileClose(iFile)
+        End Try
         e.Result = thisMDTA
     End Sub
     Private Sub AdtaLoader_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles aLoader.DoWork
@@ -450,25 +462,28 @@ Public Class DataFileCollection
 
         FileOpen(iFile, thisADTA.Filename, OpenMode.Random, OpenAccess.Read, OpenShare.LockWrite, thisADTA.RecordSize)
 
-        For i = 1 To thisADTA.RecordCount
-            If aLoader.CancellationPending Then
-                FileClose(iFile)
-                e.Cancel = True
-                Return
-            End If
-            CurrentProgress = thisADTA.LoadRecord(i, iFile)
+        Try
+            For i = 1 To thisADTA.RecordCount
+                If aLoader.CancellationPending Then
+                    FileClose(iFile)
+                    e.Cancel = True
+                    Return
+                End If
+                CurrentProgress = thisADTA.LoadRecord(i, iFile)
 
-            If CurrentProgress = -1 Then
-                Exit For
-            End If
+                If CurrentProgress = -1 Then
+                    Exit For
+                End If
 
-            If (CurrentProgress - LastProgress > 1.0) Then
-                aLoader.ReportProgress(Math.Floor(CurrentProgress))
-                LastProgress = CurrentProgress
-            End If
+                If (CurrentProgress - LastProgress > 1.0) Then
+                    aLoader.ReportProgress(Math.Floor(CurrentProgress))
+                    LastProgress = CurrentProgress
+                End If
 
-        Next
-        FileClose(iFile)
+            Next
+        Finally
+            FileClose(iFile)
+        End Try
         e.Result = thisADTA
     End Sub
 
@@ -490,25 +505,28 @@ Public Class DataFileCollection
 
         FileOpen(iFile, thisFDTA.Filename, OpenMode.Random, OpenAccess.Read, OpenShare.LockWrite, thisFDTA.RecordSize)
 
-        For i = 1 To thisFDTA.RecordCount
-            If fLoader.CancellationPending Then
-                FileClose(iFile)
-                e.Cancel = True
-                Return
-            End If
-            CurrentProgress = thisFDTA.LoadRecord(i, iFile)
+        Try
+            For i = 1 To thisFDTA.RecordCount
+                If fLoader.CancellationPending Then
+                    FileClose(iFile)
+                    e.Cancel = True
+                    Return
+                End If
+                CurrentProgress = thisFDTA.LoadRecord(i, iFile)
 
-            If CurrentProgress = -1 Then
-                Exit For
-            End If
+                If CurrentProgress = -1 Then
+                    Exit For
+                End If
 
-            If (CurrentProgress - LastProgress > 1.0) Then
-                fLoader.ReportProgress(Math.Floor(CurrentProgress))
-                LastProgress = CurrentProgress
-            End If
+                If (CurrentProgress - LastProgress > 1.0) Then
+                    fLoader.ReportProgress(Math.Floor(CurrentProgress))
+                    LastProgress = CurrentProgress
+                End If
 
-        Next
-        FileClose(iFile)
+            Next
+        Finally
+            FileClose(iFile)
+        End Try
         e.Result = thisFDTA
     End Sub
 
@@ -524,10 +542,11 @@ Public Class DataFileCollection
     ''' Runs on the thread that called RunWorkerAsync when that thread has a Windows Forms context.
     ''' The light/dark table is read here, after loading. Dictionary.Add throws on a key already
     ''' present; the duplicate check in AddQueue runs before loading. The file is added before
-    ''' FileAdded so handlers can find it, and AddQueue comes last to start the next file.
+    ''' FileAdded so handlers can find it, and AddQueue comes last to start the next file. A file
+    ''' whose load failed is dropped like a cancelled one.
     ''' </summary>
     Private Sub CdtaLoader_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles cLoader.RunWorkerCompleted
-        If Not e.Cancelled Then
+        If Not e.Cancelled And e.Error Is Nothing Then
             Dim thisCDTA As CDTA
             thisCDTA = e.Result
             thisCDTA.ReadLightDarkTable()

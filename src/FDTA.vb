@@ -104,12 +104,15 @@ Public Class FDTA : Inherits DataFile
 
         ' From version 4.1 on, the record count and record size come from the file's first record
         ' rather than from its length.
-        If C.Version >= 4.1 Then
+        If CInt(C.Version * 100) >= 410 Then
             'Read the first record to pick up various variables
             intFileNumber = FreeFile()
             FileOpen(intFileNumber, strFilename, OpenMode.Random, OpenAccess.Read, OpenShare.LockWrite)
-            FileGet(intFileNumber, recInfo)
-            FileClose(intFileNumber)
+            Try
+                FileGet(intFileNumber, recInfo)
+            Finally
+                FileClose(intFileNumber)
+            End Try
 
             intRecordCount = recInfo.NumRecords
             intRecordSize = recInfo.RecordSize
@@ -144,7 +147,7 @@ Public Class FDTA : Inherits DataFile
             Try
                 ' From version 4.1 the record is wrapped in FdtaRecordV410 and is unwrapped here.
                 ' FileGet record numbers start at 1, hence intRecord + 1.
-                If sngVersion >= 4.1 Then
+                If CInt(sngVersion * 100) >= 410 Then
                     FileGet(FileNumber, fdtaOLD, intRecord + 1)
                     fdtaNEW = fdtaOLD.Record
                 Else

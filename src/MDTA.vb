@@ -221,7 +221,7 @@ Public Class MDTA
 		' Record size depends on file version. The count is whole records minus one, so a trailing
 		' partial record is not counted. Example: a 5.02 file of 32,640 bytes holds 10 slots of
 		' 3264, giving 9.
-		If sngVersion >= 5.02 Then
+		If CInt(sngVersion * 100) >= 502 Then
 			intRecordSize = 3264
 		ElseIf sngVersion >= 4.11 Then
 			intRecordSize = 1984
@@ -332,7 +332,7 @@ Public Class MDTA
 			With mrTempRecord502
 
 				Try
-					If sngVersion >= 5.02 Then
+					If CInt(sngVersion * 100) >= 502 Then
 						' FileGet record numbers start at 1, so record index 0 is read as record
 						' 1.
 						FileGet(FileNumber, mrTempRecord502, intRecord + 1)
@@ -352,7 +352,7 @@ Public Class MDTA
 					strPadFile = PadFile(strFilename, intRecordSize)
 					intPadFile = FreeFile()
 					FileOpen(intPadFile, strPadFile, OpenMode.Random, OpenAccess.ReadWrite, OpenShare.LockWrite, intRecordSize)
-					If sngVersion >= 5.02 Then
+					If CInt(sngVersion * 100) >= 502 Then
 						FileGet(intPadFile, mrTempRecord502, intRecord + 1)
 					ElseIf sngVersion >= 4.11 Then
 						FileGet(intPadFile, mrTempRecord420, intRecord + 1)
@@ -397,6 +397,8 @@ Public Class MDTA
 		If Not fiFile.Exists Then Exit Sub
 		If FileLen(strFilename) = 0 Then Exit Sub
 		Me.strFilename = strFilename
+		' Start with empty data so nothing from an earlier file is mixed in.
+		mdAllData = New MdtaData
 
 		strFileKey = modGlobals.MakeFileKey(fiFile.Name)
 

@@ -20,12 +20,16 @@ Public Class BenchTests
         B.DataFiles.GenerateCustomMeasurements()
         Dim Clx As String = Path.Combine(Folder, "saved.CLX")
 
+        ' A save that fails, here on a full disk, leaves the changes unsaved.
+        Assert.Equal({"Error in Save"}, Dialogs.Answer(Sub() B.SaveWorkbench("/dev/full")))
+        Assert.True(B.DirtyFlag)
         Assert.Empty(Dialogs.Answer(Sub() B.SaveWorkbench(Clx)))
         B.NewWorkbench()
         Assert.Empty(B.DataFiles.C)
         Assert.Empty(Dialogs.Answer(Sub() B.OpenWorkbench(Clx)))
 
         Dim C As CDTA = B.DataFiles.C("saved")
+        Assert.Equal(-1, C.CurrentRecord)
         Assert.Equal({0, 1}, C.Data.Subjects.ToArray)
         Assert.Equal({"Fasted"}, C.Data.Labels(1).ToArray)
         Assert.Equal(Color.Blue.ToArgb, C.Data.Colors(1))

@@ -2,7 +2,13 @@ Public Class LoadTests
 
     <Fact>
     Public Sub AddExperimentLoadsEveryMeasurementOfEachSubject()
-        Dim File As String = TestData.WriteCdta(TestData.NewFolder())
+        For Each Version As Single In {5.58!, 4.1!}
+            AddExperimentLoadsEveryMeasurementOfEachSubject(Version)
+        Next
+    End Sub
+
+    Private Sub AddExperimentLoadsEveryMeasurementOfEachSubject(ByVal Version As Single)
+        Dim File As String = TestData.WriteCdta(TestData.NewFolder(), Version:=Version)
         Dim B As Bench = TestData.LoadBench(File)
         Dim C As CDTA = B.DataFiles.C("run")
         Assert.Equal({0, 1}, C.Data.Subjects.ToArray)
@@ -27,6 +33,13 @@ Public Class LoadTests
         Dim File As String = TestData.WriteCdta(TestData.NewFolder(), "notrailer", False)
         Dim B As Bench = TestData.LoadBench(File)
         Assert.False(B.DataFiles.C.ContainsKey("notrailer"))
+        ' A setting that is no number fails the load: the file is dropped and the next one loads.
+        Dim Latin1 As Text.Encoding = Text.Encoding.GetEncoding(28591)
+        Dim Damaged As String = TestData.WriteCdta(TestData.NewFolder(), "damaged")
+        IO.File.WriteAllText(Damaged, IO.File.ReadAllText(Damaged, Latin1).Replace("INTERVALS=3", "INTERVALS=x"), Latin1)
+        B = TestData.LoadBench(Damaged, TestData.WriteCdta(TestData.NewFolder()))
+        Assert.False(B.DataFiles.C.ContainsKey("damaged"))
+        Assert.True(B.DataFiles.C.ContainsKey("run"))
     End Sub
 
     <Fact>

@@ -4,22 +4,41 @@ Public Class SiblingTests
     ''' Writes the test experiment with the given sibling beside it and loads the .CDTA as Add
     ''' Experiment does; the Bench then queues the sibling.
     ''' </summary>
-    Private Function LoadWith(ByVal WriteSibling As Func(Of String, String, String)) As Bench
+    Private Function LoadWith(ByVal WriteSibling As Func(Of String, String, String), Optional ByVal Version As Single = 5.58!) As Bench
         Dim Folder As String = TestData.NewFolder()
         WriteSibling(Folder, "run")
-        Return TestData.LoadBench(TestData.WriteCdta(Folder))
+        Return TestData.LoadBench(TestData.WriteCdta(Folder, Version:=Version))
     End Function
 
     <Fact>
     Public Sub EnvironmentalMonitorLoadsHeaderAndValues()
-        Dim B As Bench = LoadWith(AddressOf SiblingData.WriteMdta)
-        Dim M As MDTA = B.DataFiles.M("run")
-        Assert.True(B.Main.treeFiles.Nodes("run").Nodes.ContainsKey(".MDTA"))
-        Assert.Equal("Room 4", M.Header.Comments)
-        Assert.Equal(3, M.RecordCount)
-        For Each Cage As Integer In {0, 1}
-            Assert.Equal(SiblingData.Value(Cage, 3), B.DataFiles.GetData("run", Cage, MdtaMeasurementsEnum.Temperature_Ambient).Value(3))
+        ' Version 5.02 is the first with the 3264-byte records.
+        For Each Version As Single In {5.58!, 5.02!}
+            Dim B As Bench = LoadWith(AddressOf SiblingData.WriteMdta, Version)
+            Dim M As MDTA = B.DataFiles.M("run")
+            Assert.True(B.Main.treeFiles.Nodes("run").Nodes.ContainsKey(".MDTA"))
+            Assert.Equal("Room 4", M.Header.Comments)
+            Assert.Equal(3, M.RecordCount)
+            For Each Cage As Integer In {0, 1}
+                Assert.Equal(SiblingData.Value(Cage, 3), B.DataFiles.GetData("run", Cage, MdtaMeasurementsEnum.Temperature_Ambient).Value(3))
+            Next
+            ' Setting the file again starts from empty data.
+            M.SetFile(M.Filename)
+            Assert.Empty(M.Data.Measurement(MdtaMeasurementsEnum.Temperature_Ambient).Subject(0).Record)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub FilesQueuedWhileOneLoadsWaitTheirTurn()
+        Dim Folder As String = TestData.NewFolder()
+        Dim B As Bench = TestData.LoadBench(TestData.WriteCdta(Folder), TestData.WriteCdta(Folder, "two"))
+        ' Queued and started as Add Experiment does; the second comes while the first loads.
+        For Each Name As String In {"run", "two"}
+            B.DataFiles.Enqueue(SiblingData.WriteMdta(Folder, Name))
+            B.DataFiles.AddQueue()
+        Next
+        TestData.Pump(Function() B.DataFiles.M.Count = 2)
+        Assert.Equal(2, B.DataFiles.M.Count)
     End Sub
 
     <Fact>

@@ -32,14 +32,17 @@ Public Module TestData
     End Function
 
     ''' <summary>
-    ''' A version 5.58 .CDTA: a RecordInfo in slot 1, three records, an empty slot, then the text
-    ''' trailer with the EXP (cages 0 and 1 enabled of 32, six measurements), INI and STARTUP blocks.
+    ''' A .CDTA (version 5.58 unless given): a RecordInfo in slot 1, three records, an empty slot
+    ''' above version 4.11, then the text trailer with the EXP (cages 0 and 1 enabled of 32, six
+    ''' measurements), INI and STARTUP blocks.
     ''' </summary>
-    Public Function WriteCdta(ByVal Folder As String, Optional ByVal Name As String = "run", Optional ByVal WithTrailer As Boolean = True) As String
+    Public Function WriteCdta(ByVal Folder As String, Optional ByVal Name As String = "run", Optional ByVal WithTrailer As Boolean = True, Optional ByVal Version As Single = 5.58!) As String
         Dim FileName As String = Path.Combine(Folder, Name & ".CDTA")
         Dim iFile As Integer = FreeFile()
+        Dim Header As RecordInfo = Info(RecordInfo.FileType.CLAMS, 10544, 3)
+        Header.Version = Version
         FileOpen(iFile, FileName, OpenMode.Random, OpenAccess.Write, OpenShare.Default, 10544)
-        FilePut(iFile, Info(RecordInfo.FileType.CLAMS, 10544, 3), 1)
+        FilePut(iFile, Header, 1)
         For Dataset As Integer = 1 To 3
             Dim Rec As New CdtaRecordV558(True)
             For Cage As Integer = 0 To 31
@@ -54,11 +57,11 @@ Public Module TestData
                 Rec.Feed(Cage).Weight(0) = Value(CdtaMeasurementsEnum.Feed_Weight_1, Cage, Dataset)
                 Rec.Activity(Cage).XTotal = Value(CdtaMeasurementsEnum.Act_XTotal, Cage, Dataset)
             Next
-            FilePut(iFile, Rec, Dataset + 1)
+            FilePut(iFile, InLayout(Rec, Header), Dataset + 1)
         Next
         FileClose(iFile)
         Using Stream As New FileStream(FileName, FileMode.Open)
-            Stream.SetLength(5 * 10544)
+            Stream.SetLength(If(Version > 4.11!, 5, 4) * 10544)
             Stream.Seek(0, SeekOrigin.End)
             Dim Writer As New StreamWriter(Stream)
             Writer.Write(vbLf)
@@ -77,6 +80,24 @@ Public Module TestData
             Writer.Flush()
         End Using
         Return FileName
+    End Function
+
+    ''' <summary>
+    ''' The record in the layout of the header's version: 5.58 as it is, 4.93 up to 5.57, and before
+    ''' that the 4.00 record behind the RecordInfo of 4.10.
+    ''' </summary>
+    Private Function InLayout(ByVal Rec As CdtaRecordV558, ByVal Header As RecordInfo) As ValueType
+        If CInt(Header.Version * 100) >= 558 Then Return Rec
+        Dim V493 As New CdtaRecordV493 With {.DateTime = Rec.DateTime, .Feed = Rec.Feed, .Urine = Rec.Urine, .Drink = Rec.Drink, .Activity = Rec.Activity, .Temperature = Rec.Temperature, .UDT = Rec.UDT, .Treadmill = Rec.Treadmill, .Marker = Rec.Marker}
+        Dim V410 As New CdtaRecordV410 With {.Info = Header, .Record = New CdtaRecord With {.DateTime = Rec.DateTime, .Feed = Rec.Feed, .Urine = Rec.Urine, .Drink = Rec.Drink, .Activity = Rec.Activity, .Temperature = Rec.Temperature, .UDT = Rec.UDT, .Marker = Rec.Marker}}
+        ReDim V493.Metabolic(31), V410.Record.Metabolic(31)
+        For Cage As Integer = 0 To 1
+            Dim M As MetabolicDataV558 = Rec.Metabolic(Cage)
+            V493.Metabolic(Cage) = New MetabolicDataV493 With {.VO2 = M.VO2, .VCO2 = M.VCO2, .RER = M.RER, .Heat = M.Heat}
+            V410.Record.Metabolic(Cage) = New MetabolicData With {.VO2 = M.VO2, .VCO2 = M.VCO2, .RER = M.RER, .Heat = M.Heat}
+        Next
+        If CInt(Header.Version * 100) >= 493 Then Return V493
+        Return V410
     End Function
 
     ''' <summary>
