@@ -171,7 +171,7 @@ Public Class EquationParser
         End If
         ' Anything else before the name, such as another function name, marks the expression
         ' invalid.
-        If op(opnum) <> "+" And op(opnum) <> "-" And op(opnum) <> "x" And op(opnum) <> "*" And op(opnum) <> "/" And op(opnum) <> ")" And op(opnum) <> "(" And op(opnum) <> "X" And op(opnum) <> "Y" And op(opnum) <> "Z" And op(opnum) <> "A" And op(opnum) <> "B" And op(opnum) <> "E" Then
+        If op(opnum) <> "+" And op(opnum) <> "-" And op(opnum) <> "x" And op(opnum) <> "*" And op(opnum) <> "/" And op(opnum) <> "^" And op(opnum) <> ")" And op(opnum) <> "(" And op(opnum) <> "X" And op(opnum) <> "Y" And op(opnum) <> "Z" And op(opnum) <> "A" And op(opnum) <> "B" And op(opnum) <> "E" Then
             boolError = True
             Exit Sub
         End If
@@ -237,13 +237,14 @@ Public Class EquationParser
         End If
     End Sub
     ''' <summary>
-    ''' A pending or stored number before a variable inserts "*", so 2x means 2*X.
+    ''' A pending or stored number, a closing bracket or a variable before a variable inserts "*", so
+    ''' 2x means 2*X and xy means X*Y.
     ''' </summary>
     Private Sub AddVariable(ByVal vch As Char)
         If snum <> "" Then
             AddOperator("*"c)
         End If
-        If IsNumeric(op(opnum)) Then
+        If IsNumeric(op(opnum)) Or op(opnum) = ")" Or op(opnum) = "X" Or op(opnum) = "Y" Or op(opnum) = "Z" Or op(opnum) = "A" Or op(opnum) = "B" Or op(opnum) = "E" Then
             AddOperator("*"c)
         End If
         opnum = opnum + 1
@@ -361,10 +362,12 @@ Public Class EquationParser
         Dim S1 As Integer
 
         ' op is backed up so variables can be replaced by numbers now and the parsed tokens
-        ' restored at the end for the next call.
+        ' restored at the end for the next call. Typed numbers such as 0.5 are rewritten in the
+        ' current culture's format, which CStr writes and CDbl reads below.
         opnumold = opnum
         For CNT = 1 To opnum
             opbackup(CNT) = op(CNT)
+            If IsNumeric(op(CNT)) Then op(CNT) = CStr(Val(op(CNT)))
             If op(CNT) = "B" Then op(CNT) = CStr(Bval)
             If op(CNT) = "X" Then op(CNT) = CStr(Xval)
             If op(CNT) = "Y" Then op(CNT) = CStr(Yval)
@@ -389,8 +392,8 @@ Public Class EquationParser
         For CNT = pnum1 To 1 Step -1
             If CDbl(pa1(CNT)) > 50 Then Exit For
             If pa2(CNT) = "" Then
-                MsgBox("åäÇß ÇÞæÇÓ ÒÇÆÏÉ")
-                Exit Function
+                ansnum = 0
+                GoTo restore
             End If
         Next CNT
         For CNT = 1 To opnum
@@ -477,8 +480,9 @@ Public Class EquationParser
                     Do Until IsNumeric(op(CNT4))
                         CNT4 = CNT4 + 1
                     Loop
-                    If Val(op(CNT4)) < 0 Then
-                        Exit Function
+                    If CDbl(op(CNT4)) < 0 Then
+                        ansnum = 0
+                        GoTo restore
                     End If
                     op(CNT2) = CStr(Math.Sqrt(CDbl(op(CNT4))))
                     op(CNT4) = "n"
@@ -541,11 +545,11 @@ Public Class EquationParser
                     Do Until op(CNT3) <> "n"
                         CNT3 = CNT3 - 1
                     Loop
-                    If Val(op(CNT4)) = 0 Then
-                        GetValue = CDbl(-1)
-                        Exit Function
+                    If CDbl(op(CNT4)) = 0 Then
+                        ansnum = -1
+                        GoTo restore
                     End If
-                    op(CNT3) = CStr(Val(op(CNT3)) / Val(op(CNT4)))
+                    op(CNT3) = CStr(CDbl(op(CNT3)) / CDbl(op(CNT4)))
                     op(CNT2) = "n"
                     op(CNT4) = "n"
                 End If
@@ -561,7 +565,7 @@ Public Class EquationParser
                     Do Until op(CNT3) <> "n"
                         CNT3 = CNT3 - 1
                     Loop
-                    op(CNT3) = CStr(Val(op(CNT4)) + Val(op(CNT3)))
+                    op(CNT3) = CStr(CDbl(op(CNT4)) + CDbl(op(CNT3)))
                     op(CNT2) = "n"
                     op(CNT4) = "n"
                 End If
@@ -574,7 +578,7 @@ Public Class EquationParser
                     Do Until op(CNT3) <> "n"
                         CNT3 = CNT3 - 1
                     Loop
-                    op(CNT3) = CStr(Val(op(CNT3)) - CDbl(op(CNT4)))
+                    op(CNT3) = CStr(CDbl(op(CNT3)) - CDbl(op(CNT4)))
                     op(CNT2) = "n"
                     op(CNT4) = "n"
                 End If
@@ -597,6 +601,7 @@ donthandle:
             opnum = S1
         Next CNT
         ansnum = CDbl(op(1))
+restore:
         ' Restore the tokens as parsed, before variable substitution, and their count.
         For CNT = 1 To opnumold
             op(CNT) = opbackup(CNT)

@@ -75,7 +75,7 @@ Public Class CustomMeasurementTests
             {"2*3^2", 18}, {"2^3^2", 64},
             {"[5]+1", -4}, {"-5+1", 6},
             {"sin(0)+cos(0)+tan(0)", 1}, {"sinh(0)+cosh(0)+tanh(0)", 1}, {"sqr(16)+log100+ln(e)", 7},
-            {"3root8", 2}, {"2x", 3}, {"x*y+z-b", 4}}
+            {"3root8", 2}, {"2x", 3}, {"x*y+z-b", 4}, {"2^sqr(16)", 16}, {"xy", 3}, {"(y+1)x", 4.5}}
         For Each Equation As String In Cases.Keys
             Dim Parser As New EquationParser(Equation) With {.X = 1.5, .Y = 2, .Z = 26, .B = 25}
             Assert.True(Parser.IsEquationValid, Equation)
@@ -83,6 +83,24 @@ Public Class CustomMeasurementTests
         Next
         Assert.False(New EquationParser("2*q").IsEquationValid)
         Assert.False(New EquationParser("2+").IsEquationValid)
+
+        ' A value the parser cannot evaluate does not spoil the next record's value.
+        Dim Again As New EquationParser("x/y") With {.X = 3, .Y = 0}
+        Again.GetValue()
+        Again.Y = 2
+        Assert.Equal(1.5, Again.GetValue, 6)
+        Again = New EquationParser("sqr(x)") With {.X = -4}
+        Again.GetValue()
+        Again.X = 9
+        Assert.Equal(3, Again.GetValue, 6)
+
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Assert.Equal(1.75, New EquationParser("x+y/4-0.25") With {.X = 1.5, .Y = 2}.GetValue, 6)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
     End Sub
 
 End Class
