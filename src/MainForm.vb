@@ -501,6 +501,12 @@ Public Class MainForm
                 output = Bench.DataFiles.C(DBData).STARTUP
                 saveFile.Title = "Save Startup Configuration"
                 saveFile.Filter = "Startup Configuration (*.EXP)|*.EXP"
+            Case ".STAT"
+                output = Bench.DataFiles.C(DBData).HARDWARESTATUS
+                saveFile.Title = "Save Hardware Status"
+                saveFile.Filter = "Hardware Status (*.INI)|*.INI"
+            Case Else
+                Exit Sub
         End Select
 
         If saveFile.ShowDialog = DialogResult.OK Then
@@ -934,11 +940,13 @@ Public Class MainForm
 
         Else 'Change all
             For Each S As Integer In Bench.DataFiles.C(DBData).Data.Labels.Keys
-                If e.NewValue = CheckState.Checked Then
+                If e.NewValue = CheckState.Checked And Not Bench.DataFiles.C(DBData).Data.Labels(S).Contains(strLabel) Then
                     Bench.DataFiles.C(DBData).Data.Labels(S).Add(strLabel)
                 ElseIf e.NewValue = CheckState.Unchecked Then
                     Bench.DataFiles.C(DBData).Data.Labels(S).Remove(strLabel)
                 End If
+                treeSubjects.Nodes(DBData).Nodes(S.ToString).Text = Bench.DataFiles.C(DBData).Header.CageConfig(S).SubjectID & _
+                    IIf(Bench.DataFiles.C(DBData).Data.Labels(S).Count > 0, " (" & String.Join(", ", Bench.DataFiles.C(DBData).Data.Labels(S)) & ")", "")
             Next
         End If
 
@@ -1101,6 +1109,22 @@ Public Class MainForm
         openList.Title = "Open Custom Measurements"
 
         If openList.ShowDialog = Windows.Forms.DialogResult.OK Then
+            ' The list is read before the current custom measurements are removed, so a file that
+            ' cannot be read leaves them in place.
+            fs = New FileStream(openList.FileName, FileMode.Open)
+            ' The binder limits what Deserialize may build to the program's own types and List(Of
+            ' CustomMeasurement). Any other type stops the read with a SerializationException.
+            bf.Binder = New MeasurementBinder
+            Try
+                toOpen = bf.Deserialize(fs)
+            Catch ex As Exception
+                MessageBox.Show("Unable to open custom measurements:" & vbNewLine & _
+                                ex.Message, "Error Opening Measurements", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            Finally
+                fs.Close()
+            End Try
+
             ' Copy the list onto a stack first: RemoveCustom changes CustomMeasurements, so it
             ' can't be enumerated while deleting. Popping gives reverse order, so a measurement is
             ' removed before the ones it refers to and passes RemoveCustom's dependency check.
@@ -1112,14 +1136,6 @@ Public Class MainForm
             For X = 1 To tempStack.Count
                 RemoveCustom(tempStack.Pop)
             Next
-
-            ' This runs after the current custom measurements have been removed.
-            fs = New FileStream(openList.FileName, FileMode.Open)
-            ' The binder limits what Deserialize may build to the program's own types and List(Of
-            ' CustomMeasurement). Any other type stops the read with a SerializationException.
-            bf.Binder = New MeasurementBinder
-            toOpen = bf.Deserialize(fs)
-            fs.Close()
 
             ' Add in saved order. AddCustom looks up the names of X, Y and Z in CDTA.Lookup.Names,
             ' so a custom input must already be registered. The saved list keeps creation order,

@@ -104,6 +104,16 @@ Public Class BenchTests
         End With
         Assert.Equal(B.DataFiles.C("config").EXP, File.ReadAllText(Saved))
         Assert.Equal("[STARTUP]" & vbCrLf & "MODE=AUTO" & vbCrLf, File.ReadAllText(StartupSaved))
+
+        ' The Event Log has no settings text, so Save... writes no file for it.
+        Dim Clx As String = Path.Combine(Folder, "config.CLX")
+        Dim LogSaved As String = Path.Combine(Folder, "log.EXP")
+        B.DataFiles.C("config").Data.AddEvent(0, "Mouse1", 2, TestData.Start, "Door opened")
+        Dialogs.Answer(Sub() B.SaveWorkbench(Clx))
+        Dialogs.Answer(Sub() B.OpenWorkbench(Clx))
+        B.Main.treeFiles.SelectedNode = B.Main.treeFiles.Nodes("config").Nodes(".LOG")
+        Assert.Empty(Dialogs.Answer(Sub() B.Main.tbSaveConfig.PerformClick(), , LogSaved))
+        Assert.False(File.Exists(LogSaved))
     End Sub
 
     <Fact>

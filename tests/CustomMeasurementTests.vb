@@ -66,6 +66,14 @@ Public Class CustomMeasurementTests
         Assert.Equal(Meas.Number, Opened.Number)
         Assert.Equal(CInt(CdtaMeasurementsEnum.Meta_Heat), Opened.XMeas)
         Assert.Equal(TestData.Value(CdtaMeasurementsEnum.Meta_Heat, 0, 3) / 2, B.DataFiles.C("listed").Data.Measurement(Meas.Number).Subject(0).Record(3))
+
+        ' A file that is no measurement list leaves the current ones in place and is closed again.
+        Dim Corrupt As String = Path.Combine(Folder, "corrupt.MEAS")
+        File.WriteAllText(Corrupt, "not a list")
+        Assert.Contains("Error Opening Measurements", Dialogs.Answer(Sub() B.Main.tbOpenMeasurements.PerformClick(), , Corrupt))
+        Assert.Contains(Opened, B.DataFiles.CustomMeasurements)
+        Assert.True(B.DataFiles.C("listed").Data.Measurement.ContainsKey(Meas.Number))
+        File.Open(Corrupt, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
     End Sub
 
     <Fact>
