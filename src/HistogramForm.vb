@@ -46,6 +46,7 @@ Public Class HistogramForm
     Dim intOperableSpan As Integer
     Dim intHighWidth, intLowWidth As Integer 'Width in pixels of the 'tail' bins
     Dim intTotalSamples As Integer 'Number of total samples in the current configuration (NOT related to the total number of samples that have been selected) 
+    Dim SamplingMode As AmbientLightEnum 'Light/dark phase that FillBins put into _Bins and _TagBins
     Dim subjActive As Bench.SubjectAddress 'Currently highlighted subject/subject-index
     Dim strActiveTag As String
     Dim boolStickyLegend As Boolean 'Legend button is moused over
@@ -659,7 +660,6 @@ Public Class HistogramForm
         Dim i, binIndex As Integer, boolFirst As Boolean = True
         Dim subjData As Bench.SubjectAddress, LD As AmbientLightEnum
         Dim Subject As Bench.SubjectAddress
-        Dim SamplingMode As AmbientLightEnum
 
         _Bins.Clear()
         _TagBins.Clear()
@@ -870,9 +870,9 @@ Public Class HistogramForm
                     Else
                         For Each subjData In _Bins(i).Keys
                             If _Bins(i)(subjData) > intMaxFixed Then intMaxFixed = _Bins(i)(subjData)
-                            ' The Unknown entry of a subject's samples is the per-subject
+                            ' The subject's sample count in the binned phase is the per-subject
                             ' denominator here, the same one DrawBin uses.
-                            If _Bins(i)(subjData) / _Data(subjData)(AmbientLightEnum.Unknown) > intMaxRelative Then intMaxRelative = _Bins(i)(subjData) / _Data(subjData)(AmbientLightEnum.Unknown)
+                            If _Bins(i)(subjData) / _Data(subjData)(SamplingMode) > intMaxRelative Then intMaxRelative = _Bins(i)(subjData) / _Data(subjData)(SamplingMode)
                         Next subjData
                         tmpTotal = BinTotal(i)
                         intTotalSamples += tmpTotal
@@ -1011,7 +1011,8 @@ Public Class HistogramForm
     End Sub
 
     Private Sub TailBins_Changed(sender As Object, e As EventArgs) Handles chkTailBins.CheckedChanged
-        picGraph.Refresh()
+        ' The scale, maxima and intTotalSamples leave hidden tails out, so they are recomputed.
+        DetermineYScale()
     End Sub
 
     Private Sub CalcOtherBinValue()
@@ -1099,10 +1100,10 @@ Public Class HistogramForm
         ' of the last bin.
         g.DrawString(IIf(HighTail, sngXMax, sngBinMax), PlotFont, Brushes.Black, j, Space.Y + Space.Height + X_TICK + 2, formatFarCenter)
         g.DrawString(cboMeasurements.Text & IIf(strUnits.Length > 0, " (" & strUnits & ")", ""), PlotFont, Brushes.Black, CSng(Space.X + Space.Width / 2), Space.Y + Space.Height + 22, formatFarCenter)
-        ' numYTicks = 0 means fit as many ticks as the label height allows. The interval count is
-        ' capped at sngYSpan so integer labels do not repeat: a span of 5 with 10 ticks requested
-        ' gives 5 intervals.
-        intTicks = CInt(Math.Min(IIf(numYTicks.Value = 0, Space.Height / (sz.Height + 5), CInt(numYTicks.Value) - 1), sngYSpan))
+        ' numYTicks = 0 means fit as many ticks as the label height allows, but at least one
+        ' interval, since i / intTicks divides by it. The interval count is capped at sngYSpan so
+        ' integer labels do not repeat: a span of 5 with 10 ticks requested gives 5 intervals.
+        intTicks = CInt(Math.Min(IIf(numYTicks.Value = 0, Math.Max(Space.Height / (sz.Height + 5), 1), CInt(numYTicks.Value) - 1), sngYSpan))
         For i = 0 To intTicks
             sngPercent = i / intTicks
             ' Tick values are rounded to integers, so spacing can be uneven: a span of 42 over 10
@@ -1268,14 +1269,16 @@ Public Class HistogramForm
                     Case AmbientLightEnum.Light : colorDraw = Color.FromArgb(IIf(TabulationMode = TabulationType.Additive, 220, 160), ColorLight)
                     Case AmbientLightEnum.Dark : colorDraw = Color.FromArgb(IIf(TabulationMode = TabulationType.Additive, 220, 160), ColorDark)
                 End Select
-                g.FillRectangle(New Pen(colorDraw).Brush, ToX(Bin), crtMaxY, binWidth, newY)
+                Using Fill As New SolidBrush(colorDraw)
+                    g.FillRectangle(Fill, ToX(Bin), crtMaxY, binWidth, newY)
+                End Using
                 halfwidth -= newY
             Next LD
         ElseIf DataMode = DataType.Subject Then
             Dim Subject As Bench.SubjectAddress
             For Each Subject In _Bins(Bin).Keys
                 y = _Bins(Bin)(Subject)
-                sngPercent = 100 * y / IIf(TabulationMode = TabulationType.Seperate, _Data(Subject)(AmbientLightEnum.Unknown), intTotalSamples)
+                sngPercent = 100 * y / IIf(TabulationMode = TabulationType.Seperate, _Data(Subject)(SamplingMode), intTotalSamples)
 
                 newY = ToY(0) - ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent))
                 crtMaxY = IIf(TabulationMode = TabulationType.Seperate, ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent)), halfwidth - newY)
@@ -1292,7 +1295,9 @@ Public Class HistogramForm
                 Else
                     colorActive = Color.FromArgb(IIf(TabulationMode = TabulationType.Additive, 192, 128), colorDraw)
                 End If
-                g.FillRectangle(New Pen(colorActive).Brush, ToX(Bin), crtMaxY, binWidth, newY)
+                Using Fill As New SolidBrush(colorActive)
+                    g.FillRectangle(Fill, ToX(Bin), crtMaxY, binWidth, newY)
+                End Using
                 halfwidth -= newY
             Next Subject
             If subjActive.Cage > -1 Then
@@ -1314,7 +1319,9 @@ Public Class HistogramForm
                 Else
                     colorActive = Color.FromArgb(IIf(TabulationMode = TabulationType.Additive, 192, 128), Color.FromArgb(SubjectColors(Bench.AllLabels.IndexOf(Tag) Mod 32)))
                 End If
-                g.FillRectangle(New Pen(colorActive).Brush, ToX(Bin), crtMaxY, binWidth, newY)
+                Using Fill As New SolidBrush(colorActive)
+                    g.FillRectangle(Fill, ToX(Bin), crtMaxY, binWidth, newY)
+                End Using
                 halfwidth -= newY
             Next Tag
         End If
@@ -1421,6 +1428,7 @@ Public Class HistogramForm
                 Case 2 : bmpExport.Save(saveGraphDialog.FileName, Imaging.ImageFormat.Gif)
                 Case 3 : bmpExport.Save(saveGraphDialog.FileName, Imaging.ImageFormat.Png)
             End Select
+            bmpExport.Dispose()
         End If
     End Sub
 

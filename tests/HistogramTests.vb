@@ -32,6 +32,44 @@ Public Class HistogramTests
                 Assert.Equal(1, Bins(Bin)(New Bench.SubjectAddress("run", Cage)))
             Next
         Next
+        ' Stacked percentages: the tallest bin holds 1 of the 6 samples, a scale of 18%; with the
+        ' tails hidden it holds 1 of the 4 samples shown, 27%.
+        H.optRelative.Checked = True
+        H.optAdditive.Checked = True
+        Assert.Equal(18D, H.numYMax.Value)
+        H.chkTailBins.Checked = False
+        Assert.Equal(27D, H.numYMax.Value)
+        ' A graph only a few pixels high still gets a tick at the foot of its y axis.
+        H.picGraph.Height = 90
+        Dim Picture As New Bitmap(H.picGraph.Width, H.picGraph.Height)
+        H.picGraph.DrawToBitmap(Picture, New Rectangle(Point.Empty, Picture.Size))
+        Assert.Equal(Color.Black.ToArgb, Picture.GetPixel(47, 51).ToArgb)
+        H.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Light samples only, each subject as a share of its own light samples: with light from 10:05
+    ''' for 15 minutes each cage has one light sample (dataset 2), whose bar is 100% of them and
+    ''' reaches the top of the plot.
+    ''' </summary>
+    <Fact>
+    Public Sub LightSamplesAreShownAsAShareOfTheSubjectsLightSamples()
+        Dim B As Bench = TestData.LoadBench(TestData.WriteCdta(TestData.NewFolder(), "hl"))
+        With B.Main
+            .treeFiles.SelectedNode = .treeFiles.Nodes("hl")
+            .dtpLightStart.Value = TestData.Start.AddMinutes(5)
+            .dtpLightDuration.Value = Today.AddMinutes(15)
+        End With
+        B.mnuNewHistogram.PerformClick()
+        Dim H As HistogramForm = B.DataForms.OfType(Of HistogramForm).Last
+        H.cboMeasurements.SelectedItem = B.MeasurementName(CdtaMeasurementsEnum.Meta_VO2)
+        H.treeSubjects.Nodes("hl").Checked = True
+        H.optLDLight.Checked = True
+        H.optRelative.Checked = True
+        Assert.Equal(100D, H.numYMax.Value)
+        Dim Picture As New Bitmap(H.picGraph.Width, H.picGraph.Height)
+        H.picGraph.DrawToBitmap(Picture, New Rectangle(Point.Empty, Picture.Size))
+        Assert.Contains(Enumerable.Range(51, H.picGraph.Width - 82).Select(Function(X) Picture.GetPixel(X, 47).ToArgb), Function(Argb) Argb <> Color.White.ToArgb)
         H.Close()
     End Sub
 
