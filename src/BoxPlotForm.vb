@@ -629,7 +629,7 @@ Public Class BoxPlotForm
         If Me.DataMode = DataType.Subject Then
             Subject = CType(Key, Bench.SubjectAddress)
             Result.Subject = Subject
-            If Not Me._Data.ContainsKey(Subject) Then Return Result
+            If Not Me._Data.ContainsKey(Subject) OrElse Me._Data(Subject).Count = 0 Then Return Result
             NewData = modMath.CalcStats(Me._Data(Subject).Values, Me.chkCalcOutliers.Checked)
             Result.Stat = NewData
             Result.AxisLabel = Subject.File & vbNewLine
@@ -717,9 +717,10 @@ Public Class BoxPlotForm
         fmtYAxis.Alignment = StringAlignment.Far
         fmtYAxis.LineAlignment = StringAlignment.Center
 
-        ' Zero means automatic, with about one label per 20 px of plot height. Otherwise the value
+        ' Zero means automatic, with about one label per 20 px of plot height but at least one
+        ' interval, since tick / maxTick divides by it. Otherwise the value
         ' is the number of labels, so 5 gives 4 intervals at 0, 25, 50, 75 and 100% of the span.
-        maxTick = IIf(numYTicks.Value = 0, Space.Height / 20, CInt(numYTicks.Value) - 1)
+        maxTick = IIf(numYTicks.Value = 0, Math.Max(Space.Height / 20, 1), CInt(numYTicks.Value) - 1)
 
         For tick = 0 To maxTick
             tickratio = tick / maxTick
@@ -771,7 +772,9 @@ Public Class BoxPlotForm
             ' Structure equality compares every field, so only the column last opened in the info
             ' panel is shaded.
             If Me.colCurrent.Equals(Col) Then
-                g.FillRectangle(New Pen(Color.FromArgb(32, 192, 192, 192)).Brush, CurrentX, Space.Y, colWidth, Space.Height)
+                Using Shade As New SolidBrush(Color.FromArgb(32, 192, 192, 192))
+                    g.FillRectangle(Shade, CurrentX, Space.Y, colWidth, Space.Height)
+                End Using
             End If
             If chkColorize.Checked Then
                 If optColorGrays.Checked Then
@@ -792,8 +795,10 @@ Public Class BoxPlotForm
             ' Two translucent fills overlap between Q3 and the median. This makes the upper half
             ' of the box darker than the lower half. Both rectangles start at Q3, because higher
             ' values have smaller Y.
-            g.FillRectangle(New Pen(CurrentColor).Brush, MarkMean - notchSpan / 2, ToY(Col.Stat.ThirdQ), notchSpan, Math.Abs(ToY(Col.Stat.ThirdQ) - ToY(Col.Stat.FirstQ)))
-            g.FillRectangle(New Pen(CurrentColor).Brush, MarkMean - notchSpan / 2, ToY(Col.Stat.ThirdQ), notchSpan, Math.Abs(ToY(Col.Stat.ThirdQ) - ToY(Col.Stat.Median)))
+            Using Fill As New SolidBrush(CurrentColor)
+                g.FillRectangle(Fill, MarkMean - notchSpan / 2, ToY(Col.Stat.ThirdQ), notchSpan, Math.Abs(ToY(Col.Stat.ThirdQ) - ToY(Col.Stat.FirstQ)))
+                g.FillRectangle(Fill, MarkMean - notchSpan / 2, ToY(Col.Stat.ThirdQ), notchSpan, Math.Abs(ToY(Col.Stat.ThirdQ) - ToY(Col.Stat.Median)))
+            End Using
             g.DrawRectangle(Pens.Black, MarkMean - notchSpan / 2, ToY(Col.Stat.ThirdQ), notchSpan, Math.Abs(ToY(Col.Stat.ThirdQ) - ToY(Col.Stat.FirstQ)))
             g.DrawRectangle(Pens.Black, MarkMean - notchSpan / 2, ToY(Col.Stat.ThirdQ), notchSpan, Math.Abs(ToY(Col.Stat.ThirdQ) - ToY(Col.Stat.Median)))
 
@@ -810,7 +815,7 @@ Public Class BoxPlotForm
                     g.DrawRectangle(Pens.Black, MarkMean - 2, ToY(Col.Stat.Mean + Col.Stat.StdDev), 5, Math.Abs(ToY(Col.Stat.Mean + Col.Stat.StdDev) - Math.Min(Space.Height + Space.Y, ToY(Col.Stat.Mean - Col.Stat.StdDev))))
                 End If
                 If chkMean.Checked Then
-                    g.FillRectangle(New Pen(Color.FromArgb(255, Color.Black)).Brush, MarkMean - 2, ToY(Col.Stat.Mean) - 2, 5, 5)
+                    g.FillRectangle(Brushes.Black, MarkMean - 2, ToY(Col.Stat.Mean) - 2, 5, 5)
                 End If
             End If
 
@@ -819,7 +824,9 @@ Public Class BoxPlotForm
             If optOutlierPoints.Checked Then
                 For Each sngPt In Col.Stat.Outliers
                     If sngPt >= yMin And sngPt <= yMax Then 'Not outside axis limits
-                        g.DrawString("*", New Font(PlotFont.FontFamily, 15, FontStyle.Bold), Brushes.Black, MarkMean, ToY(sngPt) + 6, fmtLeftOfMid)
+                        Using Star As New Font(PlotFont.FontFamily, 15, FontStyle.Bold)
+                            g.DrawString("*", Star, Brushes.Black, MarkMean, ToY(sngPt) + 6, fmtLeftOfMid)
+                        End Using
                     Else
                         If sngPt > yMax Then
                             newOutliers += 1
@@ -844,14 +851,18 @@ Public Class BoxPlotForm
                 fmtLeftOfMid.Alignment = StringAlignment.Near
                 g.DrawString("+" & newOutliers, PlotFont, Brushes.Black, MarkMean + 3, ToY(Col.Stat.Max) + 2, fmtLeftOfMid)
                 fmtLeftOfMid.Alignment = StringAlignment.Far
-                g.DrawString("*", New Font(PlotFont.FontFamily, 15, FontStyle.Regular), Brushes.Black, MarkMean, ToY(Col.Stat.Max), fmtLeftOfMid)
+                Using Star As New Font(PlotFont.FontFamily, 15, FontStyle.Regular)
+                    g.DrawString("*", Star, Brushes.Black, MarkMean, ToY(Col.Stat.Max), fmtLeftOfMid)
+                End Using
             End If
             If minOutliers > 0 Then
                 fmtLeftOfMid.LineAlignment = StringAlignment.Far
                 fmtLeftOfMid.Alignment = StringAlignment.Near
                 g.DrawString("+" & minOutliers, PlotFont, Brushes.Black, MarkMean + 3, ToY(Col.Stat.Min) - 1, fmtLeftOfMid)
                 fmtLeftOfMid.Alignment = StringAlignment.Far
-                g.DrawString("*", New Font(PlotFont.FontFamily, 15, FontStyle.Regular), Brushes.Black, MarkMean, ToY(Col.Stat.Min) + 8, fmtLeftOfMid)
+                Using Star As New Font(PlotFont.FontFamily, 15, FontStyle.Regular)
+                    g.DrawString("*", Star, Brushes.Black, MarkMean, ToY(Col.Stat.Min) + 8, fmtLeftOfMid)
+                End Using
             End If
 
             MarkMean += colWidth
@@ -958,6 +969,7 @@ Public Class BoxPlotForm
                 Case 3
                     GraphToBitmap.Save(saveGraphDialog.FileName, System.Drawing.Imaging.ImageFormat.Png)
             End Select
+            GraphToBitmap.Dispose()
         End If
     End Sub
 
@@ -994,7 +1006,7 @@ Public Class BoxPlotForm
         Me.Space.Width = e.MarginBounds.Width - LEFT_BUFFER - RIGHT_BUFFER
         Me.Space.Height = e.MarginBounds.Height - TOP_BUFFER - BOTTOM_BUFFER - X_TICK - 1
         SetupGraph(e.Graphics)
-        If Me._CurrentSubjects.Count > 0 Then PlotData(e.Graphics)
+        If Me._Columns.Count > 0 Then PlotData(e.Graphics)
         DrawTitle(e.Graphics, True)
         e.Graphics.DrawString(My.Application.Info.CompanyName & ", " & My.Application.Info.ProductName & " v" & My.Application.Info.Version.ToString(3), PlotFont, Brushes.Gray, e.PageBounds.Right, e.PageBounds.Bottom, fmtRight)
     End Sub

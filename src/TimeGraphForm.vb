@@ -313,7 +313,7 @@ Public Class TimeGraphForm
             ElseIf xZoom1 <> -1 Then
                 xZoom2 = e.X
                 picGraph.Refresh()
-            ElseIf e.X > Space.X And e.X < Space.X + Space.Width And e.Y > Space.Y And e.Y < Space.Y + Space.Height And intCurrentSubjects.Count > 0 Or strCurrentLabels.Count > 0 Then
+            ElseIf e.X > Space.X And e.X < Space.X + Space.Width And e.Y > Space.Y And e.Y < Space.Y + Space.Height And (intCurrentSubjects.Count > 0 Or strCurrentLabels.Count > 0) Then
                 If Crosshair.MovingDirection = CrosshairDirection.None Then
                     Dim xDifference As Integer = Math.Abs(e.X - Crosshair.Anchor.X)
                     Dim yDifference As Integer = Math.Abs(e.Y - Crosshair.Anchor.Y)
@@ -432,6 +432,9 @@ Public Class TimeGraphForm
                 numXMax.Value = Math.Min(CInt(tmpMaximum), xAutoMax)
                 numXMin.Value = Math.Max(CInt(tmpMinimum), xAutoMin)
             End If
+            ' A press on an axis without a drag leaves a marker that would turn the next drag
+            ' into a zoom.
+            xZoom1 = -1 : xZoom2 = -1 : yZoom1 = -1 : yZoom2 = -1
 
             ' Clearing the direction lets the next drag choose it again.
             Crosshair.MovingDirection = CrosshairDirection.None
@@ -687,8 +690,8 @@ Public Class TimeGraphForm
                 MinValue = -1
                 MaxValue = 1
             ElseIf tmpSpan = 0 Then
-                MinValue = MinValue - 0.05 * MinValue
-                MaxValue = MaxValue + 0.05 * MaxValue
+                MinValue = MinValue - 0.05 * Math.Abs(MinValue)
+                MaxValue = MaxValue + 0.05 * Math.Abs(MaxValue)
             Else
                 MinValue = MinValue - 0.05 * tmpSpan
                 MaxValue = MaxValue + 0.05 * tmpSpan
@@ -1056,10 +1059,11 @@ Public Class TimeGraphForm
             Dim nMax, nMin As Long
             nMin = minTimestamp.Ticks
             nMax = maxTimestamp.Ticks
-            ' As many evenly spaced time marks as date labels fit across the width, but never more
-            ' than the samples in view. Example: width 487 and a 60 px label give 487 / 65, which
-            ' rounds to 7. With only 5 samples in view, it stays at 5.
-            Dim Divisions As Integer = Space.Width / (LabSize.Width + 5)
+            ' As many evenly spaced time marks as date labels fit across the width, but at least
+            ' one, since Idx / Divisions divides by it, and never more than the samples in view.
+            ' Example: width 487 and a 60 px label give 487 / 65, which rounds to 7. With only 5
+            ' samples in view, it stays at 5.
+            Dim Divisions As Integer = Math.Max(Space.Width / (LabSize.Width + 5), 1)
             Divisions = IIf(xSpan < Divisions, xSpan, Divisions)
             For Idx As Integer = 0 To Divisions
                 dFactor = Idx / Divisions
@@ -1075,9 +1079,10 @@ Public Class TimeGraphForm
         End If
 
         ' In automatic mode the count comes from the plot height over the last measured x label
-        ' height plus 5. Otherwise n ticks give n - 1 divisions. Example: height 58 with a 13 px
-        ' label gives 58 / 18, which rounds to 3 divisions and 4 labels.
-        Dim nDiv As Integer = IIf(numYTicks.Value = 0, Space.Height / (LabSize.Height + 5), numYTicks.Value - 1)
+        ' height plus 5, but is at least 1, since i / nDiv divides by it. Otherwise n ticks give
+        ' n - 1 divisions. Example: height 58 with a 13 px label gives 58 / 18, which rounds to 3
+        ' divisions and 4 labels.
+        Dim nDiv As Integer = IIf(numYTicks.Value = 0, Math.Max(Space.Height / (LabSize.Height + 5), 1), numYTicks.Value - 1)
         Dim YLocation As Integer
         For i As Integer = 0 To nDiv
             Dim dFact As Decimal = i / nDiv
@@ -1439,12 +1444,12 @@ Public Class TimeGraphForm
         Return Space.X + (Space.Width * dFactor)
     End Function
     ''' <summary>
-    ''' Floors the result and scales by xSpan. Example: xMin 1, xSpan 10, and the midpoint pixel
-    ''' gives floor(1 + 5) = 6.
+    ''' Inverse of ToX, across xSpan - 1 steps, rounded to the nearest sample. Example: xMin 1,
+    ''' xSpan 10, and the midpoint pixel gives round(1 + 4.5) = 6; the right edge gives xMax.
     ''' </summary>
     Private Function FromX(ByVal Value As Integer) As Integer
         Dim dFactor As Double = (Value - Space.X) / Space.Width
-        Dim xVal As Integer = Math.Floor(xMin + (xSpan * dFactor))
+        Dim xVal As Integer = Math.Round(xMin + ((xSpan - 1) * dFactor))
         Return xVal
     End Function
 #End Region
@@ -1534,6 +1539,7 @@ Public Class TimeGraphForm
                 Case Else
 
             End Select
+            tmpImage.Dispose()
         End If
     End Sub
     Private Sub PageSetup(ByVal sender As Object, ByVal e As EventArgs) Handles tmnuPageSetup.Click

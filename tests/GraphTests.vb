@@ -25,6 +25,45 @@ Public Class GraphTests
                 Assert.Equal(G.StatusBar.Items(Cage.ToString).ForeColor.ToArgb, Picture.GetPixel(X, Y).ToArgb)
             Next
         Next
+        ' A graph only a few pixels high, as in a small window with the settings drawer open,
+        ' still gets a tick at the foot of its y axis.
+        G.picGraph.Height = 100
+        Picture = New Bitmap(G.picGraph.Width, G.picGraph.Height)
+        G.picGraph.DrawToBitmap(Picture, New Rectangle(Point.Empty, Picture.Size))
+        Assert.Equal(Color.Black.ToArgb, Picture.GetPixel(72, 48).ToArgb)
+        ' A narrow graph on the time axis still gets a tick at the start of its x axis.
+        G.optXTime.Checked = True
+        G.picGraph.Size = New Size(130, 300)
+        Picture = New Bitmap(G.picGraph.Width, G.picGraph.Height)
+        G.picGraph.DrawToBitmap(Picture, New Rectangle(Point.Empty, Picture.Size))
+        Assert.Equal(Color.Black.ToArgb, Picture.GetPixel(75, 252).ToArgb)
+    End Sub
+
+    ''' <summary>
+    ''' A click on the y axis that drags nothing zooms nothing, so a later upward drag inside the
+    ''' plot moves the horizontal crosshair, whose value box then shows in the left margin.
+    ''' </summary>
+    <Fact>
+    Public Sub DragInThePlotAfterAClickOnAnAxisMovesTheCrosshair()
+        Dim B As Bench = TestData.LoadBench(TestData.WriteCdta(TestData.NewFolder(), "tc"))
+        B.CreateForm(Bench.DataFormType.TimeGraph, New List(Of String) From {"tc"}, New List(Of Bench.SubjectAddress), CdtaMeasurementsEnum.Meta_VO2, True)
+        Dim G As TimeGraphForm = B.DataForms.Last
+        G.picGraph.Refresh()
+        Dim Middle As Integer = 45 + (G.picGraph.Height - 97) \ 2
+        Mouse(G.picGraph, "OnMouseDown", 30, Middle)
+        Mouse(G.picGraph, "OnMouseUp", 30, Middle)
+        Mouse(G.picGraph, "OnMouseDown", 200, Middle)
+        Mouse(G.picGraph, "OnMouseMove", 200, Middle - 10)
+        Mouse(G.picGraph, "OnMouseUp", 200, Middle - 10)
+        Assert.Equal(5.9D, G.numYMin.Value, 3)
+        Assert.Equal(140.1D, G.numYMax.Value, 3)
+        Dim Picture As New Bitmap(G.picGraph.Width, G.picGraph.Height)
+        G.picGraph.DrawToBitmap(Picture, New Rectangle(Point.Empty, Picture.Size))
+        Assert.Equal(Color.DarkSlateGray.ToArgb, Picture.GetPixel(5, Middle - 10).ToArgb)
+    End Sub
+
+    Private Sub Mouse(ByVal Picture As PictureBox, ByVal Handler As String, ByVal X As Integer, ByVal Y As Integer)
+        GetType(Control).GetMethod(Handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Picture, {New MouseEventArgs(MouseButtons.Left, 1, X, Y, 0)})
     End Sub
 
     ''' <summary>
@@ -40,6 +79,31 @@ Public Class GraphTests
         Dim Click As New MouseEventArgs(MouseButtons.Left, 2, 75 + (P.picGraph.Width - 105) * 3 \ 4, 45 + (P.picGraph.Height - 76) \ 2, 0)
         GetType(Control).GetMethod("OnMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(P.picGraph, {Click})
         Assert.Equal(New Single() {3, 123, 11, 112, 117.5, 123, 128.5, 134, 0}, P.dgvInfo.Rows.Cast(Of DataGridViewRow).Select(Function(Row) CSng(Row.Cells(1).Value)))
+        ' A plot area only a few pixels high still gets its y axis.
+        P.picGraph.Height = 80
+        Dim Picture As New Bitmap(P.picGraph.Width, P.picGraph.Height)
+        P.picGraph.DrawToBitmap(Picture, New Rectangle(Point.Empty, Picture.Size))
+        Assert.Equal(Color.Black.ToArgb, Picture.GetPixel(75, 46).ToArgb)
+    End Sub
+
+    ''' <summary>
+    ''' A Box Plot of a tag with dark samples only, while every sample lies in the light (07:00 to
+    ''' 19:00), has no column; its printed page still shows the y axis inside the margins.
+    ''' </summary>
+    <Fact>
+    Public Sub BoxPlotWithoutColumnsPrints()
+        Dim B As Bench = TestData.LoadBench(TestData.WriteCdta(TestData.NewFolder(), "bn"))
+        B.DataFiles.C("bn").Data.Labels(1).Add("Fed")
+        B.AllLabels.Add("Fed")
+        B.CreateForm(Bench.DataFormType.BoxPlot, New List(Of String) From {"bn"}, New List(Of String) From {"Fed"}, CdtaMeasurementsEnum.Meta_VO2)
+        Dim P As BoxPlotForm = B.DataForms.Last
+        P.optLDDark.Checked = True
+        ' The page as the print document hands it to the form, with one-inch margins.
+        Dim Document As Object = GetType(DataForm).GetProperty("myDoc", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(P)
+        Dim Page As New Bitmap(850, 1100)
+        Dim Args As New Printing.PrintPageEventArgs(Graphics.FromImage(Page), New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
+        GetType(Printing.PrintDocument).GetMethod("OnPrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Document, {Args})
+        Assert.Equal(Color.Black.ToArgb, Page.GetPixel(175, 500).ToArgb)
     End Sub
 
     ''' <summary>
