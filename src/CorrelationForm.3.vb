@@ -28,8 +28,9 @@ Partial Public Class CorrelationForm
                 _Files.Add(File)
                 treeSubjects.Nodes.Add(File, File, "Root", "Root") ' Add the base level folder for each file
                 If DataMode = DataType.Subject Then
-                    ' Populate the listbox for subjects
-                    _Subjects.Clear()
+                    ' Populate the listbox for subjects; the list is emptied at the first file only,
+                    ' so it holds the subjects of every file.
+                    If _Files.Count = 1 Then _Subjects.Clear()
                     For Each intSubject As Integer In Bench.DataFiles.C(File).Data.Subjects
                         _Subjects.Add(New Bench.SubjectAddress(File, intSubject))
                         ' The node key is the subject index as text, and the shown text is its
@@ -277,8 +278,8 @@ Partial Public Class CorrelationForm
 
         Private Sub CalcSpans()
             Dim boolThinking As Boolean = Thinking
-            Dim sngXRange As Integer = statX.Max - statX.Min
-            Dim sngYRange As Integer = statY.Max - statY.Min
+            Dim sngXRange As Single = statX.Max - statX.Min
+            Dim sngYRange As Single = statY.Max - statY.Min
 
             ' Find the relevent X range
             If statX.Min = Nothing And statX.Max = Nothing Then
@@ -287,9 +288,10 @@ Partial Public Class CorrelationForm
                 xMin = -1
                 xMax = 1
             ElseIf xSpan = Nothing Then  ' no span yet, so pad the min/max by 5% of their own values
-                ' For a min of 20 and a max of 40 this gives 19 to 42.
-                xMin = statX.Min - 0.05 * statX.Min
-                xMax = statX.Max + 0.05 * statX.Max
+                ' For a min of 20 and a max of 40 this gives 19 to 42. The sizes are used, so
+                ' negative values are padded outward too: -40 to -20 gives -42 to -19.
+                xMin = statX.Min - 0.05 * Math.Abs(statX.Min)
+                xMax = statX.Max + 0.05 * Math.Abs(statX.Max)
             Else                        ' or -5% to 105% of the relevent x range
                 ' For a min of 20 and a max of 40 the range is 20, so each end moves by 1, giving
                 ' 19 to 41.
@@ -301,9 +303,9 @@ Partial Public Class CorrelationForm
             If statY.Min = Nothing And statY.Max = Nothing Then
                 yMin = -1
                 yMax = 1
-            ElseIf xSpan = Nothing Then  ' no span yet, so pad the min/max by 5% of their own values
-                yMin = statY.Min - 0.05 * statY.Min
-                yMax = statY.Max + 0.05 * statY.Max
+            ElseIf ySpan = Nothing Then  ' no span yet, so pad the min/max by 5% of their own values
+                yMin = statY.Min - 0.05 * Math.Abs(statY.Min)
+                yMax = statY.Max + 0.05 * Math.Abs(statY.Max)
             Else                        ' or -5% to 105% of the relevent y range
                 yMin = statY.Min - 0.05 * sngYRange
                 yMax = statY.Max + 0.05 * sngYRange
@@ -319,24 +321,24 @@ Partial Public Class CorrelationForm
             numYMin.Increment = numYMax.Increment
             numXMin.Increment = numXMax.Increment
 
-            ' The limits are widened before the values are set, because a NumericUpDown throws
-            ' when its Value is set outside Minimum and Maximum.
-            If statY.Max > numYMax.Maximum Then
+            ' The limits are widened to the padded values before those are set, because a
+            ' NumericUpDown throws when its Value is set outside Minimum and Maximum.
+            If yMax > numYMax.Maximum Then
                 numYMax.Maximum = yMax
                 numYMin.Maximum = yMax
             End If
 
-            If statX.Max > numXMax.Maximum Then
+            If xMax > numXMax.Maximum Then
                 numXMax.Maximum = xMax
                 numXMin.Maximum = xMax
             End If
 
-            If statY.Min < numYMin.Minimum Then
+            If yMin < numYMin.Minimum Then
                 numYMax.Minimum = yMin
                 numYMin.Minimum = yMin
             End If
 
-            If statX.Min < numXMin.Minimum Then
+            If xMin < numXMin.Minimum Then
                 numXMax.Minimum = xMin
                 numXMin.Minimum = xMin
             End If
@@ -544,8 +546,10 @@ Partial Public Class CorrelationForm
 
         Private Sub ResetXScale(ByVal sender As Object, ByVal e As System.EventArgs)
             ' Thinking suppresses the repaints from the individual value changes, leaving one
-            ' repaint at the end.
+            ' repaint at the end. The fields are set first, as in CalcSpans, so the handlers'
+            ' checks against the other limit pass whatever the current range is.
             Thinking = True
+            xMax = xAutoMax : xMin = xAutoMin
             numXMax.Value = xAutoMax
             numXMin.Value = xAutoMin
             numXTicks.Value = 0
@@ -583,8 +587,10 @@ Partial Public Class CorrelationForm
 
         Private Sub ResetYScale(ByVal sender As Object, ByVal e As System.EventArgs)
             ' Thinking suppresses the repaints from the individual value changes, leaving one
-            ' repaint at the end.
+            ' repaint at the end. The fields are set first, as in CalcSpans, so the handlers'
+            ' checks against the other limit pass whatever the current range is.
             Thinking = True
+            yMax = yAutoMax : yMin = yAutoMin
             numYMax.Value = yAutoMax
             numYMin.Value = yAutoMin
             numYTicks.Value = 0

@@ -18,8 +18,10 @@ Partial Public Class CorrelationForm
 
         ' A value of zero picks one interval per 55 pixels, so a 550-pixel width gives 10
         ' intervals and 11 ticks. Otherwise N ticks need N - 1 intervals, because the loop draws
-        ' both ends.
+        ' both ends. At least one interval is drawn, so a narrow plot or a count of one never
+        ' divides by zero.
         f = IIf(numXTicks.Value = 0, Space.Width / 55, CInt(numXTicks.Value) - 1)
+        If f < 1 Then f = 1
         For i As Integer = 0 To f
             pct = i / f
             X = ToX(pct * xSpan + xMin)
@@ -35,6 +37,7 @@ Partial Public Class CorrelationForm
 
         ' Same rule as the X axis, with one interval per 20 pixels of height.
         f = IIf(numYTicks.Value = 0, Space.Height / 20, CInt(numYTicks.Value) - 1)
+        If f < 1 Then f = 1
         For i As Integer = 0 To f
             pct = i / f
             Y = ToY(pct * ySpan + yMin)
@@ -332,17 +335,18 @@ Partial Public Class CorrelationForm
             If ayStd > Space.Height Then ayStd = Space.Height
 
             ' Band i spans the mean ± i SD. At alpha 32 the bands overlap, so the middle darkens
-            ' with each band. The branches clip a band that runs past the top or bottom edge.
+            ' with each band. The branches clip a band that runs past the top or bottom edge, or
+            ' past both.
             For i As Integer = 1 To bars
                 If cY - (i * ayStd) < Space.Y Then
-                    g.FillRectangle(New Pen(Color.FromArgb(32, 192, 192, 192)).Brush, Space.X, Space.Y, Space.Width, (2 * i * ayStd) - (Space.Y - (cY - (i * ayStd))))
+                    g.FillRectangle(New Pen(Color.FromArgb(32, 192, 192, 192)).Brush, Space.X, Space.Y, Space.Width, Math.Min((2 * i * ayStd) - (Space.Y - (cY - (i * ayStd))), Space.Height))
                 ElseIf cY + (i * ayStd) > Space.Y + Space.Height Then
                     g.FillRectangle(New Pen(Color.FromArgb(32, 192, 192, 192)).Brush, Space.X, cY - (i * ayStd), Space.Width, (Space.Y + Space.Height) - (cY - (i * ayStd)))
                 ElseIf cY + (i * ayStd) <= Space.Y + Space.Height And cY - (i * ayStd) >= Space.Y Then
                     g.FillRectangle(New Pen(Color.FromArgb(32, 192, 192, 192)).Brush, Space.X, Math.Max(cY - (i * ayStd), Space.Y), Space.Width, (2 * i * ayStd))
                 End If
                 If cX - (i * axStd) < Space.X Then
-                    g.FillRectangle(New Pen(Color.FromArgb(32, 192, 192, 192)).Brush, Space.X, Space.Y, (2 * i * axStd) - (Space.X - (cX - (i * axStd))), Space.Height)
+                    g.FillRectangle(New Pen(Color.FromArgb(32, 192, 192, 192)).Brush, Space.X, Space.Y, Math.Min((2 * i * axStd) - (Space.X - (cX - (i * axStd))), Space.Width), Space.Height)
                 ElseIf cX + (i * axStd) > Space.X + Space.Width Then
                     g.FillRectangle(New Pen(Color.FromArgb(32, 192, 192, 192)).Brush, cX - (i * axStd), Space.Y, (Space.X + Space.Width) - (cX - (i * axStd)), Space.Height)
                 ElseIf cX + (i * axStd) <= Space.X + Space.Width And cX - (i * axStd) >= Space.X Then
@@ -434,10 +438,11 @@ Partial Public Class CorrelationForm
                 col1 = Color.FromArgb(sngAlpha, red, green, 0)
 
             Case Colorization.Time
-                ' The record number is taken as its position in the run. Blue ramps from 127 to
-                ' 255 over the first third, then red ramps from 0 to 255. Example: pct 0.5 gives
-                ' blue 255 and red about 65.
-                pct = Record / _XData(Subject).Count
+                ' The record number is taken as its position in the run, up to the subject's last
+                ' record number; records may be missing, so the count is not used. Blue ramps from
+                ' 127 to 255 over the first third, then red ramps from 0 to 255. Example: pct 0.5
+                ' gives blue 255 and red about 65.
+                pct = Record / _XData(Subject).Keys(_XData(Subject).Count - 1)
                 blue = 127 + IIf(pct >= 0.33, 128, (pct / 0.33) * 128)
                 red = IIf(pct <= 0.33, 0, ((pct - 0.33) / 0.67) * 255)
 

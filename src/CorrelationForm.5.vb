@@ -28,7 +28,9 @@ Partial Public Class CorrelationForm
 #End Region
 
 #Region "Class Variables"
-
+    ' The last graph put on the clipboard. Under Mono the clipboard keeps the bitmap itself and
+    ' reads it when something pastes, so it is disposed only when the next copy replaces it.
+    Private imgCopied As Bitmap
 
 #End Region
 #Region "Graph Display"
@@ -69,22 +71,25 @@ Partial Public Class CorrelationForm
         ' DrawToBitmap paints the control again, so the copy holds the same graph as the screen.
         picGraph.DrawToBitmap(tmpImg, New Rectangle(0, 0, picGraph.Width, picGraph.Height))
         My.Computer.Clipboard.SetImage(tmpImg)
+        If imgCopied IsNot Nothing Then imgCopied.Dispose()
+        imgCopied = tmpImg
     End Sub
 
     Private Sub SaveGraph(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuSave.Click
         If saveGraphDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim tmpImg As New Bitmap(picGraph.Width, picGraph.Height)
-            picGraph.DrawToBitmap(tmpImg, New Rectangle(0, 0, picGraph.Width, picGraph.Height))
-            ' FilterIndex starts at 1 and follows the dialog's filter order. Any other index
-            ' writes no file.
-            Select Case saveGraphDialog.FilterIndex
-                Case 1
-                    tmpImg.Save(saveGraphDialog.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
-                Case 2
-                    tmpImg.Save(saveGraphDialog.FileName, System.Drawing.Imaging.ImageFormat.Gif)
-                Case 3
-                    tmpImg.Save(saveGraphDialog.FileName, System.Drawing.Imaging.ImageFormat.Png)
-            End Select
+            Using tmpImg As New Bitmap(picGraph.Width, picGraph.Height)
+                picGraph.DrawToBitmap(tmpImg, New Rectangle(0, 0, picGraph.Width, picGraph.Height))
+                ' FilterIndex starts at 1 and follows the dialog's filter order. Any other index
+                ' writes no file.
+                Select Case saveGraphDialog.FilterIndex
+                    Case 1
+                        tmpImg.Save(saveGraphDialog.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
+                    Case 2
+                        tmpImg.Save(saveGraphDialog.FileName, System.Drawing.Imaging.ImageFormat.Gif)
+                    Case 3
+                        tmpImg.Save(saveGraphDialog.FileName, System.Drawing.Imaging.ImageFormat.Png)
+                End Select
+            End Using
         End If
     End Sub
 
@@ -95,10 +100,11 @@ Partial Public Class CorrelationForm
     End Sub
 
     Private Sub PrintPreview(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuPrintPreview.Click
-        Dim dlgPreview As New PrintPreviewDialog()
-        dlgPreview.Document = myDoc
-        myDoc.PrintController = New Drawing.Printing.StandardPrintController()
-        dlgPreview.ShowDialog()
+        Using dlgPreview As New PrintPreviewDialog()
+            dlgPreview.Document = myDoc
+            myDoc.PrintController = New Drawing.Printing.StandardPrintController()
+            dlgPreview.ShowDialog()
+        End Using
     End Sub
 
     Private Sub PrintGraph(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuPrint.Click

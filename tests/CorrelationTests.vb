@@ -45,4 +45,62 @@ Public Class CorrelationTests
         F.Close()
     End Sub
 
+    ''' <summary>
+    ''' Time colouring when Mouse1 has no sample in the first record, so its records are numbered 2
+    ''' and 3: the last one is coloured as the last record, red and blue in full.
+    ''' </summary>
+    <Fact>
+    Public Sub TimeColouringReachesTheLastRecordWhenRecordsAreMissing()
+        Dim File As String = TestData.WriteCdta(TestData.NewFolder())
+        Dim Rec As New CdtaRecordV558(True)
+        Dim iFile As Integer = FreeFile()
+        FileOpen(iFile, File, OpenMode.Random, OpenAccess.ReadWrite, OpenShare.Default, 10544)
+        FileGet(iFile, Rec, 2)
+        Rec.DateTime(0) = #12/30/1899#
+        FilePut(iFile, Rec, 2)
+        FileClose(iFile)
+        Dim B As Bench = TestData.LoadBench(File)
+        B.mnuNewCorrelation.PerformClick()
+        Dim F As CorrelationForm = B.DataForms.OfType(Of CorrelationForm).Last
+        F.cboX.SelectedItem = B.MeasurementName(CdtaMeasurementsEnum.Meta_RER)
+        F.cboY.SelectedItem = B.MeasurementName(CdtaMeasurementsEnum.Meta_Heat)
+        F.chkBestLine.Checked = False
+        F.treeSubjects.Nodes("run").Nodes("0").Checked = True
+        ' A paint that fails brings up a dialog: the error, or the save prompt of the program closing.
+        Assert.Empty(Dialogs.Answer(Sub() F.optColorTime.Checked = True))
+        Dim Picture As New Bitmap(F.picGraph.Width, F.picGraph.Height)
+        F.picGraph.DrawToBitmap(Picture, New Rectangle(Point.Empty, Picture.Size))
+        ' Record 3 is RER 52 and HEAT 49, drawn in the plot 75 px from the left and 45 from the top.
+        Dim Width As Integer = F.picGraph.Width - 105, Height As Integer = F.picGraph.Height - 82
+        Dim Dot As Color = Picture.GetPixel(75 + Width * (52 - F.numXMin.Value) / (F.numXMax.Value - F.numXMin.Value),
+                                            45 + Height - Height * (49 - F.numYMin.Value) / (F.numYMax.Value - F.numYMin.Value))
+        Assert.Equal({255, 255}, {Dot.R, Dot.B})
+        Assert.True(Dot.G < 255)
+        F.Close()
+    End Sub
+
+    ''' <summary>
+    ''' A custom measurement of 745 times VO2 on Y: Mouse2's values 83440 to 99830 stay below the
+    ''' scale boxes' maximum of 100000, but the limit padded by 5% of the range, 100649.5, does not.
+    ''' </summary>
+    <Fact>
+    Public Sub ScaleBoxesWidenToThePaddedLimit()
+        Dim B As Bench = TestData.LoadBench(TestData.WriteCdta(TestData.NewFolder()))
+        With B.Main
+            .tabsData.SelectedTab = .tabMeasurements
+            .txtCustomName.Text = "Scaled VO2"
+            .txtCustomEqn.Text = "X*745"
+            .cboCustomX.SelectedIndex = .cboCustomX.Items.IndexOf(CDTA.Lookup.Names(CdtaMeasurementsEnum.Meta_VO2))
+            Dialogs.Answer(Sub() .cmdGenerateMeasurements.PerformClick())
+        End With
+        B.mnuNewCorrelation.PerformClick()
+        Dim F As CorrelationForm = B.DataForms.OfType(Of CorrelationForm).Last
+        F.cboX.SelectedItem = B.MeasurementName(CdtaMeasurementsEnum.Meta_RER)
+        F.cboY.SelectedItem = "Scaled VO2"
+        F.treeSubjects.Nodes("run").Nodes("1").Checked = True
+        Assert.Equal(100649.5D, F.numYMax.Value)
+        Assert.Equal(82620.5D, F.numYMin.Value)
+        F.Close()
+    End Sub
+
 End Class
