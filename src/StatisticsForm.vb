@@ -29,6 +29,11 @@ Public Class StatisticsForm
     Private _PivotPoint As Object
     Private alLightDark As AmbientLightEnum = AmbientLightEnum.Unknown
     Private strTitle As String
+    ''' <summary>
+    ''' The measurements SetupGrid lists, in the order of the measurement dropdown entries; the
+    ''' dropdown skips some file types, so its index is not a position in Bench.AllMeasurements.
+    ''' </summary>
+    Private _Measurements As New List(Of Integer)
 
     Public Sub New()
         InitializeComponent()
@@ -84,7 +89,7 @@ Public Class StatisticsForm
         Me.New()
 
         _PivotMode = PivotType.Measurements
-        _PivotPoint = Bench.AllMeasurements.IndexOf(Measurement)
+        _PivotPoint = _Measurements.IndexOf(Measurement)
 
         SetupGrid()
     End Sub
@@ -96,9 +101,12 @@ Public Class StatisticsForm
     Public Sub SetupGrid()
         gridStats.Rows.Clear()
         cboPivot.Items.Clear()
+        _Measurements.Clear()
 
         Dim sa As Bench.SubjectAddress
-        Dim var As CdtaMeasurementsEnum
+        ' Measurements of every file type pass through here, so this is a plain number; an enum
+        ' value outside CdtaMeasurementsEnum cannot be shown in the key column.
+        Dim var As Integer
         Dim r As DataGridViewRow
         Dim S As String
         Dim L As String
@@ -130,6 +138,7 @@ Public Class StatisticsForm
                     Case Else : Continue For
                 End Select
                 cboPivot.Items.Add(Bench.MeasurementName(var))
+                _Measurements.Add(var)
             Next var
 
         ElseIf _PivotMode = PivotType.Subjects Then 'setup one row for each measurement
@@ -143,6 +152,7 @@ Public Class StatisticsForm
                 r.Cells(colHeader.Index).Value = Bench.MeasurementName(var)
                 r.Cells(colKey.Index).Value = var
                 gridStats.Rows.Add(r)
+                _Measurements.Add(var)
             Next
 
             If _SubjectMode = SubjectType.Subject Then 'add entry to the dropdown for each subject
@@ -186,9 +196,9 @@ Public Class StatisticsForm
 
         If _PivotMode = PivotType.Measurements Then
             Dim sa As Bench.SubjectAddress
-            ' The dropdown index is read as a position in Bench.AllMeasurements, so the dropdown
-            ' entries must keep the order of that list.
-            lngMeasurement = Bench.AllMeasurements(cboPivot.SelectedIndex)
+            ' The dropdown index is read as a position in _Measurements, which SetupGrid fills
+            ' with the dropdown entries.
+            lngMeasurement = _Measurements(cboPivot.SelectedIndex)
             For Each dr In gridStats.Rows
                 lstData.Clear()
                 u = ""
@@ -387,7 +397,7 @@ CleanUp2:
                 _PivotMode = PivotType.Measurements
                 colBox.Visible = (_SubjectMode = SubjectType.Subject)
                 colHistogram.Visible = (_SubjectMode = SubjectType.Subject)
-                _PivotPoint = Bench.AllMeasurements.IndexOf(gridStats.Item(colKey.Index, e.RowIndex).Value)
+                _PivotPoint = _Measurements.IndexOf(gridStats.Item(colKey.Index, e.RowIndex).Value)
             End If
             SetupGrid()
             Exit Sub
@@ -413,7 +423,7 @@ CleanUp2:
             ElseIf _PivotMode = PivotType.Measurements Then
                 sa.File = CType(gridStats.Item(colKey.Index, e.RowIndex).Value, Bench.SubjectAddress).File
                 sa.Cage = CType(gridStats.Item(colKey.Index, e.RowIndex).Value, Bench.SubjectAddress).Cage
-                lngMeasurement = Bench.AllMeasurements(cboPivot.SelectedIndex)
+                lngMeasurement = _Measurements(cboPivot.SelectedIndex)
 
                 Select Case e.ColumnIndex
                     Case colTimeGraph.Index
@@ -443,7 +453,7 @@ CleanUp2:
                     Case colBox.Index
                         Dim bp As New BoxPlotForm(Bench.AllLabels, lngMeasurement, String.Empty)
                     Case colHistogram.Index
-                        Dim h As New HistogramForm(Bench.AllLabels, lngMeasurement, CType(22, AmbientLightEnum))
+                        Dim h As New HistogramForm(Bench.AllLabels, lngMeasurement, alLightDark)
                 End Select
             End If
         End If
