@@ -262,8 +262,9 @@ Public Class ViewForm
         gridData.Columns.Add(colDateTime)
         gridData.Columns.Add(colLightDark)
 
-        ' Statistics are turned off while all subjects are shown at once.
-        tbNewStatistics.Enabled = Not (chkAllSubjects.Enabled And chkAllSubjects.Checked)
+        ' Statistics are turned off for balance data and while all subjects are shown at once.
+        ' The pivot is read rather than chkAllSubjects.Enabled, which is only updated below.
+        tbNewStatistics.Enabled = strCurrentExtension <> ".BDTA" And Not (PivotPoint = PivotType.Subjects And chkAllSubjects.Checked)
 
         Select Case strCurrentExtension
             Case ".CDTA", ".MDTA", ".ADTA", ".FDTA"
