@@ -498,8 +498,8 @@ Public Class MealForm
         ' This event mainly handles setting whether a Feeder has Enabled or Disabled. Another
         ' Function will populate the Details Table based on these settings
 
-        ' Exit if not a click in the View column
-        If e.ColumnIndex <> colEnabled.DisplayIndex Then Exit Sub
+        ' Exit if not a click in the View column, or a click on its header (row -1)
+        If e.ColumnIndex <> colEnabled.DisplayIndex Or e.RowIndex < 0 Then Exit Sub
 
         ' Reverse the Enable Setting
         Dim flgEnabled As Boolean = gridSummary.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
