@@ -950,10 +950,15 @@ Public Class BoxPlotForm
         picGraph.Refresh()
     End Sub
 
+    ' The last graph put on the clipboard. Under Mono the clipboard keeps the bitmap itself and
+    ' reads it when something pastes, so it is disposed only when the next copy replaces it.
+    Private imgCopied As Bitmap
     Private Sub CopyGraph(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuCopy.Click
         Dim GraphToBitmap As New Bitmap(picGraph.Width, picGraph.Height)
         picGraph.DrawToBitmap(GraphToBitmap, New Rectangle(0, 0, picGraph.Width, picGraph.Height))
         My.Computer.Clipboard.SetImage(GraphToBitmap)
+        If imgCopied IsNot Nothing Then imgCopied.Dispose()
+        imgCopied = GraphToBitmap
     End Sub
 
     Private Sub SaveGraph(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuSave.Click
@@ -984,6 +989,7 @@ Public Class BoxPlotForm
         dlgPreview.Document = myDoc
         myDoc.PrintController = New Drawing.Printing.StandardPrintController
         dlgPreview.ShowDialog()
+        dlgPreview.Dispose()
     End Sub
 
     Private Sub PrintGraph(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuPrint.Click

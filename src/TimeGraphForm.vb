@@ -1514,6 +1514,9 @@ Public Class TimeGraphForm
 #End Region
 
 #Region "Exports"
+    ' The last graph put on the clipboard. Under Mono the clipboard keeps the bitmap itself and
+    ' reads it when something pastes, so it is disposed only when the next copy replaces it.
+    Private imgCopied As Bitmap
     ''' <summary>
     ''' DrawToBitmap captures the graph at screen size, with crosshairs and zoom bands as currently
     ''' shown.
@@ -1522,6 +1525,8 @@ Public Class TimeGraphForm
         Dim tmpImage As New Bitmap(picGraph.Width, picGraph.Height)
         picGraph.DrawToBitmap(tmpImage, New Rectangle(0, 0, picGraph.Width, picGraph.Height))
         My.Computer.Clipboard.SetImage(tmpImage)
+        If imgCopied IsNot Nothing Then imgCopied.Dispose()
+        imgCopied = tmpImage
     End Sub
     Private Sub SaveGraph(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuSave.Click
         If saveGraphDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -1552,6 +1557,7 @@ Public Class TimeGraphForm
         tmpDialog.Document = myDoc
         myDoc.PrintController = New Drawing.Printing.StandardPrintController
         tmpDialog.ShowDialog()
+        tmpDialog.Dispose()
     End Sub
     Private Sub PrintGraph(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuPrint.Click
         Dim tmpDialog As New PrintDialog
