@@ -68,8 +68,7 @@ Public Class CorrelationTests
         F.treeSubjects.Nodes("run").Nodes("0").Checked = True
         ' A paint that fails brings up a dialog: the error, or the save prompt of the program closing.
         Assert.Empty(Dialogs.Answer(Sub() F.optColorTime.Checked = True))
-        Dim Picture As New Bitmap(F.picGraph.Width, F.picGraph.Height)
-        F.picGraph.DrawToBitmap(Picture, New Rectangle(Point.Empty, Picture.Size))
+        Dim Picture As Bitmap = TestData.Drawn(F.picGraph)
         ' Record 3 is RER 52 and HEAT 49, drawn in the plot 75 px from the left and 45 from the top.
         Dim Width As Integer = F.picGraph.Width - 105, Height As Integer = F.picGraph.Height - 82
         Dim Dot As Color = Picture.GetPixel(75 + Width * (52 - F.numXMin.Value) / (F.numXMax.Value - F.numXMin.Value),

@@ -15,8 +15,7 @@ Public Class GraphTests
         G.chkDrawPoints.Checked = True
         Assert.Equal(5.9D, G.numYMin.Value, 3)
         Assert.Equal(140.1D, G.numYMax.Value, 3)
-        Dim Picture As New Bitmap(G.picGraph.Width, G.picGraph.Height)
-        G.picGraph.DrawToBitmap(Picture, New Rectangle(Point.Empty, Picture.Size))
+        Dim Picture As Bitmap = TestData.Drawn(G.picGraph)
         Dim Width As Integer = G.picGraph.Width - 105, Height As Integer = G.picGraph.Height - 97
         For Cage As Integer = 0 To 1
             For Dataset As Integer = 1 To 3
@@ -28,14 +27,12 @@ Public Class GraphTests
         ' A graph only a few pixels high, as in a small window with the settings drawer open,
         ' still gets a tick at the foot of its y axis.
         G.picGraph.Height = 100
-        Picture = New Bitmap(G.picGraph.Width, G.picGraph.Height)
-        G.picGraph.DrawToBitmap(Picture, New Rectangle(Point.Empty, Picture.Size))
+        Picture = TestData.Drawn(G.picGraph)
         Assert.Equal(Color.Black.ToArgb, Picture.GetPixel(72, 48).ToArgb)
         ' A narrow graph on the time axis still gets a tick at the start of its x axis.
         G.optXTime.Checked = True
         G.picGraph.Size = New Size(130, 300)
-        Picture = New Bitmap(G.picGraph.Width, G.picGraph.Height)
-        G.picGraph.DrawToBitmap(Picture, New Rectangle(Point.Empty, Picture.Size))
+        Picture = TestData.Drawn(G.picGraph)
         Assert.Equal(Color.Black.ToArgb, Picture.GetPixel(75, 252).ToArgb)
     End Sub
 
@@ -57,8 +54,7 @@ Public Class GraphTests
         Mouse(G.picGraph, "OnMouseUp", 200, Middle - 10)
         Assert.Equal(5.9D, G.numYMin.Value, 3)
         Assert.Equal(140.1D, G.numYMax.Value, 3)
-        Dim Picture As New Bitmap(G.picGraph.Width, G.picGraph.Height)
-        G.picGraph.DrawToBitmap(Picture, New Rectangle(Point.Empty, Picture.Size))
+        Dim Picture As Bitmap = TestData.Drawn(G.picGraph)
         Assert.Equal(Color.DarkSlateGray.ToArgb, Picture.GetPixel(5, Middle - 10).ToArgb)
     End Sub
 
@@ -81,8 +77,7 @@ Public Class GraphTests
         Assert.Equal(New Single() {3, 123, 11, 112, 117.5, 123, 128.5, 134, 0}, P.dgvInfo.Rows.Cast(Of DataGridViewRow).Select(Function(Row) CSng(Row.Cells(1).Value)))
         ' A plot area only a few pixels high still gets its y axis.
         P.picGraph.Height = 80
-        Dim Picture As New Bitmap(P.picGraph.Width, P.picGraph.Height)
-        P.picGraph.DrawToBitmap(Picture, New Rectangle(Point.Empty, Picture.Size))
+        Dim Picture As Bitmap = TestData.Drawn(P.picGraph)
         Assert.Equal(Color.Black.ToArgb, Picture.GetPixel(75, 46).ToArgb)
     End Sub
 

@@ -41,8 +41,7 @@ Public Class HistogramTests
         Assert.Equal(27D, H.numYMax.Value)
         ' A graph only a few pixels high still gets a tick at the foot of its y axis.
         H.picGraph.Height = 90
-        Dim Picture As New Bitmap(H.picGraph.Width, H.picGraph.Height)
-        H.picGraph.DrawToBitmap(Picture, New Rectangle(Point.Empty, Picture.Size))
+        Dim Picture As Bitmap = TestData.Drawn(H.picGraph)
         Assert.Equal(Color.Black.ToArgb, Picture.GetPixel(47, 51).ToArgb)
         H.Close()
     End Sub
@@ -67,8 +66,7 @@ Public Class HistogramTests
         H.optLDLight.Checked = True
         H.optRelative.Checked = True
         Assert.Equal(100D, H.numYMax.Value)
-        Dim Picture As New Bitmap(H.picGraph.Width, H.picGraph.Height)
-        H.picGraph.DrawToBitmap(Picture, New Rectangle(Point.Empty, Picture.Size))
+        Dim Picture As Bitmap = TestData.Drawn(H.picGraph)
         Assert.Contains(Enumerable.Range(51, H.picGraph.Width - 82).Select(Function(X) Picture.GetPixel(X, 47).ToArgb), Function(Argb) Argb <> Color.White.ToArgb)
         H.Close()
     End Sub

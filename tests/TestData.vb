@@ -141,6 +141,14 @@ Public Module TestData
     End Function
 
     ''' <summary>
+    ''' The graph as the window paints it.
+    ''' </summary>
+    Public Function Drawn(ByVal Graph As PictureBox) As Bitmap
+        Drawn = New Bitmap(Graph.Width, Graph.Height)
+        Graph.DrawToBitmap(Drawn, New Rectangle(Point.Empty, Drawn.Size))
+    End Function
+
+    ''' <summary>
     ''' Runs the message loop until the condition holds (at most 30 seconds).
     ''' </summary>
     Public Sub Pump(ByVal Condition As Func(Of Boolean))
