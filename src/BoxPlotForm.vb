@@ -950,15 +950,10 @@ Public Class BoxPlotForm
         picGraph.Refresh()
     End Sub
 
-    ' The last graph put on the clipboard. Under Mono the clipboard keeps the bitmap itself and
-    ' reads it when something pastes, so it is disposed only when the next copy replaces it.
-    Private imgCopied As Bitmap
     Private Sub CopyGraph(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuCopy.Click
         Dim GraphToBitmap As New Bitmap(picGraph.Width, picGraph.Height)
         picGraph.DrawToBitmap(GraphToBitmap, New Rectangle(0, 0, picGraph.Width, picGraph.Height))
-        My.Computer.Clipboard.SetImage(GraphToBitmap)
-        If imgCopied IsNot Nothing Then imgCopied.Dispose()
-        imgCopied = GraphToBitmap
+        CopyImage(GraphToBitmap)
     End Sub
 
     Private Sub SaveGraph(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuSave.Click

@@ -28,9 +28,7 @@ Partial Public Class CorrelationForm
 #End Region
 
 #Region "Class Variables"
-    ' The last graph put on the clipboard. Under Mono the clipboard keeps the bitmap itself and
-    ' reads it when something pastes, so it is disposed only when the next copy replaces it.
-    Private imgCopied As Bitmap
+
 
 #End Region
 #Region "Graph Display"
@@ -70,9 +68,7 @@ Partial Public Class CorrelationForm
         Dim tmpImg As New Bitmap(picGraph.Width, picGraph.Height)
         ' DrawToBitmap paints the control again, so the copy holds the same graph as the screen.
         picGraph.DrawToBitmap(tmpImg, New Rectangle(0, 0, picGraph.Width, picGraph.Height))
-        My.Computer.Clipboard.SetImage(tmpImg)
-        If imgCopied IsNot Nothing Then imgCopied.Dispose()
-        imgCopied = tmpImg
+        CopyImage(tmpImg)
     End Sub
 
     Private Sub SaveGraph(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuSave.Click

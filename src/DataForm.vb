@@ -80,6 +80,17 @@ Public Class DataForm
         My.Computer.Clipboard.SetText(strClipboard)
     End Sub
 
+    ''' <summary>
+    ''' Puts a graph on the clipboard. Under Mono the clipboard keeps the bitmap itself and reads it
+    ''' when something pastes, so the last one copied is disposed only when the next replaces it.
+    ''' </summary>
+    Protected Sub CopyImage(ByVal Image As Bitmap)
+        My.Computer.Clipboard.SetImage(Image)
+        If imgCopied IsNot Nothing Then imgCopied.Dispose()
+        imgCopied = Image
+    End Sub
+    Private Shared imgCopied As Bitmap
+
     Protected Sub SaveGrid(ByVal Grid As DataGridView)
         Dim strDelimiter As String = ","
         'Use SaveFile dialog box here

@@ -1409,16 +1409,11 @@ Public Class HistogramForm
 #End Region
 
 #Region "Export"
-    ' The last graph put on the clipboard. Under Mono the clipboard keeps the bitmap itself and
-    ' reads it when something pastes, so it is disposed only when the next copy replaces it.
-    Private imgCopied As Bitmap
     Private Sub CopyGraph(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuCopy.Click
         Dim bmpExport As Bitmap = New Bitmap(picGraph.Width, picGraph.Height)
         ' Captures the graph at its on-screen size.
         picGraph.DrawToBitmap(bmpExport, New Rectangle(0, 0, picGraph.Width, picGraph.Height))
-        My.Computer.Clipboard.SetImage(bmpExport)
-        If imgCopied IsNot Nothing Then imgCopied.Dispose()
-        imgCopied = bmpExport
+        CopyImage(bmpExport)
     End Sub
 
     Private Sub SaveGraph(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuSave.Click

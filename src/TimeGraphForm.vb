@@ -1514,9 +1514,6 @@ Public Class TimeGraphForm
 #End Region
 
 #Region "Exports"
-    ' The last graph put on the clipboard. Under Mono the clipboard keeps the bitmap itself and
-    ' reads it when something pastes, so it is disposed only when the next copy replaces it.
-    Private imgCopied As Bitmap
     ''' <summary>
     ''' DrawToBitmap captures the graph at screen size, with crosshairs and zoom bands as currently
     ''' shown.
@@ -1524,9 +1521,7 @@ Public Class TimeGraphForm
     Private Sub CopyGraph(ByVal sender As Object, ByVal e As EventArgs) Handles tmnuCopy.Click
         Dim tmpImage As New Bitmap(picGraph.Width, picGraph.Height)
         picGraph.DrawToBitmap(tmpImage, New Rectangle(0, 0, picGraph.Width, picGraph.Height))
-        My.Computer.Clipboard.SetImage(tmpImage)
-        If imgCopied IsNot Nothing Then imgCopied.Dispose()
-        imgCopied = tmpImage
+        CopyImage(tmpImage)
     End Sub
     Private Sub SaveGraph(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmnuSave.Click
         If saveGraphDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
