@@ -317,7 +317,6 @@ Public Class DataFileCollection
         Try
             For i = 1 To thisCDTA.RecordCount
                 If cLoader.CancellationPending Then
-                    FileClose(iFile)
                     e.Cancel = True
                     Return
                 End If
@@ -380,7 +379,6 @@ Public Class DataFileCollection
         Try
             For i = 1 To thisBDTA.RecordCount
                 If bLoader.CancellationPending Then
-                    FileClose(iFile)
                     e.Cancel = True
                     Return
                 End If
@@ -423,7 +421,6 @@ Public Class DataFileCollection
         Try
             For i = 1 To thisMDTA.RecordCount
                 If mLoader.CancellationPending Then
-                    FileClose(iFile)
                     e.Cancel = True
                     Return
                 End If
@@ -465,7 +462,6 @@ Public Class DataFileCollection
         Try
             For i = 1 To thisADTA.RecordCount
                 If aLoader.CancellationPending Then
-                    FileClose(iFile)
                     e.Cancel = True
                     Return
                 End If
@@ -508,7 +504,6 @@ Public Class DataFileCollection
         Try
             For i = 1 To thisFDTA.RecordCount
                 If fLoader.CancellationPending Then
-                    FileClose(iFile)
                     e.Cancel = True
                     Return
                 End If
