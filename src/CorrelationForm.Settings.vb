@@ -152,7 +152,7 @@ Partial Public Class CorrelationForm
         ''' <summary>
         ''' Stores the selected measurements and reloads the data
         ''' </summary>
-        Private Sub Measurents_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboX.SelectedIndexChanged, cboY.SelectedIndexChanged
+        Private Sub Measurements_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboX.SelectedIndexChanged, cboY.SelectedIndexChanged
             ' An index of -1 means nothing is selected, so the previous measurement is kept.
             ' _Measurements runs parallel to the combo items.
             If cboX.SelectedIndex > -1 Then intXMeasurement = _Measurements(cboX.SelectedIndex)
