@@ -29,8 +29,8 @@ Partial Public Class CorrelationForm
             If chkVerticalLines.Checked And chkVerticalLines.Enabled Then
                 g.DrawLine(Pens.LightGray, X, Space.Y, X, Space.Y + Space.Height)
             End If
-            g.DrawLine(Pens.Black, X, Space.Y + Space.Height, X, Space.Y + Space.Height + 6)
-            g.DrawString(txt, modGlobals.PlotFont, Brushes.Black, X, Space.Y + Space.Height + 6 + 2, sf)
+            g.DrawLine(Pens.Black, X, Space.Y + Space.Height, X, Space.Y + Space.Height + X_TICK)
+            g.DrawString(txt, modGlobals.PlotFont, Brushes.Black, X, Space.Y + Space.Height + X_TICK + 2, sf)
         Next
 
         g.DrawString(cboX.Text & IIf(Len(strXUnits) > 0, " (" & strXUnits & ")", ""), modGlobals.PlotFont, Brushes.Black, Space.X + (Space.Width / 2), Space.Y + Space.Height + 22, sf)
@@ -45,8 +45,8 @@ Partial Public Class CorrelationForm
             If chkHorizontalLines.Checked And chkHorizontalLines.Enabled Then
                 g.DrawLine(Pens.LightGray, Space.X, Y, Space.X + Space.Width, Y)
             End If
-            g.DrawLine(Pens.Black, Space.X, Y, Space.X - 4, Y)
-            g.DrawString(txt, modGlobals.PlotFont, Brushes.Black, Space.X - 4 - 2, Y, vf)
+            g.DrawLine(Pens.Black, Space.X, Y, Space.X - Y_TICK, Y)
+            g.DrawString(txt, modGlobals.PlotFont, Brushes.Black, Space.X - Y_TICK - 2, Y, vf)
         Next
         g.DrawString(cboY.Text, modGlobals.PlotFont, Brushes.Black, Space.X - LEFT_BUFFER, Space.Y - TOP_BUFFER + IIf(Len(strYUnits) > 0, 6, 20))
         If Len(strYUnits) > 0 Then _
@@ -76,19 +76,19 @@ Partial Public Class CorrelationForm
             g.FillRectangle(New Pen(Color.FromArgb(224, 64, 255, 255)).Brush, 0, System.Math.Max(yZoom1, yZoom2), Space.X, 16)
             g.FillRectangle(New Pen(Color.FromArgb(224, 64, 255, 255)).Brush, 0, System.Math.Min(yZoom1, yZoom2) - 16, Space.X, 16)
 
-            g.DrawString(Format(FromY(System.Math.Max(yZoom1, yZoom2)), "0.###"), modGlobals.PlotFont, Brushes.Black, Space.X - 4 - 2, System.Math.Max(yZoom1, yZoom2) + 8, vf)
-            g.DrawString(Format(FromY(System.Math.Min(yZoom1, yZoom2)), "0.###"), modGlobals.PlotFont, Brushes.Black, Space.X - 4 - 2, System.Math.Min(yZoom1, yZoom2) - 8, vf)
+            g.DrawString(Format(FromY(System.Math.Max(yZoom1, yZoom2)), "0.###"), modGlobals.PlotFont, Brushes.Black, Space.X - Y_TICK - 2, System.Math.Max(yZoom1, yZoom2) + 8, vf)
+            g.DrawString(Format(FromY(System.Math.Min(yZoom1, yZoom2)), "0.###"), modGlobals.PlotFont, Brushes.Black, Space.X - Y_TICK - 2, System.Math.Min(yZoom1, yZoom2) - 8, vf)
 
         ElseIf xZoom1 <> xZoom2 And xZoom1 <> -1 And xZoom2 <> -1 Then
-            g.FillRectangle(New Pen(Color.FromArgb(96, 128, 255, 255)).Brush, System.Math.Min(xZoom1, xZoom2), Space.Y - TOP_BUFFER, System.Math.Max(xZoom1, xZoom2) - System.Math.Min(xZoom1, xZoom2), TOP_BUFFER + Space.Height + 6 + BOTTOM_BUFFER)
-            g.DrawLine(New Pen(Color.FromArgb(224, 64, 255, 255)), xZoom1, 0, xZoom1, TOP_BUFFER + Space.Height + 6 + BOTTOM_BUFFER)
-            g.DrawLine(New Pen(Color.FromArgb(224, 64, 255, 255)), xZoom2, 0, xZoom2, TOP_BUFFER + Space.Height + 6 + BOTTOM_BUFFER)
+            g.FillRectangle(New Pen(Color.FromArgb(96, 128, 255, 255)).Brush, System.Math.Min(xZoom1, xZoom2), Space.Y - TOP_BUFFER, System.Math.Max(xZoom1, xZoom2) - System.Math.Min(xZoom1, xZoom2), TOP_BUFFER + Space.Height + X_TICK + BOTTOM_BUFFER)
+            g.DrawLine(New Pen(Color.FromArgb(224, 64, 255, 255)), xZoom1, 0, xZoom1, TOP_BUFFER + Space.Height + X_TICK + BOTTOM_BUFFER)
+            g.DrawLine(New Pen(Color.FromArgb(224, 64, 255, 255)), xZoom2, 0, xZoom2, TOP_BUFFER + Space.Height + X_TICK + BOTTOM_BUFFER)
 
             g.FillRectangle(New Pen(Color.FromArgb(224, 64, 255, 255)).Brush, System.Math.Min(xZoom1, xZoom2) - 27, Space.Y + Space.Height, 55, 16)
-            g.FillRectangle(New Pen(Color.FromArgb(224, 64, 255, 255)).Brush, System.Math.Max(xZoom1, xZoom2) - 27, Space.Y + Space.Height + 6 + BOTTOM_BUFFER - 16, 55, 16)
+            g.FillRectangle(New Pen(Color.FromArgb(224, 64, 255, 255)).Brush, System.Math.Max(xZoom1, xZoom2) - 27, Space.Y + Space.Height + X_TICK + BOTTOM_BUFFER - 16, 55, 16)
 
             g.DrawString(Format(FromX(System.Math.Min(xZoom1, xZoom2)), "0.###"), modGlobals.PlotFont, Brushes.Black, System.Math.Min(xZoom1, xZoom2), Space.Y + Space.Height + 2, sf)
-            g.DrawString(Format(FromX(System.Math.Max(xZoom1, xZoom2)), "0.###"), modGlobals.PlotFont, Brushes.Black, System.Math.Max(xZoom1, xZoom2), Space.Y + Space.Height + 6 + BOTTOM_BUFFER - 14, sf)
+            g.DrawString(Format(FromX(System.Math.Max(xZoom1, xZoom2)), "0.###"), modGlobals.PlotFont, Brushes.Black, System.Math.Max(xZoom1, xZoom2), Space.Y + Space.Height + X_TICK + BOTTOM_BUFFER - 14, sf)
         End If
 
         ' The axes are drawn last so overlays and bands never cover them.

@@ -38,7 +38,7 @@ Partial Public Class CorrelationForm
         Space.Width = picGraph.Width - LEFT_BUFFER - RIGHT_BUFFER
         ' The extra 6 and 1 pixels are also subtracted when printing, so the screen and printed
         ' plot areas use the same vertical sizing.
-        Space.Height = picGraph.Height - TOP_BUFFER - BOTTOM_BUFFER - 6 - 1
+        Space.Height = picGraph.Height - TOP_BUFFER - BOTTOM_BUFFER - X_TICK - 1
         ' The plot is only drawn once both data ranges are positive and the window leaves room for
         ' it, so the scaling never divides by zero.
         If xSpan > 0 And ySpan > 0 And Space.Width > 0 And Space.Height > 0 Then
@@ -119,7 +119,7 @@ Partial Public Class CorrelationForm
         Space.X = e.MarginBounds.Left + 4 + LEFT_BUFFER + 1
         Space.Y = e.MarginBounds.Top + TOP_BUFFER
         Space.Width = e.MarginBounds.Width - LEFT_BUFFER - RIGHT_BUFFER
-        Space.Height = e.MarginBounds.Height - TOP_BUFFER - BOTTOM_BUFFER - 6 - 1
+        Space.Height = e.MarginBounds.Height - TOP_BUFFER - BOTTOM_BUFFER - X_TICK - 1
 
         ' Draw Graph
         SetupGraph(e.Graphics)
