@@ -452,7 +452,7 @@ Partial Public Class CorrelationForm
                 If Bench.DataFiles.C(Subject.File).LightDarkTable.ContainsKey(Subject.Cage) Then
                     If Bench.DataFiles.C(Subject.File).LightDarkTable(Subject.Cage).ContainsKey(Record) Then
                         If Bench.DataFiles.C(Subject.File).LightDarkTable(Subject.Cage)(Record) = AmbientLightEnum.Light Then
-                            col1 = Color.FromArgb(sngAlpha, 220, 220, LEFT_BUFFER)
+                            col1 = Color.FromArgb(sngAlpha, 220, 220, 70)
                         ElseIf Bench.DataFiles.C(Subject.File).LightDarkTable(Subject.Cage)(Record) = AmbientLightEnum.Dark Then
                             col1 = Color.FromArgb(sngAlpha, 160, 60, 180)
                         Else

@@ -719,7 +719,7 @@ Partial Public Class CorrelationForm
                 tlblStart.Text = "Light"
                 tlblEnd.Text = "Dark"
 
-                tlblColor1.BackColor = Color.FromArgb(255, 220, 220, LEFT_BUFFER)
+                tlblColor1.BackColor = Color.FromArgb(255, 220, 220, 70)
                 tlblColor2.BackColor = Color.FromArgb(255, 160, 60, 180)
 
             End If
