@@ -29,12 +29,12 @@ Partial Public Class CorrelationForm
             ' Data and time-graph views open for the single subject in subjectActive. So they are
             ' enabled only while a legend entry is pinned in Subject mode. The stat, box plot and
             ' histogram items are left as they are.
-            Dim BOO As Boolean = value And (DataMode = DataType.Subject)
+            Dim boolSubjectPinned As Boolean = value And (DataMode = DataType.Subject)
             boolStickyLegend = value
-            tbXData.Enabled = BOO
-            tbYData.Enabled = BOO
-            tbXTimeGraph.Enabled = BOO
-            tbYTimeGraph.Enabled = BOO
+            tbXData.Enabled = boolSubjectPinned
+            tbYData.Enabled = boolSubjectPinned
+            tbXTimeGraph.Enabled = boolSubjectPinned
+            tbYTimeGraph.Enabled = boolSubjectPinned
         End Set
     End Property
     Public Sub New()
@@ -175,7 +175,7 @@ Partial Public Class CorrelationForm
         End If
     End Sub
     Private Sub Graph_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picGraph.MouseMove
-        Dim yDif As Single
+        Dim sngShift As Single
 
         ' A value of -1 means no drag of that kind is active. A y zoom wins over an x zoom, and
         ' both win over moving the trend.
@@ -206,20 +206,20 @@ Partial Public Class CorrelationForm
             ' start, not summed per move.
             If yOffset1 <> -1 Then
                 yOffset2 = e.Y
-                yDif = FromY(yOffset1) - FromY(yOffset2)
+                sngShift = FromY(yOffset1) - FromY(yOffset2)
                 ' Both new limits must lie strictly inside the spin boxes' range, or the move is
                 ' skipped. A Value outside Minimum..Maximum would throw.
-                If yOffMax + yDif < numYMax.Maximum And yOffMin + yDif > numYMin.Minimum Then
-                    numYMax.Value = yOffMax + yDif
-                    numYMin.Value = yOffMin + yDif
+                If yOffMax + sngShift < numYMax.Maximum And yOffMin + sngShift > numYMin.Minimum Then
+                    numYMax.Value = yOffMax + sngShift
+                    numYMin.Value = yOffMin + sngShift
                     picGraph.Refresh()
                 End If
             ElseIf xOffset1 <> -1 Then
                 xOffset2 = e.X
-                yDif = FromX(xOffset1) - FromX(xOffset2)
-                If xOffMax + yDif < numXMax.Maximum And xOffMin + yDif > numXMin.Minimum Then
-                    numXMax.Value = xOffMax + yDif
-                    numXMin.Value = xOffMin + yDif
+                sngShift = FromX(xOffset1) - FromX(xOffset2)
+                If xOffMax + sngShift < numXMax.Maximum And xOffMin + sngShift > numXMin.Minimum Then
+                    numXMax.Value = xOffMax + sngShift
+                    numXMin.Value = xOffMin + sngShift
                     picGraph.Refresh()
                 End If
             End If
