@@ -183,7 +183,7 @@ Partial Public Class CorrelationForm
         Private Sub CheckSubjectRules()
             ' Keep the previous cropping state so the crop range is only reset when cropping has
             ' just been switched on.
-            Dim boolCrop As Boolean = boolUseCropping
+            Dim boolWasCropping As Boolean = boolUseCropping
             Dim strFileSet As New List(Of String)
 
             Select Case DataMode
@@ -213,7 +213,7 @@ Partial Public Class CorrelationForm
             ' Use cropping only if a single file contains selected subjects or groups
             boolUseCropping = IIf(strFileSet.Count = 1, True, False)
             ' While cropping stays on, the user's crop range is left as it is.
-            If boolUseCropping And Not (boolCrop = boolUseCropping) Then
+            If boolUseCropping And Not (boolWasCropping = boolUseCropping) Then
                 grpCropping.Enabled = True
                 SetupCropping(strFileSet(0))
             ElseIf Not boolUseCropping Then
@@ -277,7 +277,7 @@ Partial Public Class CorrelationForm
 #Region " Correlation Analysis "
 
         Private Sub CalcSpans()
-            Dim boolThinking As Boolean = Thinking
+            Dim boolWasThinking As Boolean = Thinking
             Dim sngXRange As Single = statX.Max - statX.Min
             Dim sngYRange As Single = statY.Max - statY.Min
 
@@ -351,7 +351,7 @@ Partial Public Class CorrelationForm
             numYMin.Value = yMin
             numXMax.Value = xMax
             numXMin.Value = xMin
-            Thinking = boolThinking
+            Thinking = boolWasThinking
 
             ' The automatic limits are kept so GetData can tell whether the user has changed the
             ' scale since.
