@@ -111,9 +111,9 @@ Partial Public Class CorrelationForm
     End Sub
 
     Private Sub PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles myDoc.PrintPage
-        Dim strFormat As New System.Drawing.StringFormat()
-        strFormat.Alignment = StringAlignment.Far
-        strFormat.LineAlignment = StringAlignment.Far
+        Dim sf As New System.Drawing.StringFormat()
+        sf.Alignment = StringAlignment.Far
+        sf.LineAlignment = StringAlignment.Far
         ' Printing puts the plot area inside the page margins and overwrites Space. The screen
         ' layout comes back because Graph_Paint rebuilds Space on every paint.
         Space.X = e.MarginBounds.Left + 4 + LEFT_BUFFER + 1
@@ -130,7 +130,7 @@ Partial Public Class CorrelationForm
         DrawCorrelativeInfo(e.Graphics)
         ' With far alignment on both axes, the footer's bottom-right corner sits at the page
         ' corner. ToString(3) gives three version parts, such as "2.1.0".
-        e.Graphics.DrawString(My.Application.Info.CompanyName & ", " & My.Application.Info.ProductName & " v" & My.Application.Info.Version.ToString(3), PlotFont, Brushes.Gray, e.PageBounds.Right, e.PageBounds.Bottom, strFormat)
+        e.Graphics.DrawString(My.Application.Info.CompanyName & ", " & My.Application.Info.ProductName & " v" & My.Application.Info.Version.ToString(3), PlotFont, Brushes.Gray, e.PageBounds.Right, e.PageBounds.Bottom, sf)
     End Sub
 #End Region
 
