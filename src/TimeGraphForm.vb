@@ -350,11 +350,11 @@ Public Class TimeGraphForm
                         ' Only subject mode searches. In tag mode sClosest stays -1, so the
                         ' vertical crosshair is switched off.
                         If DataMode = DataType.Subject Then
-                            For Each Meas As Integer In intCurrentSubjects.Values
-                                If Not _Data(Meas).Value.ContainsKey(sSample) Then Continue For
-                                sDifference = Math.Abs(ToY(_Data(Meas).Value(sSample)) - e.Y)
+                            For Each Subject As Integer In intCurrentSubjects.Values
+                                If Not _Data(Subject).Value.ContainsKey(sSample) Then Continue For
+                                sDifference = Math.Abs(ToY(_Data(Subject).Value(sSample)) - e.Y)
                                 If sDifference < sDistance Then
-                                    sClosest = Meas
+                                    sClosest = Subject
                                     sDistance = sDifference
                                 End If
                             Next
@@ -484,8 +484,8 @@ Public Class TimeGraphForm
         Dim Labels, Files As New List(Of String)
 
         If DataMode = DataType.Subject Then
-            For Each Meas As Integer In intCurrentSubjects.Values
-                Subjects.Add(New Bench.SubjectAddress(strCurrentFile, Meas))
+            For Each Subject As Integer In intCurrentSubjects.Values
+                Subjects.Add(New Bench.SubjectAddress(strCurrentFile, Subject))
             Next
             Bench.CreateForm(Bench.DataFormType.BoxPlot, New List(Of String), Subjects, intCurrentMeasurement, False)
         ElseIf DataMode = DataType.Label Then
@@ -501,8 +501,8 @@ Public Class TimeGraphForm
         Dim Labels, Files As New List(Of String)
 
         If DataMode = DataType.Subject Then
-            For Each Meas As Integer In intCurrentSubjects.Values
-                Subjects.Add(New Bench.SubjectAddress(strCurrentFile, Meas))
+            For Each Subject As Integer In intCurrentSubjects.Values
+                Subjects.Add(New Bench.SubjectAddress(strCurrentFile, Subject))
             Next
             Bench.CreateForm(Bench.DataFormType.Histogram, New List(Of String), Subjects, intCurrentMeasurement, False)
         ElseIf DataMode = DataType.Label Then
@@ -1380,11 +1380,11 @@ Public Class TimeGraphForm
     ''' </summary>
     Private Sub GetLightDarkTimes()
         _LightList.Clear()
-        For Each Meas As Integer In _Data.Keys
-            With _Data(Meas)
+        For Each Subject As Integer In _Data.Keys
+            With _Data(Subject)
                 For Each Sample As Integer In .LightDarkMap.Keys
-                    If Not _LightList.ContainsKey(_Data(Meas).Timestamp(Sample)) Then
-                        _LightList.Add(_Data(Meas).Timestamp(Sample), _Data(Meas).LightDarkMap(Sample))
+                    If Not _LightList.ContainsKey(_Data(Subject).Timestamp(Sample)) Then
+                        _LightList.Add(_Data(Subject).Timestamp(Sample), _Data(Subject).LightDarkMap(Sample))
                     End If
                 Next
             End With
