@@ -1023,8 +1023,8 @@ Public Class TimeGraphForm
         Dim justCenter As New StringFormat
         Dim justRight As New StringFormat
         Dim bFont As New Font(PlotFont, FontStyle.Bold)
-        Dim nightColor As Color = Color.FromArgb(96, 224, 224, 224)
-        Dim sleepColor As Color = Color.FromArgb(224, 224, 224, 224)
+        Dim zoomBandColor As Color = Color.FromArgb(96, 224, 224, 224)
+        Dim zoomEdgeColor As Color = Color.FromArgb(224, 224, 224, 224)
         If Not Bench.TouchEverything(strCurrentFile, intCurrentMeasurement, -1) Then Return
         justCenter.Alignment = StringAlignment.Center
         justRight.Alignment = StringAlignment.Far
@@ -1111,25 +1111,25 @@ Public Class TimeGraphForm
 
         If yZoom1 <> yZoom2 And yZoom1 <> -1 And yZoom2 <> -1 Then
             'Trapezoid
-            g.FillRectangle(New Pen(nightColor).Brush, 0, Math.Min(yZoom1, yZoom2), Space.X + Space.Width + RIGHT_BUFFER, Math.Max(yZoom1, yZoom2) - Math.Min(yZoom1, yZoom2))
+            g.FillRectangle(New Pen(zoomBandColor).Brush, 0, Math.Min(yZoom1, yZoom2), Space.X + Space.Width + RIGHT_BUFFER, Math.Max(yZoom1, yZoom2) - Math.Min(yZoom1, yZoom2))
             'Trapezoid edges
-            g.DrawLine(New Pen(sleepColor), 0, yZoom1, Space.X + Space.Width + RIGHT_BUFFER, yZoom1)
-            g.DrawLine(New Pen(sleepColor), 0, yZoom2, Space.X + Space.Width + RIGHT_BUFFER, yZoom2)
+            g.DrawLine(New Pen(zoomEdgeColor), 0, yZoom1, Space.X + Space.Width + RIGHT_BUFFER, yZoom1)
+            g.DrawLine(New Pen(zoomEdgeColor), 0, yZoom2, Space.X + Space.Width + RIGHT_BUFFER, yZoom2)
             'Indicator backplates
-            g.FillRectangle(New Pen(sleepColor).Brush, 0, Math.Max(yZoom1, yZoom2), Space.X, 16)
-            g.FillRectangle(New Pen(sleepColor).Brush, 0, Math.Min(yZoom1, yZoom2) - 16, Space.X, 16)
+            g.FillRectangle(New Pen(zoomEdgeColor).Brush, 0, Math.Max(yZoom1, yZoom2), Space.X, 16)
+            g.FillRectangle(New Pen(zoomEdgeColor).Brush, 0, Math.Min(yZoom1, yZoom2) - 16, Space.X, 16)
             'Indicator labels
             g.DrawString(Format(FromY(Math.Max(yZoom1, yZoom2)), "0.###"), PlotFont, Brushes.Black, Space.X - Y_TICK - 2, Math.Max(yZoom1, yZoom2) + 8, justRight)
             g.DrawString(Format(FromY(Math.Min(yZoom1, yZoom2)), "0.###"), PlotFont, Brushes.Black, Space.X - Y_TICK - 2, Math.Min(yZoom1, yZoom2) - 8, justRight)
         ElseIf xZoom1 <> xZoom2 And xZoom1 <> -1 And xZoom2 <> -1 Then
             'Trapezoid
-            g.FillRectangle(New Pen(nightColor).Brush, Math.Min(xZoom1, xZoom2), Space.Y - TOP_BUFFER, Math.Max(xZoom1, xZoom2) - Math.Min(xZoom1, xZoom2), TOP_BUFFER + Space.Height + X_TICK + BOTTOM_BUFFER)
+            g.FillRectangle(New Pen(zoomBandColor).Brush, Math.Min(xZoom1, xZoom2), Space.Y - TOP_BUFFER, Math.Max(xZoom1, xZoom2) - Math.Min(xZoom1, xZoom2), TOP_BUFFER + Space.Height + X_TICK + BOTTOM_BUFFER)
             'Trapezoid edges
-            g.DrawLine(New Pen(sleepColor), xZoom1, 0, xZoom1, TOP_BUFFER + Space.Height + X_TICK + BOTTOM_BUFFER)
-            g.DrawLine(New Pen(sleepColor), xZoom2, 0, xZoom2, TOP_BUFFER + Space.Height + X_TICK + BOTTOM_BUFFER)
+            g.DrawLine(New Pen(zoomEdgeColor), xZoom1, 0, xZoom1, TOP_BUFFER + Space.Height + X_TICK + BOTTOM_BUFFER)
+            g.DrawLine(New Pen(zoomEdgeColor), xZoom2, 0, xZoom2, TOP_BUFFER + Space.Height + X_TICK + BOTTOM_BUFFER)
             'Indicator backplates
-            g.FillRectangle(New Pen(sleepColor).Brush, Math.Min(xZoom1, xZoom2) - 27, Space.Y + Space.Height, 55, 16)
-            g.FillRectangle(New Pen(sleepColor).Brush, Math.Max(xZoom1, xZoom2) - 27, Space.Y + Space.Height + X_TICK + BOTTOM_BUFFER - 16, 55, 16)
+            g.FillRectangle(New Pen(zoomEdgeColor).Brush, Math.Min(xZoom1, xZoom2) - 27, Space.Y + Space.Height, 55, 16)
+            g.FillRectangle(New Pen(zoomEdgeColor).Brush, Math.Max(xZoom1, xZoom2) - 27, Space.Y + Space.Height + X_TICK + BOTTOM_BUFFER - 16, 55, 16)
             'Indicator labels
             g.DrawString(Format(FromX(Math.Min(xZoom1, xZoom2)), "0.###"), PlotFont, Brushes.Black, Math.Min(xZoom1, xZoom2), Space.Y + Space.Height + 2, justCenter)
             g.DrawString(Format(FromX(Math.Max(xZoom1, xZoom2)), "0.###"), PlotFont, Brushes.Black, Math.Max(xZoom1, xZoom2), Space.Y + Space.Height + X_TICK + BOTTOM_BUFFER - 14, justCenter)
