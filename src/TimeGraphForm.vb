@@ -1462,7 +1462,7 @@ Public Class TimeGraphForm
     ''' </summary>
     Private Sub Graph_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picGraph.Paint
         Space.X = 75
-        Space.Y = 45 'TOP_BUFFER
+        Space.Y = TOP_BUFFER
         Space.Width = picGraph.Width - LEFT_BUFFER - RIGHT_BUFFER
         Space.Height = picGraph.Height - BOTTOM_BUFFER - TOP_BUFFER - X_TICK - 1
         ' Nothing is drawn until a file is chosen and the y range is positive, because ToY divides
