@@ -1402,8 +1402,7 @@ Public Class TimeGraphForm
         Dim dFact As Double = (XPos - Space.X) / Space.Width
         tDate = minTimestamp
         tDate = tDate.AddTicks((maxTimestamp.Ticks - minTimestamp.Ticks) * dFact)
-        Dim tStr As String = tDate.ToShortDateString & vbCrLf & Format(tDate, "hh:mm:ss tt")
-        Return tStr
+        Return tDate.ToShortDateString & vbCrLf & Format(tDate, "hh:mm:ss tt")
     End Function
 
     ''' <summary>
@@ -1412,13 +1411,11 @@ Public Class TimeGraphForm
     ''' </summary>
     Private Function ToY(ByVal value As Single) As Integer
         Dim dFact As Double = (value - yMin) / ySpan
-        Dim yVal As Integer = Space.Y + Space.Height - (Space.Height * dFact)
-        Return yVal
+        Return Space.Y + Space.Height - (Space.Height * dFact)
     End Function
     Private Function FromY(ByVal value As Integer) As Single
         Dim dFact As Double = 1 - ((value - Space.Y) / Space.Height)
-        Dim yVal As Single = yMin + (ySpan * dFact)
-        Return yVal
+        Return yMin + (ySpan * dFact)
     End Function
     ''' <summary>
     ''' xMin maps to the left edge and xMax to the right, across xSpan - 1 steps. This needs xSpan
@@ -1449,8 +1446,7 @@ Public Class TimeGraphForm
     ''' </summary>
     Private Function FromX(ByVal Value As Integer) As Integer
         Dim dFactor As Double = (Value - Space.X) / Space.Width
-        Dim xVal As Integer = Math.Round(xMin + ((xSpan - 1) * dFactor))
-        Return xVal
+        Return Math.Round(xMin + ((xSpan - 1) * dFactor))
     End Function
 #End Region
 
