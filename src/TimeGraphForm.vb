@@ -766,7 +766,7 @@ Public Class TimeGraphForm
         Next
 
         Dim Master As CDTA
-        Dim Index, SubjectLoc As Integer
+        Dim Index, TagLoc As Integer
         Dim Tag As String
         If DataMode = DataType.Subject Then
             Master = Bench.DataFiles.C(strCurrentFile)
@@ -785,13 +785,13 @@ Public Class TimeGraphForm
             With Bench
                 For Each Tag In .AllLabels
                     ' With duplicate tags, IndexOf maps each one to the first position.
-                    SubjectLoc = .AllLabels.IndexOf(Tag)
+                    TagLoc = .AllLabels.IndexOf(Tag)
                     chklstSubjects.Items.Add(Tag)
-                    SubjectLabels(SubjectLoc).ForeColor = Color.FromArgb(SubjectColors(SubjectLoc))
-                    SubjectLabels(SubjectLoc).BackColor = DefaultBackColor
-                    SubjectLabels(SubjectLoc).Text = Tag
-                    SubjectLabels(SubjectLoc).Visible = True
-                    SubjectLabels(SubjectLoc).Overflow = ToolStripItemOverflow.AsNeeded
+                    SubjectLabels(TagLoc).ForeColor = Color.FromArgb(SubjectColors(TagLoc))
+                    SubjectLabels(TagLoc).BackColor = DefaultBackColor
+                    SubjectLabels(TagLoc).Text = Tag
+                    SubjectLabels(TagLoc).Visible = True
+                    SubjectLabels(TagLoc).Overflow = ToolStripItemOverflow.AsNeeded
                 Next
             End With
         End If
@@ -1289,7 +1289,7 @@ Public Class TimeGraphForm
                     g.FillRectangle(CrosshairPen.Brush, XLoc - 17, Space.Y + Space.Height + X_TICK, 34, 17)
                     g.DrawString(CrosshairType.XSample(strCurrentFile)(xAutoMax), PlotFont, Brushes.White, XLoc, Space.Y + Space.Height + X_TICK + 2, justCenter)
                 ElseIf XAxis = XAxisMode.Time Then
-                    Dim SampleBrush As New Pen(Color.FromArgb(SubjectColors(Crosshair.XSubject)))
+                    Dim SamplePen As New Pen(Color.FromArgb(SubjectColors(Crosshair.XSubject)))
                     Dim tPoint As Single
                     XLoc = ToX(_Data(Crosshair.XSubject).Timestamp(CrosshairType.XSample(strCurrentFile)(xAutoMax)))
                     tPoint = _Data(Crosshair.XSubject).Value(CrosshairType.XSample(strCurrentFile)(xAutoMax))
@@ -1298,7 +1298,7 @@ Public Class TimeGraphForm
                     ' The time shown is converted back from the pixel position, so it is accurate
                     ' only to the pixel, not to the sample's stored timestamp.
                     g.DrawString(FormatDate(XLoc), PlotFont, Brushes.White, XLoc, Space.Y + Space.Height + X_TICK + 2, justCenter)
-                    g.FillEllipse(SampleBrush.Brush, XLoc - 4, ToY(tPoint) - 4, 8, 8)
+                    g.FillEllipse(SamplePen.Brush, XLoc - 4, ToY(tPoint) - 4, 8, 8)
                     g.DrawString("Sample " & CrosshairType.XSample(strCurrentFile)(xAutoMax), PlotFont, Brushes.DarkSlateGray, XLoc - 5, ToY(tPoint), justRight)
                     g.DrawString(Format(tPoint, "0.###") & " " & Bench.MeasurementUnits(strCurrentFile, intCurrentMeasurement), PlotFont, Brushes.DarkSlateGray, XLoc + 5, ToY(tPoint), justLeft)
                 End If
@@ -1477,15 +1477,15 @@ Public Class TimeGraphForm
     ''' The legend label's Name is read as the subject index, and its Text as the tag.
     ''' </summary>
     Private Sub Legend_MouseEnter(ByVal sender As Object, ByVal e As EventArgs)
-        Dim GuestSubject As New ToolStripStatusLabel
-        GuestSubject = sender
+        Dim SubjectLabel As New ToolStripStatusLabel
+        SubjectLabel = sender
         If DataMode = DataType.Subject Then
-            If intCurrentSubjects.ContainsValue(GuestSubject.Name) Then
-                intActiveSubject = GuestSubject.Name
+            If intCurrentSubjects.ContainsValue(SubjectLabel.Name) Then
+                intActiveSubject = SubjectLabel.Name
             End If
         ElseIf DataMode = DataType.Label Then
-            If strCurrentLabels.ContainsValue(GuestSubject.Text) Then
-                strActiveLabel = GuestSubject.Text
+            If strCurrentLabels.ContainsValue(SubjectLabel.Text) Then
+                strActiveLabel = SubjectLabel.Text
             End If
         End If
         picGraph.Refresh()
