@@ -426,7 +426,7 @@ Public Class BoxPlotForm
     End Sub
 
     Private Sub TreeNode_Checked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles treeSubjects.AfterCheck
-        Dim File As String, Cage As Bench.SubjectAddress
+        Dim Tag As String, Subject As Bench.SubjectAddress
         If e.Node.Level = 0 Then
             ' Checking a file node cascades to its children. Each child raises its own AfterCheck,
             ' which reloads the data, so this branch only repaints.
@@ -436,19 +436,19 @@ Public Class BoxPlotForm
             picGraph.Refresh()
         Else
             If DataMode = DataType.Subject Then
-                Cage = New Bench.SubjectAddress(e.Node.Parent.Name, e.Node.Name)
+                Subject = New Bench.SubjectAddress(e.Node.Parent.Name, e.Node.Name)
                 If e.Node.Checked Then
-                    If Not _CurrentSubjects.Contains(Cage) Then _CurrentSubjects.Add(Cage)
+                    If Not _CurrentSubjects.Contains(Subject) Then _CurrentSubjects.Add(Subject)
                 Else
-                    _CurrentSubjects.Remove(Cage)
+                    _CurrentSubjects.Remove(Subject)
                 End If
             ElseIf DataMode = DataType.Label Then
                 ' Here the node name is the tag, not a file.
-                File = CType(e.Node.Name, String)
+                Tag = e.Node.Name
                 If e.Node.Checked Then
-                    If Not _CurrentLabels.Item(e.Node.Parent.Name).Contains(File) Then _CurrentLabels.Item(e.Node.Parent.Name).Add(File)
+                    If Not _CurrentLabels.Item(e.Node.Parent.Name).Contains(Tag) Then _CurrentLabels.Item(e.Node.Parent.Name).Add(Tag)
                 Else
-                    _CurrentLabels.Item(e.Node.Parent.Name).Remove(File)
+                    _CurrentLabels.Item(e.Node.Parent.Name).Remove(Tag)
                 End If
                 Me._CurrentSubjects.Clear()
                 ' In tag mode, the subject set is every cage in any file whose labels include at
