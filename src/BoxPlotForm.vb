@@ -750,7 +750,7 @@ Public Class BoxPlotForm
 
     Private Sub PlotData(ByRef g As Graphics)
         Dim CurrentX As Single, MarkMean As Integer, notchSpan As Single, sngPt As Single
-        Dim newOutliers As Integer, minOutliers As Integer
+        Dim maxOutliers As Integer, minOutliers As Integer
 
         Dim CurrentColor As Color = Color.White, ColorIndex As Integer
         Dim fmtMiddle As New StringFormat, fmtLeftOfMid As New StringFormat, colWidth As Single
@@ -767,7 +767,7 @@ Public Class BoxPlotForm
             ' each column.
             fmtLeftOfMid.Alignment = StringAlignment.Center
             fmtLeftOfMid.LineAlignment = StringAlignment.Center
-            newOutliers = 0
+            maxOutliers = 0
             minOutliers = 0
             ' Structure equality compares every field, so only the column last opened in the info
             ' panel is shaded.
@@ -829,7 +829,7 @@ Public Class BoxPlotForm
                         End Using
                     Else
                         If sngPt > yMax Then
-                            newOutliers += 1
+                            maxOutliers += 1
                         ElseIf sngPt < yMin Then
                             minOutliers += 1
                         End If
@@ -840,16 +840,16 @@ Public Class BoxPlotForm
                 ' counted instead.
                 For Each sngPt In Col.Stat.Outliers
                     If sngPt > Col.Stat.Max Then
-                        newOutliers += 1
+                        maxOutliers += 1
                     ElseIf sngPt < Col.Stat.Min Then
                         minOutliers += 1
                     End If
                 Next
             End If
-            If newOutliers > 0 Then
+            If maxOutliers > 0 Then
                 fmtLeftOfMid.LineAlignment = StringAlignment.Near
                 fmtLeftOfMid.Alignment = StringAlignment.Near
-                g.DrawString("+" & newOutliers, PlotFont, Brushes.Black, MarkMean + 3, ToY(Col.Stat.Max) + 2, fmtLeftOfMid)
+                g.DrawString("+" & maxOutliers, PlotFont, Brushes.Black, MarkMean + 3, ToY(Col.Stat.Max) + 2, fmtLeftOfMid)
                 fmtLeftOfMid.Alignment = StringAlignment.Far
                 Using Star As New Font(PlotFont.FontFamily, 15, FontStyle.Regular)
                     g.DrawString("*", Star, Brushes.Black, MarkMean, ToY(Col.Stat.Max), fmtLeftOfMid)
