@@ -892,17 +892,17 @@ Public Class BoxPlotForm
     End Sub
 
     Private Sub DrawCrosshairs(ByRef g As Graphics)
-        Dim sngLinePos As Integer
+        Dim intLinePos As Integer
         Dim fmtRight As New StringFormat
 
         If Me.boolCrosshair Then
             fmtRight.Alignment = StringAlignment.Far
             fmtRight.LineAlignment = StringAlignment.Center
-            sngLinePos = Me.ToY(sngCrosshair)
-            g.DrawLine(Pens.DarkSlateGray, Space.X, sngLinePos, Space.X + Space.Width, sngLinePos)
+            intLinePos = Me.ToY(sngCrosshair)
+            g.DrawLine(Pens.DarkSlateGray, Space.X, intLinePos, Space.X + Space.Width, intLinePos)
             ' The value label sits in a filled box in the left margin, level with the line.
-            g.FillRectangle(New Pen(Color.DarkSlateGray).Brush, 0, sngLinePos - 7, Me.Space.X - 4, 14)
-            g.DrawString(Format(sngCrosshair, "0.###"), PlotFont, Brushes.White, Space.X - 4 - 2, sngLinePos, fmtRight)
+            g.FillRectangle(New Pen(Color.DarkSlateGray).Brush, 0, intLinePos - 7, Me.Space.X - 4, 14)
+            g.DrawString(Format(sngCrosshair, "0.###"), PlotFont, Brushes.White, Space.X - 4 - 2, intLinePos, fmtRight)
         End If
     End Sub
 
@@ -912,9 +912,9 @@ Public Class BoxPlotForm
     ''' Graph_Paint checks.
     ''' </summary>
     Private Function ToY(ByVal value As Single) As Integer
-        Dim sngPercent As Double
-        sngPercent = (value - Me.yMin) / Me.ySpan
-        ToY = Space.Y + Space.Height - Space.Height * sngPercent
+        Dim dblPercent As Double
+        dblPercent = (value - Me.yMin) / Me.ySpan
+        ToY = Space.Y + Space.Height - Space.Height * dblPercent
     End Function
 
     ''' <summary>
