@@ -901,8 +901,8 @@ Public Class BoxPlotForm
             intLinePos = Me.ToY(sngCrosshair)
             g.DrawLine(Pens.DarkSlateGray, Space.X, intLinePos, Space.X + Space.Width, intLinePos)
             ' The value label sits in a filled box in the left margin, level with the line.
-            g.FillRectangle(New Pen(Color.DarkSlateGray).Brush, 0, intLinePos - 7, Me.Space.X - 4, 14)
-            g.DrawString(Format(sngCrosshair, "0.###"), PlotFont, Brushes.White, Space.X - 4 - 2, intLinePos, fmtRight)
+            g.FillRectangle(New Pen(Color.DarkSlateGray).Brush, 0, intLinePos - 7, Me.Space.X - Y_TICK, 14)
+            g.DrawString(Format(sngCrosshair, "0.###"), PlotFont, Brushes.White, Space.X - Y_TICK - 2, intLinePos, fmtRight)
         End If
     End Sub
 
