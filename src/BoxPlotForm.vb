@@ -620,7 +620,7 @@ Public Class BoxPlotForm
 
     Private Function MakeColumn(ByVal Key As Object) As Column
         Dim Subject As Bench.SubjectAddress, Tag As String, SubjectData As New List(Of Single)
-        Dim Result As Column, NewData As modMath.Statistics, k2 As CLAX.Bench.SubjectAddress
+        Dim Result As Column, LoadedSubject As CLAX.Bench.SubjectAddress
         Result.Valid = False
         ' The slot is the number of columns already kept. A rejected column is removed before the
         ' next one is made, so slots stay 0..n-1 in drawing order, which the double-click hit test
@@ -630,25 +630,23 @@ Public Class BoxPlotForm
             Subject = CType(Key, Bench.SubjectAddress)
             Result.Subject = Subject
             If Not Me._Data.ContainsKey(Subject) OrElse Me._Data(Subject).Count = 0 Then Return Result
-            NewData = modMath.CalcStats(Me._Data(Subject).Values, Me.chkCalcOutliers.Checked)
-            Result.Stat = NewData
+            Result.Stat = modMath.CalcStats(Me._Data(Subject).Values, Me.chkCalcOutliers.Checked)
             Result.AxisLabel = Subject.File & vbNewLine
             Result.AxisLabel &= Bench.DataFiles.C(Subject.File).Header.CageConfig(Subject.Cage).SubjectID
         ElseIf Me.DataMode = DataType.Label Then
             Tag = CType(Key, String)
             Result.Label = Tag
-            For Each k2 In Me._Data.Keys
+            For Each LoadedSubject In Me._Data.Keys
                 ' A tag column pools the samples of every loaded subject that carries the tag.
-                If Bench.DataFiles.C(k2.File).Data.Labels(k2.Cage).Contains(Tag) And Me._Data.ContainsKey(k2) Then
-                    SubjectData.AddRange(Me._Data(k2).Values)
+                If Bench.DataFiles.C(LoadedSubject.File).Data.Labels(LoadedSubject.Cage).Contains(Tag) And Me._Data.ContainsKey(LoadedSubject) Then
+                    SubjectData.AddRange(Me._Data(LoadedSubject).Values)
                 End If
             Next
 
             If SubjectData.Count = 0 Then
                 Return Result
             Else
-                NewData = modMath.CalcStats(SubjectData, Me.chkCalcOutliers.Checked)
-                Result.Stat = NewData
+                Result.Stat = modMath.CalcStats(SubjectData, Me.chkCalcOutliers.Checked)
                 Result.AxisLabel = Tag
             End If
         End If
