@@ -426,7 +426,7 @@ Public Class BoxPlotForm
     End Sub
 
     Private Sub TreeNode_Checked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles treeSubjects.AfterCheck
-        Dim File As String, Cage As Bench.SubjectAddress
+        Dim Tag As String, Subject As Bench.SubjectAddress
         If e.Node.Level = 0 Then
             ' Checking a file node cascades to its children. Each child raises its own AfterCheck,
             ' which reloads the data, so this branch only repaints.
@@ -436,19 +436,19 @@ Public Class BoxPlotForm
             picGraph.Refresh()
         Else
             If DataMode = DataType.Subject Then
-                Cage = New Bench.SubjectAddress(e.Node.Parent.Name, e.Node.Name)
+                Subject = New Bench.SubjectAddress(e.Node.Parent.Name, e.Node.Name)
                 If e.Node.Checked Then
-                    If Not _CurrentSubjects.Contains(Cage) Then _CurrentSubjects.Add(Cage)
+                    If Not _CurrentSubjects.Contains(Subject) Then _CurrentSubjects.Add(Subject)
                 Else
-                    _CurrentSubjects.Remove(Cage)
+                    _CurrentSubjects.Remove(Subject)
                 End If
             ElseIf DataMode = DataType.Label Then
                 ' Here the node name is the tag, not a file.
-                File = CType(e.Node.Name, String)
+                Tag = e.Node.Name
                 If e.Node.Checked Then
-                    If Not _CurrentLabels.Item(e.Node.Parent.Name).Contains(File) Then _CurrentLabels.Item(e.Node.Parent.Name).Add(File)
+                    If Not _CurrentLabels.Item(e.Node.Parent.Name).Contains(Tag) Then _CurrentLabels.Item(e.Node.Parent.Name).Add(Tag)
                 Else
-                    _CurrentLabels.Item(e.Node.Parent.Name).Remove(File)
+                    _CurrentLabels.Item(e.Node.Parent.Name).Remove(Tag)
                 End If
                 Me._CurrentSubjects.Clear()
                 ' In tag mode, the subject set is every cage in any file whose labels include at
@@ -620,7 +620,7 @@ Public Class BoxPlotForm
 
     Private Function MakeColumn(ByVal Key As Object) As Column
         Dim Subject As Bench.SubjectAddress, Tag As String, SubjectData As New List(Of Single)
-        Dim Result As Column, NewData As modMath.Statistics, k2 As CLAX.Bench.SubjectAddress
+        Dim Result As Column, LoadedSubject As CLAX.Bench.SubjectAddress
         Result.Valid = False
         ' The slot is the number of columns already kept. A rejected column is removed before the
         ' next one is made, so slots stay 0..n-1 in drawing order, which the double-click hit test
@@ -630,25 +630,23 @@ Public Class BoxPlotForm
             Subject = CType(Key, Bench.SubjectAddress)
             Result.Subject = Subject
             If Not Me._Data.ContainsKey(Subject) OrElse Me._Data(Subject).Count = 0 Then Return Result
-            NewData = modMath.CalcStats(Me._Data(Subject).Values, Me.chkCalcOutliers.Checked)
-            Result.Stat = NewData
+            Result.Stat = modMath.CalcStats(Me._Data(Subject).Values, Me.chkCalcOutliers.Checked)
             Result.AxisLabel = Subject.File & vbNewLine
             Result.AxisLabel &= Bench.DataFiles.C(Subject.File).Header.CageConfig(Subject.Cage).SubjectID
         ElseIf Me.DataMode = DataType.Label Then
             Tag = CType(Key, String)
             Result.Label = Tag
-            For Each k2 In Me._Data.Keys
+            For Each LoadedSubject In Me._Data.Keys
                 ' A tag column pools the samples of every loaded subject that carries the tag.
-                If Bench.DataFiles.C(k2.File).Data.Labels(k2.Cage).Contains(Tag) And Me._Data.ContainsKey(k2) Then
-                    SubjectData.AddRange(Me._Data(k2).Values)
+                If Bench.DataFiles.C(LoadedSubject.File).Data.Labels(LoadedSubject.Cage).Contains(Tag) And Me._Data.ContainsKey(LoadedSubject) Then
+                    SubjectData.AddRange(Me._Data(LoadedSubject).Values)
                 End If
             Next
 
             If SubjectData.Count = 0 Then
                 Return Result
             Else
-                NewData = modMath.CalcStats(SubjectData, Me.chkCalcOutliers.Checked)
-                Result.Stat = NewData
+                Result.Stat = modMath.CalcStats(SubjectData, Me.chkCalcOutliers.Checked)
                 Result.AxisLabel = Tag
             End If
         End If
@@ -750,7 +748,7 @@ Public Class BoxPlotForm
 
     Private Sub PlotData(ByRef g As Graphics)
         Dim CurrentX As Single, MarkMean As Integer, notchSpan As Single, sngPt As Single
-        Dim newOutliers As Integer, minOutliers As Integer
+        Dim maxOutliers As Integer, minOutliers As Integer
 
         Dim CurrentColor As Color = Color.White, ColorIndex As Integer
         Dim fmtMiddle As New StringFormat, fmtLeftOfMid As New StringFormat, colWidth As Single
@@ -767,7 +765,7 @@ Public Class BoxPlotForm
             ' each column.
             fmtLeftOfMid.Alignment = StringAlignment.Center
             fmtLeftOfMid.LineAlignment = StringAlignment.Center
-            newOutliers = 0
+            maxOutliers = 0
             minOutliers = 0
             ' Structure equality compares every field, so only the column last opened in the info
             ' panel is shaded.
@@ -829,7 +827,7 @@ Public Class BoxPlotForm
                         End Using
                     Else
                         If sngPt > yMax Then
-                            newOutliers += 1
+                            maxOutliers += 1
                         ElseIf sngPt < yMin Then
                             minOutliers += 1
                         End If
@@ -840,16 +838,16 @@ Public Class BoxPlotForm
                 ' counted instead.
                 For Each sngPt In Col.Stat.Outliers
                     If sngPt > Col.Stat.Max Then
-                        newOutliers += 1
+                        maxOutliers += 1
                     ElseIf sngPt < Col.Stat.Min Then
                         minOutliers += 1
                     End If
                 Next
             End If
-            If newOutliers > 0 Then
+            If maxOutliers > 0 Then
                 fmtLeftOfMid.LineAlignment = StringAlignment.Near
                 fmtLeftOfMid.Alignment = StringAlignment.Near
-                g.DrawString("+" & newOutliers, PlotFont, Brushes.Black, MarkMean + 3, ToY(Col.Stat.Max) + 2, fmtLeftOfMid)
+                g.DrawString("+" & maxOutliers, PlotFont, Brushes.Black, MarkMean + 3, ToY(Col.Stat.Max) + 2, fmtLeftOfMid)
                 fmtLeftOfMid.Alignment = StringAlignment.Far
                 Using Star As New Font(PlotFont.FontFamily, 15, FontStyle.Regular)
                     g.DrawString("*", Star, Brushes.Black, MarkMean, ToY(Col.Stat.Max), fmtLeftOfMid)
@@ -892,17 +890,17 @@ Public Class BoxPlotForm
     End Sub
 
     Private Sub DrawCrosshairs(ByRef g As Graphics)
-        Dim sngLinePos As Integer
+        Dim intLinePos As Integer
         Dim fmtRight As New StringFormat
 
         If Me.boolCrosshair Then
             fmtRight.Alignment = StringAlignment.Far
             fmtRight.LineAlignment = StringAlignment.Center
-            sngLinePos = Me.ToY(sngCrosshair)
-            g.DrawLine(Pens.DarkSlateGray, Space.X, sngLinePos, Space.X + Space.Width, sngLinePos)
+            intLinePos = Me.ToY(sngCrosshair)
+            g.DrawLine(Pens.DarkSlateGray, Space.X, intLinePos, Space.X + Space.Width, intLinePos)
             ' The value label sits in a filled box in the left margin, level with the line.
-            g.FillRectangle(New Pen(Color.DarkSlateGray).Brush, 0, sngLinePos - 7, Me.Space.X - 4, 14)
-            g.DrawString(Format(sngCrosshair, "0.###"), PlotFont, Brushes.White, Space.X - 4 - 2, sngLinePos, fmtRight)
+            g.FillRectangle(New Pen(Color.DarkSlateGray).Brush, 0, intLinePos - 7, Me.Space.X - Y_TICK, 14)
+            g.DrawString(Format(sngCrosshair, "0.###"), PlotFont, Brushes.White, Space.X - Y_TICK - 2, intLinePos, fmtRight)
         End If
     End Sub
 
@@ -912,9 +910,9 @@ Public Class BoxPlotForm
     ''' Graph_Paint checks.
     ''' </summary>
     Private Function ToY(ByVal value As Single) As Integer
-        Dim sngPercent As Double
-        sngPercent = (value - Me.yMin) / Me.ySpan
-        ToY = Space.Y + Space.Height - Space.Height * sngPercent
+        Dim dblPercent As Double
+        dblPercent = (value - Me.yMin) / Me.ySpan
+        ToY = Space.Y + Space.Height - Space.Height * dblPercent
     End Function
 
     ''' <summary>

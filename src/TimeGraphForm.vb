@@ -350,11 +350,11 @@ Public Class TimeGraphForm
                         ' Only subject mode searches. In tag mode sClosest stays -1, so the
                         ' vertical crosshair is switched off.
                         If DataMode = DataType.Subject Then
-                            For Each Meas As Integer In intCurrentSubjects.Values
-                                If Not _Data(Meas).Value.ContainsKey(sSample) Then Continue For
-                                sDifference = Math.Abs(ToY(_Data(Meas).Value(sSample)) - e.Y)
+                            For Each Subject As Integer In intCurrentSubjects.Values
+                                If Not _Data(Subject).Value.ContainsKey(sSample) Then Continue For
+                                sDifference = Math.Abs(ToY(_Data(Subject).Value(sSample)) - e.Y)
                                 If sDifference < sDistance Then
-                                    sClosest = Meas
+                                    sClosest = Subject
                                     sDistance = sDifference
                                 End If
                             Next
@@ -484,8 +484,8 @@ Public Class TimeGraphForm
         Dim Labels, Files As New List(Of String)
 
         If DataMode = DataType.Subject Then
-            For Each Meas As Integer In intCurrentSubjects.Values
-                Subjects.Add(New Bench.SubjectAddress(strCurrentFile, Meas))
+            For Each Subject As Integer In intCurrentSubjects.Values
+                Subjects.Add(New Bench.SubjectAddress(strCurrentFile, Subject))
             Next
             Bench.CreateForm(Bench.DataFormType.BoxPlot, New List(Of String), Subjects, intCurrentMeasurement, False)
         ElseIf DataMode = DataType.Label Then
@@ -501,8 +501,8 @@ Public Class TimeGraphForm
         Dim Labels, Files As New List(Of String)
 
         If DataMode = DataType.Subject Then
-            For Each Meas As Integer In intCurrentSubjects.Values
-                Subjects.Add(New Bench.SubjectAddress(strCurrentFile, Meas))
+            For Each Subject As Integer In intCurrentSubjects.Values
+                Subjects.Add(New Bench.SubjectAddress(strCurrentFile, Subject))
             Next
             Bench.CreateForm(Bench.DataFormType.Histogram, New List(Of String), Subjects, intCurrentMeasurement, False)
         ElseIf DataMode = DataType.Label Then
@@ -766,7 +766,7 @@ Public Class TimeGraphForm
         Next
 
         Dim Master As CDTA
-        Dim Index, SubjectLoc As Integer
+        Dim Index, TagLoc As Integer
         Dim Tag As String
         If DataMode = DataType.Subject Then
             Master = Bench.DataFiles.C(strCurrentFile)
@@ -785,13 +785,13 @@ Public Class TimeGraphForm
             With Bench
                 For Each Tag In .AllLabels
                     ' With duplicate tags, IndexOf maps each one to the first position.
-                    SubjectLoc = .AllLabels.IndexOf(Tag)
+                    TagLoc = .AllLabels.IndexOf(Tag)
                     chklstSubjects.Items.Add(Tag)
-                    SubjectLabels(SubjectLoc).ForeColor = Color.FromArgb(SubjectColors(SubjectLoc))
-                    SubjectLabels(SubjectLoc).BackColor = DefaultBackColor
-                    SubjectLabels(SubjectLoc).Text = Tag
-                    SubjectLabels(SubjectLoc).Visible = True
-                    SubjectLabels(SubjectLoc).Overflow = ToolStripItemOverflow.AsNeeded
+                    SubjectLabels(TagLoc).ForeColor = Color.FromArgb(SubjectColors(TagLoc))
+                    SubjectLabels(TagLoc).BackColor = DefaultBackColor
+                    SubjectLabels(TagLoc).Text = Tag
+                    SubjectLabels(TagLoc).Visible = True
+                    SubjectLabels(TagLoc).Overflow = ToolStripItemOverflow.AsNeeded
                 Next
             End With
         End If
@@ -1023,8 +1023,8 @@ Public Class TimeGraphForm
         Dim justCenter As New StringFormat
         Dim justRight As New StringFormat
         Dim bFont As New Font(PlotFont, FontStyle.Bold)
-        Dim nightColor As Color = Color.FromArgb(96, 224, 224, 224)
-        Dim sleepColor As Color = Color.FromArgb(224, 224, 224, 224)
+        Dim zoomBandColor As Color = Color.FromArgb(96, 224, 224, 224)
+        Dim zoomEdgeColor As Color = Color.FromArgb(224, 224, 224, 224)
         If Not Bench.TouchEverything(strCurrentFile, intCurrentMeasurement, -1) Then Return
         justCenter.Alignment = StringAlignment.Center
         justRight.Alignment = StringAlignment.Far
@@ -1111,25 +1111,25 @@ Public Class TimeGraphForm
 
         If yZoom1 <> yZoom2 And yZoom1 <> -1 And yZoom2 <> -1 Then
             'Trapezoid
-            g.FillRectangle(New Pen(nightColor).Brush, 0, Math.Min(yZoom1, yZoom2), Space.X + Space.Width + RIGHT_BUFFER, Math.Max(yZoom1, yZoom2) - Math.Min(yZoom1, yZoom2))
+            g.FillRectangle(New Pen(zoomBandColor).Brush, 0, Math.Min(yZoom1, yZoom2), Space.X + Space.Width + RIGHT_BUFFER, Math.Max(yZoom1, yZoom2) - Math.Min(yZoom1, yZoom2))
             'Trapezoid edges
-            g.DrawLine(New Pen(sleepColor), 0, yZoom1, Space.X + Space.Width + RIGHT_BUFFER, yZoom1)
-            g.DrawLine(New Pen(sleepColor), 0, yZoom2, Space.X + Space.Width + RIGHT_BUFFER, yZoom2)
+            g.DrawLine(New Pen(zoomEdgeColor), 0, yZoom1, Space.X + Space.Width + RIGHT_BUFFER, yZoom1)
+            g.DrawLine(New Pen(zoomEdgeColor), 0, yZoom2, Space.X + Space.Width + RIGHT_BUFFER, yZoom2)
             'Indicator backplates
-            g.FillRectangle(New Pen(sleepColor).Brush, 0, Math.Max(yZoom1, yZoom2), Space.X, 16)
-            g.FillRectangle(New Pen(sleepColor).Brush, 0, Math.Min(yZoom1, yZoom2) - 16, Space.X, 16)
+            g.FillRectangle(New Pen(zoomEdgeColor).Brush, 0, Math.Max(yZoom1, yZoom2), Space.X, 16)
+            g.FillRectangle(New Pen(zoomEdgeColor).Brush, 0, Math.Min(yZoom1, yZoom2) - 16, Space.X, 16)
             'Indicator labels
             g.DrawString(Format(FromY(Math.Max(yZoom1, yZoom2)), "0.###"), PlotFont, Brushes.Black, Space.X - Y_TICK - 2, Math.Max(yZoom1, yZoom2) + 8, justRight)
             g.DrawString(Format(FromY(Math.Min(yZoom1, yZoom2)), "0.###"), PlotFont, Brushes.Black, Space.X - Y_TICK - 2, Math.Min(yZoom1, yZoom2) - 8, justRight)
         ElseIf xZoom1 <> xZoom2 And xZoom1 <> -1 And xZoom2 <> -1 Then
             'Trapezoid
-            g.FillRectangle(New Pen(nightColor).Brush, Math.Min(xZoom1, xZoom2), Space.Y - TOP_BUFFER, Math.Max(xZoom1, xZoom2) - Math.Min(xZoom1, xZoom2), TOP_BUFFER + Space.Height + X_TICK + BOTTOM_BUFFER)
+            g.FillRectangle(New Pen(zoomBandColor).Brush, Math.Min(xZoom1, xZoom2), Space.Y - TOP_BUFFER, Math.Max(xZoom1, xZoom2) - Math.Min(xZoom1, xZoom2), TOP_BUFFER + Space.Height + X_TICK + BOTTOM_BUFFER)
             'Trapezoid edges
-            g.DrawLine(New Pen(sleepColor), xZoom1, 0, xZoom1, TOP_BUFFER + Space.Height + X_TICK + BOTTOM_BUFFER)
-            g.DrawLine(New Pen(sleepColor), xZoom2, 0, xZoom2, TOP_BUFFER + Space.Height + X_TICK + BOTTOM_BUFFER)
+            g.DrawLine(New Pen(zoomEdgeColor), xZoom1, 0, xZoom1, TOP_BUFFER + Space.Height + X_TICK + BOTTOM_BUFFER)
+            g.DrawLine(New Pen(zoomEdgeColor), xZoom2, 0, xZoom2, TOP_BUFFER + Space.Height + X_TICK + BOTTOM_BUFFER)
             'Indicator backplates
-            g.FillRectangle(New Pen(sleepColor).Brush, Math.Min(xZoom1, xZoom2) - 27, Space.Y + Space.Height, 55, 16)
-            g.FillRectangle(New Pen(sleepColor).Brush, Math.Max(xZoom1, xZoom2) - 27, Space.Y + Space.Height + X_TICK + BOTTOM_BUFFER - 16, 55, 16)
+            g.FillRectangle(New Pen(zoomEdgeColor).Brush, Math.Min(xZoom1, xZoom2) - 27, Space.Y + Space.Height, 55, 16)
+            g.FillRectangle(New Pen(zoomEdgeColor).Brush, Math.Max(xZoom1, xZoom2) - 27, Space.Y + Space.Height + X_TICK + BOTTOM_BUFFER - 16, 55, 16)
             'Indicator labels
             g.DrawString(Format(FromX(Math.Min(xZoom1, xZoom2)), "0.###"), PlotFont, Brushes.Black, Math.Min(xZoom1, xZoom2), Space.Y + Space.Height + 2, justCenter)
             g.DrawString(Format(FromX(Math.Max(xZoom1, xZoom2)), "0.###"), PlotFont, Brushes.Black, Math.Max(xZoom1, xZoom2), Space.Y + Space.Height + X_TICK + BOTTOM_BUFFER - 14, justCenter)
@@ -1289,7 +1289,7 @@ Public Class TimeGraphForm
                     g.FillRectangle(CrosshairPen.Brush, XLoc - 17, Space.Y + Space.Height + X_TICK, 34, 17)
                     g.DrawString(CrosshairType.XSample(strCurrentFile)(xAutoMax), PlotFont, Brushes.White, XLoc, Space.Y + Space.Height + X_TICK + 2, justCenter)
                 ElseIf XAxis = XAxisMode.Time Then
-                    Dim SampleBrush As New Pen(Color.FromArgb(SubjectColors(Crosshair.XSubject)))
+                    Dim SamplePen As New Pen(Color.FromArgb(SubjectColors(Crosshair.XSubject)))
                     Dim tPoint As Single
                     XLoc = ToX(_Data(Crosshair.XSubject).Timestamp(CrosshairType.XSample(strCurrentFile)(xAutoMax)))
                     tPoint = _Data(Crosshair.XSubject).Value(CrosshairType.XSample(strCurrentFile)(xAutoMax))
@@ -1298,7 +1298,7 @@ Public Class TimeGraphForm
                     ' The time shown is converted back from the pixel position, so it is accurate
                     ' only to the pixel, not to the sample's stored timestamp.
                     g.DrawString(FormatDate(XLoc), PlotFont, Brushes.White, XLoc, Space.Y + Space.Height + X_TICK + 2, justCenter)
-                    g.FillEllipse(SampleBrush.Brush, XLoc - 4, ToY(tPoint) - 4, 8, 8)
+                    g.FillEllipse(SamplePen.Brush, XLoc - 4, ToY(tPoint) - 4, 8, 8)
                     g.DrawString("Sample " & CrosshairType.XSample(strCurrentFile)(xAutoMax), PlotFont, Brushes.DarkSlateGray, XLoc - 5, ToY(tPoint), justRight)
                     g.DrawString(Format(tPoint, "0.###") & " " & Bench.MeasurementUnits(strCurrentFile, intCurrentMeasurement), PlotFont, Brushes.DarkSlateGray, XLoc + 5, ToY(tPoint), justLeft)
                 End If
@@ -1380,11 +1380,11 @@ Public Class TimeGraphForm
     ''' </summary>
     Private Sub GetLightDarkTimes()
         _LightList.Clear()
-        For Each Meas As Integer In _Data.Keys
-            With _Data(Meas)
+        For Each Subject As Integer In _Data.Keys
+            With _Data(Subject)
                 For Each Sample As Integer In .LightDarkMap.Keys
-                    If Not _LightList.ContainsKey(_Data(Meas).Timestamp(Sample)) Then
-                        _LightList.Add(_Data(Meas).Timestamp(Sample), _Data(Meas).LightDarkMap(Sample))
+                    If Not _LightList.ContainsKey(_Data(Subject).Timestamp(Sample)) Then
+                        _LightList.Add(_Data(Subject).Timestamp(Sample), _Data(Subject).LightDarkMap(Sample))
                     End If
                 Next
             End With
@@ -1402,8 +1402,7 @@ Public Class TimeGraphForm
         Dim dFact As Double = (XPos - Space.X) / Space.Width
         tDate = minTimestamp
         tDate = tDate.AddTicks((maxTimestamp.Ticks - minTimestamp.Ticks) * dFact)
-        Dim tStr As String = tDate.ToShortDateString & vbCrLf & Format(tDate, "hh:mm:ss tt")
-        Return tStr
+        Return tDate.ToShortDateString & vbCrLf & Format(tDate, "hh:mm:ss tt")
     End Function
 
     ''' <summary>
@@ -1412,13 +1411,11 @@ Public Class TimeGraphForm
     ''' </summary>
     Private Function ToY(ByVal value As Single) As Integer
         Dim dFact As Double = (value - yMin) / ySpan
-        Dim yVal As Integer = Space.Y + Space.Height - (Space.Height * dFact)
-        Return yVal
+        Return Space.Y + Space.Height - (Space.Height * dFact)
     End Function
     Private Function FromY(ByVal value As Integer) As Single
         Dim dFact As Double = 1 - ((value - Space.Y) / Space.Height)
-        Dim yVal As Single = yMin + (ySpan * dFact)
-        Return yVal
+        Return yMin + (ySpan * dFact)
     End Function
     ''' <summary>
     ''' xMin maps to the left edge and xMax to the right, across xSpan - 1 steps. This needs xSpan
@@ -1449,8 +1446,7 @@ Public Class TimeGraphForm
     ''' </summary>
     Private Function FromX(ByVal Value As Integer) As Integer
         Dim dFactor As Double = (Value - Space.X) / Space.Width
-        Dim xVal As Integer = Math.Round(xMin + ((xSpan - 1) * dFactor))
-        Return xVal
+        Return Math.Round(xMin + ((xSpan - 1) * dFactor))
     End Function
 #End Region
 
@@ -1462,7 +1458,7 @@ Public Class TimeGraphForm
     ''' </summary>
     Private Sub Graph_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picGraph.Paint
         Space.X = 75
-        Space.Y = 45 'TOP_BUFFER
+        Space.Y = TOP_BUFFER
         Space.Width = picGraph.Width - LEFT_BUFFER - RIGHT_BUFFER
         Space.Height = picGraph.Height - BOTTOM_BUFFER - TOP_BUFFER - X_TICK - 1
         ' Nothing is drawn until a file is chosen and the y range is positive, because ToY divides
@@ -1481,15 +1477,15 @@ Public Class TimeGraphForm
     ''' The legend label's Name is read as the subject index, and its Text as the tag.
     ''' </summary>
     Private Sub Legend_MouseEnter(ByVal sender As Object, ByVal e As EventArgs)
-        Dim GuestSubject As New ToolStripStatusLabel
-        GuestSubject = sender
+        Dim SubjectLabel As New ToolStripStatusLabel
+        SubjectLabel = sender
         If DataMode = DataType.Subject Then
-            If intCurrentSubjects.ContainsValue(GuestSubject.Name) Then
-                intActiveSubject = GuestSubject.Name
+            If intCurrentSubjects.ContainsValue(SubjectLabel.Name) Then
+                intActiveSubject = SubjectLabel.Name
             End If
         ElseIf DataMode = DataType.Label Then
-            If strCurrentLabels.ContainsValue(GuestSubject.Text) Then
-                strActiveLabel = GuestSubject.Text
+            If strCurrentLabels.ContainsValue(SubjectLabel.Text) Then
+                strActiveLabel = SubjectLabel.Text
             End If
         End If
         picGraph.Refresh()
