@@ -209,11 +209,11 @@ Public Class HistogramForm
 
         If StatusBar.Top > 0 Then   'This value throws a negative value after the statusbar has been moved out of visibility
             If pnlDrawer.Visible = True Then 'Drawer is visible, so shrink the plotting area
-                picGraph.Height = CInt(StatusBar.Location.Y - pnlDrawer.Top - pnlDrawer.Height - 1) 'Give it some padding so it has a chance to be grabbed
-                picGraph.Top = CInt(pnlDrawer.Top + pnlDrawer.Height)
+                picGraph.Height = StatusBar.Location.Y - pnlDrawer.Top - pnlDrawer.Height - 1 'Give it some padding so it has a chance to be grabbed
+                picGraph.Top = pnlDrawer.Top + pnlDrawer.Height
                 pnlDrawer.Enabled = True
             Else 'Drawer is hidden, so expand the plotting area
-                picGraph.Height = CInt(StatusBar.Location.Y - ToolStrip.Height - 1)
+                picGraph.Height = StatusBar.Location.Y - ToolStrip.Height - 1
                 picGraph.Top = ToolStrip.Height
                 pnlDrawer.Enabled = False
             End If
@@ -268,14 +268,12 @@ Public Class HistogramForm
     End Sub
 
     Private Sub Graph_MouseMove(sender As Object, e As MouseEventArgs) Handles picGraph.MouseMove
-        Dim sngTmp As Single
         If e.Button = Windows.Forms.MouseButtons.Left AndAlso e.X > Space.X And e.X < Space.X + Space.Width And e.Y > Space.Y And e.Y < Space.Y + Space.Height Then
             ' Starting a left drag inside the plot turns on the horizontal crosshair.
             If Crosshair.MovingDirection = CrosshairDirection.None Then Crosshair.MovingDirection = CrosshairDirection.Horizontal : Crosshair.EnableHorizontal = True : Crosshair.Anchor.X = -1 : Crosshair.Anchor.Y = -1
             If Crosshair.MovingDirection = CrosshairDirection.Horizontal Then
                 ' In frequency mode the crosshair snaps to whole counts.
-                sngTmp = CSng(IIf(optFixed.Checked, CInt(FromY(e.Y)), FromY(e.Y)))
-                Crosshair.Y = sngTmp
+                Crosshair.Y = CSng(IIf(optFixed.Checked, CInt(FromY(e.Y)), FromY(e.Y)))
             End If
             picGraph.Refresh()
         End If
@@ -454,7 +452,7 @@ Public Class HistogramForm
                 LegendButtons(strActiveTag).BackColor = LegendButtons(strActiveTag).ForeColor
                 LegendButtons(strActiveTag).ForeColor = tmp
                 ' Tag buttons are compared by Text, which LegendButton sets to the tag itself.
-                If strActiveTag <> CStr(but.Text) Then
+                If strActiveTag <> but.Text Then
                     tmp = but.BackColor
                     but.BackColor = but.ForeColor
                     but.ForeColor = tmp
@@ -464,8 +462,8 @@ Public Class HistogramForm
                 but.BackColor = but.ForeColor
                 but.ForeColor = tmp
             End If
-            StickyLegend = IIf((StickyLegend And strActiveTag = CStr(but.Text)), False, True)
-            strActiveTag = CStr(but.Text)
+            StickyLegend = IIf((StickyLegend And strActiveTag = but.Text), False, True)
+            strActiveTag = but.Text
         End If
         picGraph.Refresh()
     End Sub
@@ -479,7 +477,7 @@ Public Class HistogramForm
             tbLegend.Text = "Hide Legend"
         Else
             pnlLegend.Visible = False
-            picGraph.Width = CInt(pnlLegend.Left + pnlLegend.Width)
+            picGraph.Width = pnlLegend.Left + pnlLegend.Width
             tbLegend.Text = "Show Legend"
         End If
         cmdGraphSize.Top = CInt(picGraph.Top + picGraph.Height / 2 - cmdGraphSize.Height / 2)
@@ -1094,7 +1092,7 @@ Public Class HistogramForm
                 g.DrawLine(Pens.Black, j, Space.Y + Space.Height, j, Space.Y + Space.Height + X_TICK - 3)
             End If
         Next i
-        j = CInt(Space.X + Space.Width)
+        j = Space.X + Space.Width
         g.DrawLine(Pens.Black, j, Space.Y + Space.Height, j, Space.Y + Space.Height + X_TICK)
         ' The right-hand label is the data maximum when the high tail is shown, otherwise the end
         ' of the last bin.
