@@ -647,7 +647,7 @@ Public Class HistogramForm
         boolThinking = False
         ' If numBinNum already holds 20, no ValueChanged fires, so FillBins is called below in any
         ' case. Otherwise the bins are filled twice.
-        numBinNum.Value = 20
+        numBinNum.Value = DEFAULT_NUM_BINS
 
         FillBins()
 
@@ -1220,7 +1220,7 @@ Public Class HistogramForm
             strTitle = strTitle.TrimEnd(New Char() {" "c})
             strTitle = strTitle.TrimEnd(New Char() {","c})
 
-            g.DrawString(strTitle, fntTmp, Brushes.Black, New Rectangle(Space.X + 50, Space.Y - LEFT_BUFFER + 6, Space.Width - 100, Space.Height), formatCenter)
+            g.DrawString(strTitle, fntTmp, Brushes.Black, New Rectangle(Space.X + 50, Space.Y - TOP_BUFFER + 6, Space.Width - 100, Space.Height), formatCenter)
 
         End If
     End Sub
