@@ -121,7 +121,7 @@ Public Class MealForm
     ''' These starting values must equal the designer's control values, which keeps the first
     ''' ValueChanged events from triggering a parse.
     ''' </summary>
-    Private intInterMealDuration As Integer = 120
+    Private intInterMealDuration As Integer = DEFAULT_INTERMEALDURATION
     Private intMealDuration As Integer = DEFAULT_MEALDURATION
     Private sngMealSize As Single = DEFAULT_MEALSIZE
     Private intViewedFeeders As Integer
