@@ -1226,12 +1226,12 @@ Public Class HistogramForm
     End Sub
 
     Private Sub DrawBin(g As Graphics, Bin As Integer)
-        Dim i, y, newY As Integer, sngPercent As Single
+        Dim i, y, intBarHeight As Integer, sngPercent As Single
         ' Running baseline in pixels, starting at the zero line. In additive mode each series is
         ' drawn on top of the one before, and the baseline moves up by that series' height.
-        Dim halfwidth As Single = ToY(0)
+        Dim sngBaseline As Single = ToY(0)
         Dim r As New Random
-        Dim column, crtMaxY As Integer
+        Dim column, intBarTop As Integer
         Dim colorDraw, colorActive As Color
 
         Dim binWidth As Single
@@ -1255,11 +1255,11 @@ Public Class HistogramForm
                 ' tail bins when they are hidden.
                 sngPercent = 100 * y / IIf(TabulationMode = TabulationType.Seperate, _LDTotals(LD), intTotalSamples)
 
-                ' newY is the bar height in pixels, not a coordinate.
-                newY = ToY(0) - ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent))
+                ' intBarHeight is the bar height in pixels, not a coordinate.
+                intBarHeight = ToY(0) - ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent))
                 ' Separate bars each reach from the zero line up to their own top, so they
                 ' overlap. Additive bars start at the current baseline minus their height.
-                crtMaxY = IIf(TabulationMode = TabulationType.Seperate, ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent)), halfwidth - newY)
+                intBarTop = IIf(TabulationMode = TabulationType.Seperate, ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent)), sngBaseline - intBarHeight)
 
                 Select Case LD
                     ' Additive bars are more opaque (220) than overlapping separate bars (160), so
@@ -1268,9 +1268,9 @@ Public Class HistogramForm
                     Case AmbientLightEnum.Dark : colorDraw = Color.FromArgb(IIf(TabulationMode = TabulationType.Additive, 220, 160), ColorDark)
                 End Select
                 Using Fill As New SolidBrush(colorDraw)
-                    g.FillRectangle(Fill, ToX(Bin), crtMaxY, binWidth, newY)
+                    g.FillRectangle(Fill, ToX(Bin), intBarTop, binWidth, intBarHeight)
                 End Using
-                halfwidth -= newY
+                sngBaseline -= intBarHeight
             Next LD
         ElseIf DataMode = DataType.Subject Then
             Dim Subject As Bench.SubjectAddress
@@ -1278,8 +1278,8 @@ Public Class HistogramForm
                 y = _Bins(Bin)(Subject)
                 sngPercent = 100 * y / IIf(TabulationMode = TabulationType.Seperate, _Data(Subject)(SamplingMode), intTotalSamples)
 
-                newY = ToY(0) - ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent))
-                crtMaxY = IIf(TabulationMode = TabulationType.Seperate, ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent)), halfwidth - newY)
+                intBarHeight = ToY(0) - ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent))
+                intBarTop = IIf(TabulationMode = TabulationType.Seperate, ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent)), sngBaseline - intBarHeight)
 
 
                 colorDraw = Color.FromArgb(Bench.DataFiles.C(Subject.File).Data.Colors(Subject.Cage))
@@ -1294,9 +1294,9 @@ Public Class HistogramForm
                     colorActive = Color.FromArgb(IIf(TabulationMode = TabulationType.Additive, 192, 128), colorDraw)
                 End If
                 Using Fill As New SolidBrush(colorActive)
-                    g.FillRectangle(Fill, ToX(Bin), crtMaxY, binWidth, newY)
+                    g.FillRectangle(Fill, ToX(Bin), intBarTop, binWidth, intBarHeight)
                 End Using
-                halfwidth -= newY
+                sngBaseline -= intBarHeight
             Next Subject
             If subjActive.Cage > -1 Then
             End If
@@ -1306,8 +1306,8 @@ Public Class HistogramForm
                 y = _TagBins(Bin)(Tag)
                 sngPercent = 100 * y / IIf(TabulationMode = TabulationType.Seperate, _TagTotals(Tag), intTotalSamples)
 
-                newY = ToY(0) - ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent))
-                crtMaxY = IIf(TabulationMode = TabulationType.Seperate, ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent)), halfwidth - newY)
+                intBarHeight = ToY(0) - ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent))
+                intBarTop = IIf(TabulationMode = TabulationType.Seperate, ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent)), sngBaseline - intBarHeight)
 
                 If strActiveTag = Tag Then
                     colorActive = Color.FromArgb(224, Color.FromArgb(SubjectColors(Bench.AllLabels.IndexOf(Tag) Mod 32)))
@@ -1318,9 +1318,9 @@ Public Class HistogramForm
                     colorActive = Color.FromArgb(IIf(TabulationMode = TabulationType.Additive, 192, 128), Color.FromArgb(SubjectColors(Bench.AllLabels.IndexOf(Tag) Mod 32)))
                 End If
                 Using Fill As New SolidBrush(colorActive)
-                    g.FillRectangle(Fill, ToX(Bin), crtMaxY, binWidth, newY)
+                    g.FillRectangle(Fill, ToX(Bin), intBarTop, binWidth, intBarHeight)
                 End Using
-                halfwidth -= newY
+                sngBaseline -= intBarHeight
             Next Tag
         End If
     End Sub
