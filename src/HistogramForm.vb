@@ -580,8 +580,8 @@ Public Class HistogramForm
     Private Sub GetData()
         Dim subjData As Bench.SubjectAddress
         Dim boolFirst As Boolean = True
-        Dim sngTmpMin, sngTmpMax, sngTmpMinLD, sngTmpMaxLD As Single
-        Dim Stats, StatsLD As Statistics
+        Dim sngTmpMin, sngTmpMax, sngTmpMinFull, sngTmpMaxFull As Single
+        Dim Stats, StatsFull As Statistics
         Dim sngTickMin As Single
 
         _Data.Clear()
@@ -589,18 +589,18 @@ Public Class HistogramForm
             _Data.Add(subjData, Bench.DataFiles.GetData(subjData.File, subjData.Cage, intCurrentMeasurement))
             ' Minimums and maximums are merged over every subject, not just the ticked ones.
             Stats = CalcStats(_Data(subjData).Value.Values, True)
-            StatsLD = CalcStats(_Data(subjData).Value.Values, False)
+            StatsFull = CalcStats(_Data(subjData).Value.Values, False)
             If boolFirst Then
                 boolFirst = False
                 sngTmpMin = Stats.Min
                 sngTmpMax = Stats.Max
-                sngTmpMinLD = StatsLD.Min
-                sngTmpMaxLD = StatsLD.Max
+                sngTmpMinFull = StatsFull.Min
+                sngTmpMaxFull = StatsFull.Max
             Else
                 If Stats.Min < sngTmpMin Then sngTmpMin = Stats.Min
                 If Stats.Max > sngTmpMax Then sngTmpMax = Stats.Max
-                If StatsLD.Min < sngTmpMinLD Then sngTmpMinLD = StatsLD.Min
-                If StatsLD.Max > sngTmpMaxLD Then sngTmpMaxLD = StatsLD.Max
+                If StatsFull.Min < sngTmpMinFull Then sngTmpMinFull = StatsFull.Min
+                If StatsFull.Max > sngTmpMaxFull Then sngTmpMaxFull = StatsFull.Max
             End If
         Next subjData
 
@@ -608,13 +608,13 @@ Public Class HistogramForm
         If sngTmpMax = sngTmpMin Then sngTmpMax += 1 : sngTmpMin -= 1
         ' The same widening for the second range, so all samples at 5 give 4 to 6 and the bin
         ' width cannot be zero.
-        If sngTmpMaxLD = sngTmpMinLD Then sngTmpMaxLD += 1 : sngTmpMinLD -= 1
+        If sngTmpMaxFull = sngTmpMinFull Then sngTmpMaxFull += 1 : sngTmpMinFull -= 1
 
         ' sngXMin and sngXMax come from the second statistics call and decide the tail flags and
         ' tail labels. The first call's range only seeds the default bin bounds, the reset buttons
         ' and the precision.
-        sngXMin = sngTmpMinLD
-        sngXMax = sngTmpMaxLD
+        sngXMin = sngTmpMinFull
+        sngXMax = sngTmpMaxFull
         sngXSpan = sngXMax - sngXMin
 
         ' Sets the up-down precision to about a hundredth of the range. A range of 1000 gives
@@ -635,13 +635,13 @@ Public Class HistogramForm
         sngXAutoMax = sngTmpMax
         ' NumericUpDown rejects a Value outside Minimum..Maximum, so each limit is set before its
         ' Value. The limits reach 5% beyond the second range.
-        numBinMin.Minimum = CDec(sngTmpMinLD - (sngTmpMaxLD - sngTmpMinLD) * 0.05)
-        numBinMin.Maximum = CDec(sngTmpMaxLD - System.Math.Pow(10, -numBinMin.DecimalPlaces))
+        numBinMin.Minimum = CDec(sngTmpMinFull - (sngTmpMaxFull - sngTmpMinFull) * 0.05)
+        numBinMin.Maximum = CDec(sngTmpMaxFull - System.Math.Pow(10, -numBinMin.DecimalPlaces))
         ' Starts one step below the rounded minimum: 3.456 with two decimals gives 3.46 - 0.01 =
         ' 3.45.
         numBinMin.Value = CDec(Math.Round(sngTmpMin, numBinMin.DecimalPlaces, MidpointRounding.AwayFromZero) - System.Math.Pow(10, -numBinMin.DecimalPlaces))
-        numBinMax.Maximum = CDec(sngTmpMaxLD + (sngTmpMaxLD - sngTmpMinLD) * 0.05)
-        numBinMax.Minimum = CDec(sngTmpMinLD + System.Math.Pow(10, -numBinMin.DecimalPlaces))
+        numBinMax.Maximum = CDec(sngTmpMaxFull + (sngTmpMaxFull - sngTmpMinFull) * 0.05)
+        numBinMax.Minimum = CDec(sngTmpMinFull + System.Math.Pow(10, -numBinMin.DecimalPlaces))
         ' Starts one step above the rounded maximum: 9.871 gives 9.87 + 0.01 = 9.88.
         numBinMax.Value = CDec(Math.Round(sngTmpMax, numBinMax.DecimalPlaces, MidpointRounding.AwayFromZero) + System.Math.Pow(10, -numBinMin.DecimalPlaces))
         boolThinking = False
