@@ -162,7 +162,7 @@ Public Class HistogramForm
 
     Public Sub New(Labels As List(Of String), Measurement As Integer, Optional LightDark As AmbientLightEnum = AmbientLightEnum.All)
         MyClass.New()
-        Dim tagIndivdual As TreeNode, strLabel As String
+        Dim FileNode As TreeNode, strLabel As String
         optDataLabels.Checked = True
         If LightDark = AmbientLightEnum.Light Then
             optLDLight.Checked = True
@@ -174,11 +174,11 @@ Public Class HistogramForm
         Else : Me.Close()
         End If
         ' Each label is ticked under every file that has it.
-        For Each tagIndivdual In treeSubjects.Nodes
+        For Each FileNode In treeSubjects.Nodes
             For Each strLabel In Labels
-                If tagIndivdual.Nodes.ContainsKey(strLabel) Then tagIndivdual.Nodes(strLabel).Checked = True
+                If FileNode.Nodes.ContainsKey(strLabel) Then FileNode.Nodes(strLabel).Checked = True
             Next strLabel
-        Next tagIndivdual
+        Next FileNode
     End Sub
 
     Public Sub New(LabelsByFile As Dictionary(Of String, List(Of String)), Measurement As Integer, Optional LightDark As AmbientLightEnum = AmbientLightEnum.All)
@@ -837,12 +837,12 @@ Public Class HistogramForm
 #End Region
 
     Private Sub DetermineYScale()
-        Dim i, tmpTotal, intMaxTotal, intMaxFixed As Integer, intMaxRelative As Single
+        Dim i, tmpTotal, intMaxTotal, intMaxFixed As Integer, sngMaxRelative As Single
         Dim LD As AmbientLightEnum, subjData As Bench.SubjectAddress
         Dim strTmp As String
         intMaxTotal = 0
         intMaxFixed = 0
-        intMaxRelative = 0
+        sngMaxRelative = 0
         intTotalSamples = 0
 
         If optLDSeperate.Checked = True Then
@@ -854,7 +854,7 @@ Public Class HistogramForm
                     For Each LD In _LDBins(i).Keys
                         If _LDBins(i)(LD) > intMaxFixed Then intMaxFixed = _LDBins(i)(LD)
                         ' The relative peak is kept as a fraction, so 12 of 40 gives 0.3.
-                        If _LDBins(i)(LD) / _LDTotals(LD) > intMaxRelative Then intMaxRelative = _LDBins(i)(LD) / _LDTotals(LD)
+                        If _LDBins(i)(LD) / _LDTotals(LD) > sngMaxRelative Then sngMaxRelative = _LDBins(i)(LD) / _LDTotals(LD)
                     Next LD
                     tmpTotal = BinTotal(i)
                     intTotalSamples += tmpTotal
@@ -870,7 +870,7 @@ Public Class HistogramForm
                             If _Bins(i)(subjData) > intMaxFixed Then intMaxFixed = _Bins(i)(subjData)
                             ' The subject's sample count in the binned phase is the per-subject
                             ' denominator here, the same one DrawBin uses.
-                            If _Bins(i)(subjData) / _Data(subjData)(SamplingMode) > intMaxRelative Then intMaxRelative = _Bins(i)(subjData) / _Data(subjData)(SamplingMode)
+                            If _Bins(i)(subjData) / _Data(subjData)(SamplingMode) > sngMaxRelative Then sngMaxRelative = _Bins(i)(subjData) / _Data(subjData)(SamplingMode)
                         Next subjData
                         tmpTotal = BinTotal(i)
                         intTotalSamples += tmpTotal
@@ -883,7 +883,7 @@ Public Class HistogramForm
                     Else
                         For Each strTmp In _TagBins(i).Keys
                             If _TagBins(i)(strTmp) > intMaxFixed Then intMaxFixed = _TagBins(i)(strTmp)
-                            If _TagBins(i)(strTmp) / _TagTotals(strTmp) > intMaxRelative Then intMaxRelative = _TagBins(i)(strTmp) / _TagTotals(strTmp)
+                            If _TagBins(i)(strTmp) / _TagTotals(strTmp) > sngMaxRelative Then sngMaxRelative = _TagBins(i)(strTmp) / _TagTotals(strTmp)
                         Next strTmp
                         tmpTotal = BinTotal(i)
                         intTotalSamples += tmpTotal
@@ -911,7 +911,7 @@ Public Class HistogramForm
                 numYMax.Maximum = 100
                 ' The percent scale is capped at 100: a peak fraction of 0.3 gives Ceiling(31.5) =
                 ' 32.
-                numYMax.Value = CDec(Min(Ceiling(105 * intMaxRelative), 100))
+                numYMax.Value = CDec(Min(Ceiling(105 * sngMaxRelative), 100))
             ElseIf TabulationMode = TabulationType.Additive And DisplayMode = DisplayType.Fixed Then
                 numYMax.Maximum = CDec(Ceiling(1.2 * intMaxTotal))
                 numYMax.Value = CDec(Ceiling(1.05 * intMaxTotal))
@@ -1182,7 +1182,7 @@ Public Class HistogramForm
     Private Sub DrawTitle(g As Graphics, Optional ByVal ForPrinter As Boolean = False)
         Dim SubjectTmp As Bench.SubjectAddress
         Dim formatCenter As StringFormat = New StringFormat
-        Dim strTitle As String = "Not Found?", strFileLabel As String = ""
+        Dim strTitle As String = "Not Found?", strTagList As String = ""
         Dim strTag As String, List As List(Of String), Samples As DataFileCollection.Samples
         Dim fntTmp As Font = New Font(PlotFont, IIf(ForPrinter, FontStyle.Underline, FontStyle.Bold))
 
@@ -1208,12 +1208,12 @@ Public Class HistogramForm
                 For Each strTag In Bench.AllLabels
                     For Each List In _CurrentTags.Values
                         If List.Contains(strTag) Then
-                            strFileLabel &= strTag & ", "
+                            strTagList &= strTag & ", "
                             Exit For
                         End If
                     Next List
                 Next strTag
-                If Len(strFileLabel) > 0 Then strTitle &= "for Tags " & strFileLabel
+                If Len(strTagList) > 0 Then strTitle &= "for Tags " & strTagList
             End If
 
             'Generic trimming of the string leaves dangling commas... so let's pre-trim the string ourselves
