@@ -976,7 +976,7 @@ Public Class HistogramForm
     ''''''''Bins Settings''''''''
     Private Sub BinNum_Changed(sender As Object, e As EventArgs) Handles numBinNum.ValueChanged
         intNumBins = Convert.ToInt32(numBinNum.Value)
-        CalcOtherBinValue()
+        CalcBinWidth()
         If boolThinking = False Then FillBins()
     End Sub
 
@@ -987,7 +987,7 @@ Public Class HistogramForm
         numBinMax.Minimum = CDec(sngBinMin + 0.01)
         ' A low tail exists only when samples can lie below the first bin.
         LowTail = (sngBinMin > sngXMin)
-        CalcOtherBinValue()
+        CalcBinWidth()
         If boolThinking = False Then FillBins()
     End Sub
 
@@ -996,7 +996,7 @@ Public Class HistogramForm
         numBinMin.Maximum = CDec(sngBinMax - 0.01)
         ' A high tail exists only when samples can lie above the last bin.
         HighTail = (sngBinMax < sngXMax)
-        CalcOtherBinValue()
+        CalcBinWidth()
         If boolThinking = False Then FillBins()
     End Sub
 
@@ -1013,7 +1013,7 @@ Public Class HistogramForm
         DetermineYScale()
     End Sub
 
-    Private Sub CalcOtherBinValue()
+    Private Sub CalcBinWidth()
         ' For example, min 0, max 50 and 20 bins give a width of 2.5.
         sngBinWidth = (sngBinMax - sngBinMin) / intNumBins
         txtBinWidth.Text = Format(sngBinWidth, "0.######")
