@@ -1065,9 +1065,9 @@ Public Class HistogramForm
 
     Private Sub SetupGraph(g As Graphics)
         Dim sngX As Single, sngPercent As Double, i, j, prevX, intTickSpace, intTicks As Integer
-        Dim formatFarCenter As StringFormat = New StringFormat
+        Dim formatCenter As StringFormat = New StringFormat
         Dim formatFar As StringFormat = New StringFormat
-        formatFarCenter.Alignment = StringAlignment.Center
+        formatCenter.Alignment = StringAlignment.Center
         formatFar.Alignment = StringAlignment.Far
         formatFar.LineAlignment = StringAlignment.Center
         ' Placeholder label width used until the first real label is measured. After that, sz
@@ -1085,7 +1085,7 @@ Public Class HistogramForm
             If j - prevX >= sz.Width + 5 And j < Space.Left + Space.Width - sz.Width - 5 And (Not HighTail Or (i = HIGH_TAIL Or j < Space.X + Space.Width - intHighWidth - sz.Width - 5)) Then
                 sngX = BinStart(i)
                 g.DrawLine(Pens.Black, j, Space.Y + Space.Height, j, Space.Y + Space.Height + X_TICK)
-                g.DrawString(CStr(sngX), PlotFont, Brushes.Black, j, Space.Y + Space.Height + X_TICK + 2, formatFarCenter)
+                g.DrawString(CStr(sngX), PlotFont, Brushes.Black, j, Space.Y + Space.Height + X_TICK + 2, formatCenter)
                 sz = g.MeasureString(CStr(sngX), PlotFont)
                 prevX = j
             Else
@@ -1096,8 +1096,8 @@ Public Class HistogramForm
         g.DrawLine(Pens.Black, j, Space.Y + Space.Height, j, Space.Y + Space.Height + X_TICK)
         ' The right-hand label is the data maximum when the high tail is shown, otherwise the end
         ' of the last bin.
-        g.DrawString(IIf(HighTail, sngXMax, sngBinMax), PlotFont, Brushes.Black, j, Space.Y + Space.Height + X_TICK + 2, formatFarCenter)
-        g.DrawString(cboMeasurements.Text & IIf(strUnits.Length > 0, " (" & strUnits & ")", ""), PlotFont, Brushes.Black, CSng(Space.X + Space.Width / 2), Space.Y + Space.Height + 22, formatFarCenter)
+        g.DrawString(IIf(HighTail, sngXMax, sngBinMax), PlotFont, Brushes.Black, j, Space.Y + Space.Height + X_TICK + 2, formatCenter)
+        g.DrawString(cboMeasurements.Text & IIf(strUnits.Length > 0, " (" & strUnits & ")", ""), PlotFont, Brushes.Black, CSng(Space.X + Space.Width / 2), Space.Y + Space.Height + 22, formatCenter)
         ' numYTicks = 0 means fit as many ticks as the label height allows, but at least one
         ' interval, since i / intTicks divides by it. The interval count is capped at sngYSpan so
         ' integer labels do not repeat: a span of 5 with 10 ticks requested gives 5 intervals.
@@ -1455,9 +1455,9 @@ Public Class HistogramForm
     End Sub
 
     Private Sub PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles myDoc.PrintPage
-        Dim formatCenter As StringFormat = New StringFormat
-        formatCenter.Alignment = StringAlignment.Far
-        formatCenter.LineAlignment = StringAlignment.Far
+        Dim formatFar As StringFormat = New StringFormat
+        formatFar.Alignment = StringAlignment.Far
+        formatFar.LineAlignment = StringAlignment.Far
 
         ' Page layout comes from the margin bounds. Crosshairs and tail squiggles are not printed.
         Space.X = e.MarginBounds.Left + 4 + LEFT_BUFFER + 1
@@ -1474,7 +1474,7 @@ Public Class HistogramForm
         DrawTitle(e.Graphics, True)
 
         ' Footer text anchored at the bottom-right corner of the page.
-        e.Graphics.DrawString(My.Application.Info.CompanyName & ", " & My.Application.Info.ProductName & " v" & My.Application.Info.Version.ToString(3), PlotFont, Brushes.Gray, e.PageBounds.Right, e.PageBounds.Bottom, formatCenter)
+        e.Graphics.DrawString(My.Application.Info.CompanyName & ", " & My.Application.Info.ProductName & " v" & My.Application.Info.Version.ToString(3), PlotFont, Brushes.Gray, e.PageBounds.Right, e.PageBounds.Bottom, formatFar)
 
 
     End Sub
