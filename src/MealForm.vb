@@ -304,7 +304,7 @@ Public Class MealForm
 
         ' Enumerate all the MealTypes, even if they have zero. This makes setup below much easier
         Dim FeedID As FeederID
-        Dim NewMeal As MealType
+        Dim LastMeal As MealType
         For Each file In Bench.DataFiles.B.Keys
             For Each cagenum In Bench.DataFiles.B(file).Data.Subject.Keys
                 For Each feedernum In Bench.DataFiles.B(file).Data.Subject(cagenum).Balance.Keys
@@ -330,12 +330,12 @@ Public Class MealForm
                         End If
 
                         '' Add this Bout to the most recent Meal
-                        NewMeal = _Meals(FeedID).Last
+                        LastMeal = _Meals(FeedID).Last
                         ' MealType is a Structure, so Last returns a copy. AddRecord changes only
                         ' that copy, and the next line writes it back into the list; without the
                         ' write-back the bout would be lost.
-                        NewMeal.AddRecord([record])
-                        _Meals(FeedID)(_Meals(FeedID).Count - 1) = NewMeal
+                        LastMeal.AddRecord([record])
+                        _Meals(FeedID)(_Meals(FeedID).Count - 1) = LastMeal
                     Next
                 Next
             Next
