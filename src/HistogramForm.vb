@@ -162,7 +162,7 @@ Public Class HistogramForm
 
     Public Sub New(Labels As List(Of String), Measurement As Integer, Optional LightDark As AmbientLightEnum = AmbientLightEnum.All)
         MyClass.New()
-        Dim tagIndivdual As TreeNode, strLabel As String
+        Dim FileNode As TreeNode, strLabel As String
         optDataLabels.Checked = True
         If LightDark = AmbientLightEnum.Light Then
             optLDLight.Checked = True
@@ -174,11 +174,11 @@ Public Class HistogramForm
         Else : Me.Close()
         End If
         ' Each label is ticked under every file that has it.
-        For Each tagIndivdual In treeSubjects.Nodes
+        For Each FileNode In treeSubjects.Nodes
             For Each strLabel In Labels
-                If tagIndivdual.Nodes.ContainsKey(strLabel) Then tagIndivdual.Nodes(strLabel).Checked = True
+                If FileNode.Nodes.ContainsKey(strLabel) Then FileNode.Nodes(strLabel).Checked = True
             Next strLabel
-        Next tagIndivdual
+        Next FileNode
     End Sub
 
     Public Sub New(LabelsByFile As Dictionary(Of String, List(Of String)), Measurement As Integer, Optional LightDark As AmbientLightEnum = AmbientLightEnum.All)
@@ -209,11 +209,11 @@ Public Class HistogramForm
 
         If StatusBar.Top > 0 Then   'This value throws a negative value after the statusbar has been moved out of visibility
             If pnlDrawer.Visible = True Then 'Drawer is visible, so shrink the plotting area
-                picGraph.Height = CInt(StatusBar.Location.Y - pnlDrawer.Top - pnlDrawer.Height - 1) 'Give it some padding so it has a chance to be grabbed
-                picGraph.Top = CInt(pnlDrawer.Top + pnlDrawer.Height)
+                picGraph.Height = StatusBar.Location.Y - pnlDrawer.Top - pnlDrawer.Height - 1 'Give it some padding so it has a chance to be grabbed
+                picGraph.Top = pnlDrawer.Top + pnlDrawer.Height
                 pnlDrawer.Enabled = True
             Else 'Drawer is hidden, so expand the plotting area
-                picGraph.Height = CInt(StatusBar.Location.Y - ToolStrip.Height - 1)
+                picGraph.Height = StatusBar.Location.Y - ToolStrip.Height - 1
                 picGraph.Top = ToolStrip.Height
                 pnlDrawer.Enabled = False
             End If
@@ -268,14 +268,12 @@ Public Class HistogramForm
     End Sub
 
     Private Sub Graph_MouseMove(sender As Object, e As MouseEventArgs) Handles picGraph.MouseMove
-        Dim sngTmp As Single
         If e.Button = Windows.Forms.MouseButtons.Left AndAlso e.X > Space.X And e.X < Space.X + Space.Width And e.Y > Space.Y And e.Y < Space.Y + Space.Height Then
             ' Starting a left drag inside the plot turns on the horizontal crosshair.
             If Crosshair.MovingDirection = CrosshairDirection.None Then Crosshair.MovingDirection = CrosshairDirection.Horizontal : Crosshair.EnableHorizontal = True : Crosshair.Anchor.X = -1 : Crosshair.Anchor.Y = -1
             If Crosshair.MovingDirection = CrosshairDirection.Horizontal Then
                 ' In frequency mode the crosshair snaps to whole counts.
-                sngTmp = CSng(IIf(optFixed.Checked, CInt(FromY(e.Y)), FromY(e.Y)))
-                Crosshair.Y = sngTmp
+                Crosshair.Y = CSng(IIf(optFixed.Checked, CInt(FromY(e.Y)), FromY(e.Y)))
             End If
             picGraph.Refresh()
         End If
@@ -454,7 +452,7 @@ Public Class HistogramForm
                 LegendButtons(strActiveTag).BackColor = LegendButtons(strActiveTag).ForeColor
                 LegendButtons(strActiveTag).ForeColor = tmp
                 ' Tag buttons are compared by Text, which LegendButton sets to the tag itself.
-                If strActiveTag <> CStr(but.Text) Then
+                If strActiveTag <> but.Text Then
                     tmp = but.BackColor
                     but.BackColor = but.ForeColor
                     but.ForeColor = tmp
@@ -464,8 +462,8 @@ Public Class HistogramForm
                 but.BackColor = but.ForeColor
                 but.ForeColor = tmp
             End If
-            StickyLegend = IIf((StickyLegend And strActiveTag = CStr(but.Text)), False, True)
-            strActiveTag = CStr(but.Text)
+            StickyLegend = IIf((StickyLegend And strActiveTag = but.Text), False, True)
+            strActiveTag = but.Text
         End If
         picGraph.Refresh()
     End Sub
@@ -479,7 +477,7 @@ Public Class HistogramForm
             tbLegend.Text = "Hide Legend"
         Else
             pnlLegend.Visible = False
-            picGraph.Width = CInt(pnlLegend.Left + pnlLegend.Width)
+            picGraph.Width = pnlLegend.Left + pnlLegend.Width
             tbLegend.Text = "Show Legend"
         End If
         cmdGraphSize.Top = CInt(picGraph.Top + picGraph.Height / 2 - cmdGraphSize.Height / 2)
@@ -582,8 +580,8 @@ Public Class HistogramForm
     Private Sub GetData()
         Dim subjData As Bench.SubjectAddress
         Dim boolFirst As Boolean = True
-        Dim sngTmpMin, sngTmpMax, sngTmpMinLD, sngTmpMaxLD As Single
-        Dim Stats, StatsLD As Statistics
+        Dim sngTmpMin, sngTmpMax, sngTmpMinFull, sngTmpMaxFull As Single
+        Dim Stats, StatsFull As Statistics
         Dim sngTickMin As Single
 
         _Data.Clear()
@@ -591,18 +589,18 @@ Public Class HistogramForm
             _Data.Add(subjData, Bench.DataFiles.GetData(subjData.File, subjData.Cage, intCurrentMeasurement))
             ' Minimums and maximums are merged over every subject, not just the ticked ones.
             Stats = CalcStats(_Data(subjData).Value.Values, True)
-            StatsLD = CalcStats(_Data(subjData).Value.Values, False)
+            StatsFull = CalcStats(_Data(subjData).Value.Values, False)
             If boolFirst Then
                 boolFirst = False
                 sngTmpMin = Stats.Min
                 sngTmpMax = Stats.Max
-                sngTmpMinLD = StatsLD.Min
-                sngTmpMaxLD = StatsLD.Max
+                sngTmpMinFull = StatsFull.Min
+                sngTmpMaxFull = StatsFull.Max
             Else
                 If Stats.Min < sngTmpMin Then sngTmpMin = Stats.Min
                 If Stats.Max > sngTmpMax Then sngTmpMax = Stats.Max
-                If StatsLD.Min < sngTmpMinLD Then sngTmpMinLD = StatsLD.Min
-                If StatsLD.Max > sngTmpMaxLD Then sngTmpMaxLD = StatsLD.Max
+                If StatsFull.Min < sngTmpMinFull Then sngTmpMinFull = StatsFull.Min
+                If StatsFull.Max > sngTmpMaxFull Then sngTmpMaxFull = StatsFull.Max
             End If
         Next subjData
 
@@ -610,13 +608,13 @@ Public Class HistogramForm
         If sngTmpMax = sngTmpMin Then sngTmpMax += 1 : sngTmpMin -= 1
         ' The same widening for the second range, so all samples at 5 give 4 to 6 and the bin
         ' width cannot be zero.
-        If sngTmpMaxLD = sngTmpMinLD Then sngTmpMaxLD += 1 : sngTmpMinLD -= 1
+        If sngTmpMaxFull = sngTmpMinFull Then sngTmpMaxFull += 1 : sngTmpMinFull -= 1
 
         ' sngXMin and sngXMax come from the second statistics call and decide the tail flags and
         ' tail labels. The first call's range only seeds the default bin bounds, the reset buttons
         ' and the precision.
-        sngXMin = sngTmpMinLD
-        sngXMax = sngTmpMaxLD
+        sngXMin = sngTmpMinFull
+        sngXMax = sngTmpMaxFull
         sngXSpan = sngXMax - sngXMin
 
         ' Sets the up-down precision to about a hundredth of the range. A range of 1000 gives
@@ -637,19 +635,19 @@ Public Class HistogramForm
         sngXAutoMax = sngTmpMax
         ' NumericUpDown rejects a Value outside Minimum..Maximum, so each limit is set before its
         ' Value. The limits reach 5% beyond the second range.
-        numBinMin.Minimum = CDec(sngTmpMinLD - (sngTmpMaxLD - sngTmpMinLD) * 0.05)
-        numBinMin.Maximum = CDec(sngTmpMaxLD - System.Math.Pow(10, -numBinMin.DecimalPlaces))
+        numBinMin.Minimum = CDec(sngTmpMinFull - (sngTmpMaxFull - sngTmpMinFull) * 0.05)
+        numBinMin.Maximum = CDec(sngTmpMaxFull - System.Math.Pow(10, -numBinMin.DecimalPlaces))
         ' Starts one step below the rounded minimum: 3.456 with two decimals gives 3.46 - 0.01 =
         ' 3.45.
         numBinMin.Value = CDec(Math.Round(sngTmpMin, numBinMin.DecimalPlaces, MidpointRounding.AwayFromZero) - System.Math.Pow(10, -numBinMin.DecimalPlaces))
-        numBinMax.Maximum = CDec(sngTmpMaxLD + (sngTmpMaxLD - sngTmpMinLD) * 0.05)
-        numBinMax.Minimum = CDec(sngTmpMinLD + System.Math.Pow(10, -numBinMin.DecimalPlaces))
+        numBinMax.Maximum = CDec(sngTmpMaxFull + (sngTmpMaxFull - sngTmpMinFull) * 0.05)
+        numBinMax.Minimum = CDec(sngTmpMinFull + System.Math.Pow(10, -numBinMin.DecimalPlaces))
         ' Starts one step above the rounded maximum: 9.871 gives 9.87 + 0.01 = 9.88.
         numBinMax.Value = CDec(Math.Round(sngTmpMax, numBinMax.DecimalPlaces, MidpointRounding.AwayFromZero) + System.Math.Pow(10, -numBinMin.DecimalPlaces))
         boolThinking = False
         ' If numBinNum already holds 20, no ValueChanged fires, so FillBins is called below in any
         ' case. Otherwise the bins are filled twice.
-        numBinNum.Value = 20
+        numBinNum.Value = DEFAULT_NUM_BINS
 
         FillBins()
 
@@ -839,12 +837,12 @@ Public Class HistogramForm
 #End Region
 
     Private Sub DetermineYScale()
-        Dim i, tmpTotal, intMaxTotal, intMaxFixed As Integer, intMaxRelative As Single
+        Dim i, tmpTotal, intMaxTotal, intMaxFixed As Integer, sngMaxRelative As Single
         Dim LD As AmbientLightEnum, subjData As Bench.SubjectAddress
         Dim strTmp As String
         intMaxTotal = 0
         intMaxFixed = 0
-        intMaxRelative = 0
+        sngMaxRelative = 0
         intTotalSamples = 0
 
         If optLDSeperate.Checked = True Then
@@ -856,7 +854,7 @@ Public Class HistogramForm
                     For Each LD In _LDBins(i).Keys
                         If _LDBins(i)(LD) > intMaxFixed Then intMaxFixed = _LDBins(i)(LD)
                         ' The relative peak is kept as a fraction, so 12 of 40 gives 0.3.
-                        If _LDBins(i)(LD) / _LDTotals(LD) > intMaxRelative Then intMaxRelative = _LDBins(i)(LD) / _LDTotals(LD)
+                        If _LDBins(i)(LD) / _LDTotals(LD) > sngMaxRelative Then sngMaxRelative = _LDBins(i)(LD) / _LDTotals(LD)
                     Next LD
                     tmpTotal = BinTotal(i)
                     intTotalSamples += tmpTotal
@@ -872,7 +870,7 @@ Public Class HistogramForm
                             If _Bins(i)(subjData) > intMaxFixed Then intMaxFixed = _Bins(i)(subjData)
                             ' The subject's sample count in the binned phase is the per-subject
                             ' denominator here, the same one DrawBin uses.
-                            If _Bins(i)(subjData) / _Data(subjData)(SamplingMode) > intMaxRelative Then intMaxRelative = _Bins(i)(subjData) / _Data(subjData)(SamplingMode)
+                            If _Bins(i)(subjData) / _Data(subjData)(SamplingMode) > sngMaxRelative Then sngMaxRelative = _Bins(i)(subjData) / _Data(subjData)(SamplingMode)
                         Next subjData
                         tmpTotal = BinTotal(i)
                         intTotalSamples += tmpTotal
@@ -885,7 +883,7 @@ Public Class HistogramForm
                     Else
                         For Each strTmp In _TagBins(i).Keys
                             If _TagBins(i)(strTmp) > intMaxFixed Then intMaxFixed = _TagBins(i)(strTmp)
-                            If _TagBins(i)(strTmp) / _TagTotals(strTmp) > intMaxRelative Then intMaxRelative = _TagBins(i)(strTmp) / _TagTotals(strTmp)
+                            If _TagBins(i)(strTmp) / _TagTotals(strTmp) > sngMaxRelative Then sngMaxRelative = _TagBins(i)(strTmp) / _TagTotals(strTmp)
                         Next strTmp
                         tmpTotal = BinTotal(i)
                         intTotalSamples += tmpTotal
@@ -913,7 +911,7 @@ Public Class HistogramForm
                 numYMax.Maximum = 100
                 ' The percent scale is capped at 100: a peak fraction of 0.3 gives Ceiling(31.5) =
                 ' 32.
-                numYMax.Value = CDec(Min(Ceiling(105 * intMaxRelative), 100))
+                numYMax.Value = CDec(Min(Ceiling(105 * sngMaxRelative), 100))
             ElseIf TabulationMode = TabulationType.Additive And DisplayMode = DisplayType.Fixed Then
                 numYMax.Maximum = CDec(Ceiling(1.2 * intMaxTotal))
                 numYMax.Value = CDec(Ceiling(1.05 * intMaxTotal))
@@ -978,7 +976,7 @@ Public Class HistogramForm
     ''''''''Bins Settings''''''''
     Private Sub BinNum_Changed(sender As Object, e As EventArgs) Handles numBinNum.ValueChanged
         intNumBins = Convert.ToInt32(numBinNum.Value)
-        CalcOtherBinValue()
+        CalcBinWidth()
         If boolThinking = False Then FillBins()
     End Sub
 
@@ -989,7 +987,7 @@ Public Class HistogramForm
         numBinMax.Minimum = CDec(sngBinMin + 0.01)
         ' A low tail exists only when samples can lie below the first bin.
         LowTail = (sngBinMin > sngXMin)
-        CalcOtherBinValue()
+        CalcBinWidth()
         If boolThinking = False Then FillBins()
     End Sub
 
@@ -998,7 +996,7 @@ Public Class HistogramForm
         numBinMin.Maximum = CDec(sngBinMax - 0.01)
         ' A high tail exists only when samples can lie above the last bin.
         HighTail = (sngBinMax < sngXMax)
-        CalcOtherBinValue()
+        CalcBinWidth()
         If boolThinking = False Then FillBins()
     End Sub
 
@@ -1015,7 +1013,7 @@ Public Class HistogramForm
         DetermineYScale()
     End Sub
 
-    Private Sub CalcOtherBinValue()
+    Private Sub CalcBinWidth()
         ' For example, min 0, max 50 and 20 bins give a width of 2.5.
         sngBinWidth = (sngBinMax - sngBinMin) / intNumBins
         txtBinWidth.Text = Format(sngBinWidth, "0.######")
@@ -1067,9 +1065,9 @@ Public Class HistogramForm
 
     Private Sub SetupGraph(g As Graphics)
         Dim sngX As Single, sngPercent As Double, i, j, prevX, intTickSpace, intTicks As Integer
-        Dim formatFarCenter As StringFormat = New StringFormat
+        Dim formatCenter As StringFormat = New StringFormat
         Dim formatFar As StringFormat = New StringFormat
-        formatFarCenter.Alignment = StringAlignment.Center
+        formatCenter.Alignment = StringAlignment.Center
         formatFar.Alignment = StringAlignment.Far
         formatFar.LineAlignment = StringAlignment.Center
         ' Placeholder label width used until the first real label is measured. After that, sz
@@ -1087,19 +1085,19 @@ Public Class HistogramForm
             If j - prevX >= sz.Width + 5 And j < Space.Left + Space.Width - sz.Width - 5 And (Not HighTail Or (i = HIGH_TAIL Or j < Space.X + Space.Width - intHighWidth - sz.Width - 5)) Then
                 sngX = BinStart(i)
                 g.DrawLine(Pens.Black, j, Space.Y + Space.Height, j, Space.Y + Space.Height + X_TICK)
-                g.DrawString(CStr(sngX), PlotFont, Brushes.Black, j, Space.Y + Space.Height + X_TICK + 2, formatFarCenter)
+                g.DrawString(CStr(sngX), PlotFont, Brushes.Black, j, Space.Y + Space.Height + X_TICK + 2, formatCenter)
                 sz = g.MeasureString(CStr(sngX), PlotFont)
                 prevX = j
             Else
                 g.DrawLine(Pens.Black, j, Space.Y + Space.Height, j, Space.Y + Space.Height + X_TICK - 3)
             End If
         Next i
-        j = CInt(Space.X + Space.Width)
+        j = Space.X + Space.Width
         g.DrawLine(Pens.Black, j, Space.Y + Space.Height, j, Space.Y + Space.Height + X_TICK)
         ' The right-hand label is the data maximum when the high tail is shown, otherwise the end
         ' of the last bin.
-        g.DrawString(IIf(HighTail, sngXMax, sngBinMax), PlotFont, Brushes.Black, j, Space.Y + Space.Height + X_TICK + 2, formatFarCenter)
-        g.DrawString(cboMeasurements.Text & IIf(strUnits.Length > 0, " (" & strUnits & ")", ""), PlotFont, Brushes.Black, CSng(Space.X + Space.Width / 2), Space.Y + Space.Height + 22, formatFarCenter)
+        g.DrawString(IIf(HighTail, sngXMax, sngBinMax), PlotFont, Brushes.Black, j, Space.Y + Space.Height + X_TICK + 2, formatCenter)
+        g.DrawString(cboMeasurements.Text & IIf(strUnits.Length > 0, " (" & strUnits & ")", ""), PlotFont, Brushes.Black, CSng(Space.X + Space.Width / 2), Space.Y + Space.Height + 22, formatCenter)
         ' numYTicks = 0 means fit as many ticks as the label height allows, but at least one
         ' interval, since i / intTicks divides by it. The interval count is capped at sngYSpan so
         ' integer labels do not repeat: a span of 5 with 10 ticks requested gives 5 intervals.
@@ -1184,7 +1182,7 @@ Public Class HistogramForm
     Private Sub DrawTitle(g As Graphics, Optional ByVal ForPrinter As Boolean = False)
         Dim SubjectTmp As Bench.SubjectAddress
         Dim formatCenter As StringFormat = New StringFormat
-        Dim strTitle As String = "Not Found?", strFileLabel As String = ""
+        Dim strTitle As String = "Not Found?", strTagList As String = ""
         Dim strTag As String, List As List(Of String), Samples As DataFileCollection.Samples
         Dim fntTmp As Font = New Font(PlotFont, IIf(ForPrinter, FontStyle.Underline, FontStyle.Bold))
 
@@ -1210,30 +1208,30 @@ Public Class HistogramForm
                 For Each strTag In Bench.AllLabels
                     For Each List In _CurrentTags.Values
                         If List.Contains(strTag) Then
-                            strFileLabel &= strTag & ", "
+                            strTagList &= strTag & ", "
                             Exit For
                         End If
                     Next List
                 Next strTag
-                If Len(strFileLabel) > 0 Then strTitle &= "for Tags " & strFileLabel
+                If Len(strTagList) > 0 Then strTitle &= "for Tags " & strTagList
             End If
 
             'Generic trimming of the string leaves dangling commas... so let's pre-trim the string ourselves
             strTitle = strTitle.TrimEnd(New Char() {" "c})
             strTitle = strTitle.TrimEnd(New Char() {","c})
 
-            g.DrawString(strTitle, fntTmp, Brushes.Black, New Rectangle(Space.X + 50, Space.Y - LEFT_BUFFER + 6, Space.Width - 100, Space.Height), formatCenter)
+            g.DrawString(strTitle, fntTmp, Brushes.Black, New Rectangle(Space.X + 50, Space.Y - TOP_BUFFER + 6, Space.Width - 100, Space.Height), formatCenter)
 
         End If
     End Sub
 
     Private Sub DrawBin(g As Graphics, Bin As Integer)
-        Dim i, y, newY As Integer, sngPercent As Single
+        Dim i, y, intBarHeight As Integer, sngPercent As Single
         ' Running baseline in pixels, starting at the zero line. In additive mode each series is
         ' drawn on top of the one before, and the baseline moves up by that series' height.
-        Dim halfwidth As Single = ToY(0)
+        Dim sngBaseline As Single = ToY(0)
         Dim r As New Random
-        Dim column, crtMaxY As Integer
+        Dim column, intBarTop As Integer
         Dim colorDraw, colorActive As Color
 
         Dim binWidth As Single
@@ -1257,11 +1255,11 @@ Public Class HistogramForm
                 ' tail bins when they are hidden.
                 sngPercent = 100 * y / IIf(TabulationMode = TabulationType.Seperate, _LDTotals(LD), intTotalSamples)
 
-                ' newY is the bar height in pixels, not a coordinate.
-                newY = ToY(0) - ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent))
+                ' intBarHeight is the bar height in pixels, not a coordinate.
+                intBarHeight = ToY(0) - ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent))
                 ' Separate bars each reach from the zero line up to their own top, so they
                 ' overlap. Additive bars start at the current baseline minus their height.
-                crtMaxY = IIf(TabulationMode = TabulationType.Seperate, ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent)), halfwidth - newY)
+                intBarTop = IIf(TabulationMode = TabulationType.Seperate, ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent)), sngBaseline - intBarHeight)
 
                 Select Case LD
                     ' Additive bars are more opaque (220) than overlapping separate bars (160), so
@@ -1270,9 +1268,9 @@ Public Class HistogramForm
                     Case AmbientLightEnum.Dark : colorDraw = Color.FromArgb(IIf(TabulationMode = TabulationType.Additive, 220, 160), ColorDark)
                 End Select
                 Using Fill As New SolidBrush(colorDraw)
-                    g.FillRectangle(Fill, ToX(Bin), crtMaxY, binWidth, newY)
+                    g.FillRectangle(Fill, ToX(Bin), intBarTop, binWidth, intBarHeight)
                 End Using
-                halfwidth -= newY
+                sngBaseline -= intBarHeight
             Next LD
         ElseIf DataMode = DataType.Subject Then
             Dim Subject As Bench.SubjectAddress
@@ -1280,8 +1278,8 @@ Public Class HistogramForm
                 y = _Bins(Bin)(Subject)
                 sngPercent = 100 * y / IIf(TabulationMode = TabulationType.Seperate, _Data(Subject)(SamplingMode), intTotalSamples)
 
-                newY = ToY(0) - ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent))
-                crtMaxY = IIf(TabulationMode = TabulationType.Seperate, ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent)), halfwidth - newY)
+                intBarHeight = ToY(0) - ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent))
+                intBarTop = IIf(TabulationMode = TabulationType.Seperate, ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent)), sngBaseline - intBarHeight)
 
 
                 colorDraw = Color.FromArgb(Bench.DataFiles.C(Subject.File).Data.Colors(Subject.Cage))
@@ -1296,9 +1294,9 @@ Public Class HistogramForm
                     colorActive = Color.FromArgb(IIf(TabulationMode = TabulationType.Additive, 192, 128), colorDraw)
                 End If
                 Using Fill As New SolidBrush(colorActive)
-                    g.FillRectangle(Fill, ToX(Bin), crtMaxY, binWidth, newY)
+                    g.FillRectangle(Fill, ToX(Bin), intBarTop, binWidth, intBarHeight)
                 End Using
-                halfwidth -= newY
+                sngBaseline -= intBarHeight
             Next Subject
             If subjActive.Cage > -1 Then
             End If
@@ -1308,8 +1306,8 @@ Public Class HistogramForm
                 y = _TagBins(Bin)(Tag)
                 sngPercent = 100 * y / IIf(TabulationMode = TabulationType.Seperate, _TagTotals(Tag), intTotalSamples)
 
-                newY = ToY(0) - ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent))
-                crtMaxY = IIf(TabulationMode = TabulationType.Seperate, ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent)), halfwidth - newY)
+                intBarHeight = ToY(0) - ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent))
+                intBarTop = IIf(TabulationMode = TabulationType.Seperate, ToY(IIf(DisplayMode = DisplayType.Fixed, y, sngPercent)), sngBaseline - intBarHeight)
 
                 If strActiveTag = Tag Then
                     colorActive = Color.FromArgb(224, Color.FromArgb(SubjectColors(Bench.AllLabels.IndexOf(Tag) Mod 32)))
@@ -1320,9 +1318,9 @@ Public Class HistogramForm
                     colorActive = Color.FromArgb(IIf(TabulationMode = TabulationType.Additive, 192, 128), Color.FromArgb(SubjectColors(Bench.AllLabels.IndexOf(Tag) Mod 32)))
                 End If
                 Using Fill As New SolidBrush(colorActive)
-                    g.FillRectangle(Fill, ToX(Bin), crtMaxY, binWidth, newY)
+                    g.FillRectangle(Fill, ToX(Bin), intBarTop, binWidth, intBarHeight)
                 End Using
-                halfwidth -= newY
+                sngBaseline -= intBarHeight
             Next Tag
         End If
     End Sub
@@ -1457,9 +1455,9 @@ Public Class HistogramForm
     End Sub
 
     Private Sub PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles myDoc.PrintPage
-        Dim formatCenter As StringFormat = New StringFormat
-        formatCenter.Alignment = StringAlignment.Far
-        formatCenter.LineAlignment = StringAlignment.Far
+        Dim formatFar As StringFormat = New StringFormat
+        formatFar.Alignment = StringAlignment.Far
+        formatFar.LineAlignment = StringAlignment.Far
 
         ' Page layout comes from the margin bounds. Crosshairs and tail squiggles are not printed.
         Space.X = e.MarginBounds.Left + 4 + LEFT_BUFFER + 1
@@ -1476,7 +1474,7 @@ Public Class HistogramForm
         DrawTitle(e.Graphics, True)
 
         ' Footer text anchored at the bottom-right corner of the page.
-        e.Graphics.DrawString(My.Application.Info.CompanyName & ", " & My.Application.Info.ProductName & " v" & My.Application.Info.Version.ToString(3), PlotFont, Brushes.Gray, e.PageBounds.Right, e.PageBounds.Bottom, formatCenter)
+        e.Graphics.DrawString(My.Application.Info.CompanyName & ", " & My.Application.Info.ProductName & " v" & My.Application.Info.Version.ToString(3), PlotFont, Brushes.Gray, e.PageBounds.Right, e.PageBounds.Bottom, formatFar)
 
 
     End Sub
