@@ -3,9 +3,8 @@ Public Class DataForm
 #Region "Properties"
     Public Overridable ReadOnly Property TypeCount() As Integer
         Get
-            Dim intCount As Integer = 0
             'Override this by returning the number of measurement types in your form
-            Return intCount
+            Return 0
         End Get
     End Property
 
