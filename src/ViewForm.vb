@@ -89,9 +89,9 @@ Public Class ViewForm
 
     Sub New(ByVal File As String, ByVal Measurement As Integer)
         Me.New()
-        Dim blnHasSubjectData As Boolean = True, strFormMode As String
+        Dim blnHasSubjectData As Boolean = True, strExtension As String
 
-        strFormMode = Bench.MeasurementFile(Measurement)
+        strExtension = Bench.MeasurementFile(Measurement)
 
         ' Stops GetData while the file, data type and pivot selections below raise their change
         ' events. The grid loads only once, when the pivot is selected after the flag is cleared.
@@ -99,7 +99,7 @@ Public Class ViewForm
         cboFiles.SelectedItem = File
         ' These names must equal the display names added to cboDataTypes from Bench.Extensions, or
         ' the data type selection will not follow the measurement.
-        Select Case strFormMode
+        Select Case strExtension
             Case ".CDTA"
                 cboDataTypes.SelectedItem = "Oxymax"
             Case ".MDTA"
@@ -116,7 +116,7 @@ Public Class ViewForm
 
         ' The form is kept only when the file holds the requested measurement; otherwise it
         ' closes.
-        If Bench.GetMeasurements(File, strFormMode).Contains(Measurement) Then
+        If Bench.GetMeasurements(File, strExtension).Contains(Measurement) Then
             cboPivots.SelectedItem = Bench.MeasurementName(Measurement)
         Else
             Me.Close()
@@ -352,12 +352,12 @@ Public Class ViewForm
     Private Sub GetData()
         Dim _SelectedMeasurements As New List(Of Integer)
         Dim aRow As DataGridViewRow
-        Dim intSamples As New Dictionary(Of Integer, DataFileCollection.Samples),
+        Dim samplesByColumn As New Dictionary(Of Integer, DataFileCollection.Samples),
          aSamples As New DataFileCollection.Samples(True),
           intSubject As Integer, intKey As Integer, intMeasurement As Integer
         Dim _SelectedSubjects As New List(Of Integer)
         Dim aColumnSamples As DataFileCollection.Samples
-        Dim intColumn As DataGridViewColumn
+        Dim gridColumn As DataGridViewColumn
         Dim hasData As Boolean = False
 
         If boolThinking = True Then Exit Sub
@@ -367,8 +367,8 @@ Public Class ViewForm
             Case ".CDTA", ".MDTA", ".ADTA", ".FDTA"
                 If PivotPoint = PivotType.Subjects Then
                     'Get a list of measurement columns
-                    For Each intColumn In gridData.Columns
-                        If IsNumeric(intColumn.Name) Then _SelectedMeasurements.Add(intColumn.Name)
+                    For Each gridColumn In gridData.Columns
+                        If IsNumeric(gridColumn.Name) Then _SelectedMeasurements.Add(gridColumn.Name)
                     Next
 
                     If _SelectedMeasurements.Count = 0 Then
@@ -383,9 +383,9 @@ Public Class ViewForm
                     End If
 
                     For Each intSubject In _SelectedSubjects
-                        intSamples.Clear()
+                        samplesByColumn.Clear()
                         For Each intMeasurement In _SelectedMeasurements
-                            intSamples.Add(intMeasurement, Bench.DataFiles.GetData(strCurrentFile, intSubject, intMeasurement))
+                            samplesByColumn.Add(intMeasurement, Bench.DataFiles.GetData(strCurrentFile, intSubject, intMeasurement))
                         Next
 
                         ' Rows follow the sample keys of the first measurement of this data type,
@@ -423,7 +423,7 @@ Public Class ViewForm
                             aRow.Cells(colSubject.Index).Value = Bench.DataFiles.C.Item(strCurrentFile).Header.CageConfig(intSubject).SubjectID
 
                             For Each intMeasurement In _SelectedMeasurements
-                                aColumnSamples = intSamples.Item(intMeasurement)
+                                aColumnSamples = samplesByColumn.Item(intMeasurement)
                                 If Not aColumnSamples.Value.ContainsKey(intKey) Then
                                     Continue For
                                 End If
@@ -444,13 +444,13 @@ Public Class ViewForm
                     Next
                 ElseIf PivotPoint = PivotType.Measurements Then
                     'Get a list of subject columns
-                    For Each intColumn In gridData.Columns
-                        If IsNumeric(intColumn.Name) Then _SelectedSubjects.Add(intColumn.Name)
+                    For Each gridColumn In gridData.Columns
+                        If IsNumeric(gridColumn.Name) Then _SelectedSubjects.Add(gridColumn.Name)
                     Next
 
                     'Get a list of samples from all of our subjects
                     For Each intSubject In _SelectedSubjects
-                        intSamples.Add(intSubject, Bench.DataFiles.GetData(strCurrentFile, intSubject, intCurrentPivot))
+                        samplesByColumn.Add(intSubject, Bench.DataFiles.GetData(strCurrentFile, intSubject, intCurrentPivot))
                     Next
 
                     If _SelectedSubjects.Count = 0 Then Exit Sub
@@ -467,23 +467,23 @@ Public Class ViewForm
 
                         hasData = False
                         For Each intSubjectWithData As Integer In _SelectedSubjects
-                            aColumnSamples = intSamples.Item(intSubjectWithData)
+                            aColumnSamples = samplesByColumn.Item(intSubjectWithData)
                             If Not aColumnSamples.Value.ContainsKey(intKey) Then Continue For
-                            aColumnSamples = intSamples.Item(intSubjectWithData)
+                            aColumnSamples = samplesByColumn.Item(intSubjectWithData)
                             If aColumnSamples.LightDarkMap.ContainsKey(intKey) Then
                                 ' Filtering and colouring are done per cell here, because each
                                 ' subject has its own light/dark map.
-                                If (ldtLights = LightDarkType.Light And intSamples.Item(intSubjectWithData).LightDarkMap(intKey) = AmbientLightEnum.Dark) Or _
-                                   (ldtLights = LightDarkType.Dark And intSamples.Item(intSubjectWithData).LightDarkMap(intKey) = AmbientLightEnum.Light) Then _
+                                If (ldtLights = LightDarkType.Light And samplesByColumn.Item(intSubjectWithData).LightDarkMap(intKey) = AmbientLightEnum.Dark) Or _
+                                   (ldtLights = LightDarkType.Dark And samplesByColumn.Item(intSubjectWithData).LightDarkMap(intKey) = AmbientLightEnum.Light) Then _
                                     Continue For
 
-                                If intSamples.Item(intSubjectWithData).LightDarkMap(intKey) = AmbientLightEnum.Light Then
+                                If samplesByColumn.Item(intSubjectWithData).LightDarkMap(intKey) = AmbientLightEnum.Light Then
                                     aRow.Cells(gridData.Columns(CStr(intSubjectWithData)).Index).Style.BackColor = ColorLight
-                                ElseIf intSamples.Item(intSubjectWithData).LightDarkMap(intKey) = AmbientLightEnum.Dark Then
+                                ElseIf samplesByColumn.Item(intSubjectWithData).LightDarkMap(intKey) = AmbientLightEnum.Dark Then
                                     aRow.Cells(gridData.Columns(CStr(intSubjectWithData)).Index).Style.BackColor = ColorDark
                                 End If
                             End If
-                            aRow.Cells(gridData.Columns(CStr(intSubjectWithData)).Index).Value = intSamples.Item(intSubjectWithData).Value.Item(intKey)
+                            aRow.Cells(gridData.Columns(CStr(intSubjectWithData)).Index).Value = samplesByColumn.Item(intSubjectWithData).Value.Item(intKey)
                             hasData = True
                         Next
 
