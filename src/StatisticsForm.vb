@@ -106,7 +106,7 @@ Public Class StatisticsForm
         Dim sa As Bench.SubjectAddress
         ' Measurements of every file type pass through here, so this is a plain number; an enum
         ' value outside CdtaMeasurementsEnum cannot be shown in the key column.
-        Dim var As Integer
+        Dim intMeasurement As Integer
         Dim r As DataGridViewRow
         Dim S As String
         Dim L As String
@@ -130,29 +130,29 @@ Public Class StatisticsForm
                 Next
             End If
 
-            For Each var In Bench.AllMeasurements
-                Select Case Bench.MeasurementFile(var)
+            For Each intMeasurement In Bench.AllMeasurements
+                Select Case Bench.MeasurementFile(intMeasurement)
                     ' Only measurements from these four file types get a dropdown entry or a row;
                     ' all others are skipped.
                     Case ".CDTA", ".MDTA", ".ADTA", ".FDTA"
                     Case Else : Continue For
                 End Select
-                cboPivot.Items.Add(Bench.MeasurementName(var))
-                _Measurements.Add(var)
-            Next var
+                cboPivot.Items.Add(Bench.MeasurementName(intMeasurement))
+                _Measurements.Add(intMeasurement)
+            Next intMeasurement
 
         ElseIf _PivotMode = PivotType.Subjects Then 'setup one row for each measurement
-            For Each var In Bench.AllMeasurements
-                Select Case Bench.MeasurementFile(var)
+            For Each intMeasurement In Bench.AllMeasurements
+                Select Case Bench.MeasurementFile(intMeasurement)
                     Case ".CDTA", ".MDTA", ".ADTA", ".FDTA"
                     Case Else : Continue For
                 End Select
                 r = New DataGridViewRow
                 r.CreateCells(gridStats)
-                r.Cells(colHeader.Index).Value = Bench.MeasurementName(var)
-                r.Cells(colKey.Index).Value = var
+                r.Cells(colHeader.Index).Value = Bench.MeasurementName(intMeasurement)
+                r.Cells(colKey.Index).Value = intMeasurement
                 gridStats.Rows.Add(r)
-                _Measurements.Add(var)
+                _Measurements.Add(intMeasurement)
             Next
 
             If _SubjectMode = SubjectType.Subject Then 'add entry to the dropdown for each subject
