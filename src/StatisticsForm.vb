@@ -189,7 +189,7 @@ Public Class StatisticsForm
         Dim lngMeasurement As Integer
         Dim data As DataFileCollection.Samples
         Dim u As String = ""
-        Dim usample As Byte
+        Dim bytCondition As Byte
 
         data = Nothing
         gridStats.Sort(colKey, System.ComponentModel.ListSortDirection.Ascending) 'always sort the grid by the order in which the measurements/subjects were loaded
@@ -217,8 +217,8 @@ Public Class StatisticsForm
                     Else
                         ' The light or dark choice is read from the menu check marks, not from
                         ' alLightDark; LightDark_Switch keeps both in step.
-                        Dim momma As AmbientLightEnum = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
-                        st = modMath.CalcStats(data.LightDarkValue(momma).Values, False)
+                        Dim alCondition As AmbientLightEnum = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
+                        st = modMath.CalcStats(data.LightDarkValue(alCondition).Values, False)
                     End If
 
                 ElseIf _SubjectMode = SubjectType.Label Then
@@ -241,8 +241,8 @@ Public Class StatisticsForm
                             If mnuLDAll.Checked Then
                                 lstData.AddRange(data.Value.Values)
                             Else
-                                usample = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
-                                lstData.AddRange(data.LightDarkValue(usample).Values)
+                                bytCondition = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
+                                lstData.AddRange(data.LightDarkValue(bytCondition).Values)
                             End If
                         End If
                     Next sa
@@ -251,7 +251,7 @@ Public Class StatisticsForm
                     Else
                         ClearStats(dr)
                         ' Jumps past the write-back so the row stays blank.
-                        GoTo CleanUp
+                        GoTo NextRow
                     End If
                 End If
 
@@ -269,7 +269,7 @@ Public Class StatisticsForm
                     dr.Cells(colStdDev.Index).Value = st.StdDev
                     dr.Cells(colUnits.Index).Value = u
                 End If
-CleanUp:
+NextRow:
             Next
         ElseIf _PivotMode = PivotType.Subjects Then
             Dim sa As New Bench.SubjectAddress
@@ -292,8 +292,8 @@ CleanUp:
                     If mnuLDAll.Checked Then
                         st = modMath.CalcStats(data.Value.Values, False)
                     Else
-                        Dim momma As AmbientLightEnum = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
-                        st = modMath.CalcStats(data.LightDarkValue(momma).Values, False)
+                        Dim alCondition As AmbientLightEnum = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
+                        st = modMath.CalcStats(data.LightDarkValue(alCondition).Values, False)
                     End If
 
                 ElseIf _SubjectMode = SubjectType.Label Then
@@ -309,8 +309,8 @@ CleanUp:
                             If mnuLDAll.Checked Then
                                 lstData.AddRange(data.Value.Values)
                             Else
-                                usample = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
-                                lstData.AddRange(data.LightDarkValue(usample).Values)
+                                bytCondition = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
+                                lstData.AddRange(data.LightDarkValue(bytCondition).Values)
                             End If
                         End If
                     Next sa
@@ -318,7 +318,7 @@ CleanUp:
                         st = modMath.CalcStats(lstData, False)
                     Else
                         ClearStats(dr)
-                        GoTo CleanUp2
+                        GoTo NextRow2
                     End If
                 End If
                 dr.Cells(colN.Index).Value = st.N
@@ -330,7 +330,7 @@ CleanUp:
                 dr.Cells(colThirdQ.Index).Value = st.ThirdQ
                 dr.Cells(colStdDev.Index).Value = st.StdDev
                 dr.Cells(colUnits.Index).Value = u
-CleanUp2:
+NextRow2:
             Next dr
         End If
 
