@@ -596,9 +596,8 @@ Public Class MainForm
                 Bench.DataFiles.C(DBData).Data.Colors(Subject) = colorPicker.Color.ToArgb
                 treeSubjects.Nodes(DBData).Nodes(Subject.ToString).ForeColor = colorPicker.Color
                 lblCdtaSubject.ForeColor = colorPicker.Color
-                ' (1, 0) is the same cell as COL_SETCOLOR, ROW_SETCOLOR.
-                gridSubjectInfo(1, 0).Style.BackColor = colorPicker.Color
-                gridSubjectInfo(1, 0).Style.SelectionBackColor = colorPicker.Color
+                gridSubjectInfo(COL_SETCOLOR, ROW_SETCOLOR).Style.BackColor = colorPicker.Color
+                gridSubjectInfo(COL_SETCOLOR, ROW_SETCOLOR).Style.SelectionBackColor = colorPicker.Color
                 Bench.DirtyFlag = True
             End If
         End If
