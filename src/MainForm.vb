@@ -697,9 +697,9 @@ Public Class MainForm
 
     Public Sub AddCustom(ByVal custMeas As CustomMeasurement)
         Dim row As New DataGridViewRow
-        Dim earg(0) As Char
+        Dim charComma(0) As Char
         Dim lblExtra As String = " ["
-        earg(0) = CChar(",")
+        charComma(0) = CChar(",")
 
         ' AddCustom registers the measurement in AllMeasurements, CustomMeasurements and the name
         ' lookup. Each step is guarded, so a repeat call does not duplicate those entries, but it
@@ -728,7 +728,7 @@ Public Class MainForm
         End If
         ' Drops the trailing comma, e.g. X only: " [ X = A," becomes " [ X = A", then " ]" is
         ' appended.
-        lblExtra = lblExtra.TrimEnd(earg)
+        lblExtra = lblExtra.TrimEnd(charComma)
         ' A sum of -3 means X, Y and Z are all -1, so no bracket text is shown.
         lblExtra = IIf(custMeas.XMeas + custMeas.YMeas + custMeas.ZMeas <> -3, lblExtra & " ]", "")
 
