@@ -432,16 +432,16 @@ Public Class MainForm
         ' Split on LF only. Trimming the CR as well means CRLF text gives the same nodes.
         Dim ParseText() As String = Text.Split(New Char() {ControlChars.Lf})
         Dim charBracket() As Char = {"["c, "]"c, ControlChars.Lf, ControlChars.Cr}
-        Dim ENode As New TreeNode
-        Dim DNode As New TreeNode
-        Dim TNode As New TreeNode
+        Dim TopNode As New TreeNode
+        Dim SectionNode As New TreeNode
+        Dim EntryNode As New TreeNode
         Dim NewNode As TreeNode
         Dim P As String
         treeConfig.Nodes.Clear()
 
         ' ROOT collects sections that appear before the first "[[" line.
-        ENode = New TreeNode("ROOT")
-        treeConfig.Nodes.Add(ENode)
+        TopNode = New TreeNode("ROOT")
+        treeConfig.Nodes.Add(TopNode)
         For Each P In ParseText
             ' "[[" is tested before "[" because "[[" lines also contain "[". "[[" lines become
             ' top-level nodes, "[" lines become sections under the current top node, and other
@@ -449,20 +449,20 @@ Public Class MainForm
             If P.Contains("[[") Then 'Instrument level node
                 NewNode = New TreeNode(P.Trim(charBracket))
                 treeConfig.Nodes.Add(NewNode)
-                ENode = NewNode
+                TopNode = NewNode
 
             ElseIf P.Contains("[") Then 'Subnode level
                 NewNode = New TreeNode(P.Trim(charBracket))
-                ENode.Nodes.Add(NewNode)
-                DNode = NewNode
+                TopNode.Nodes.Add(NewNode)
+                SectionNode = NewNode
 
             ElseIf P.Trim.Length > 0 Then
                 ' Spaces out every "=" for display, e.g. "Rate=5" shows as "Rate = 5".
                 NewNode = New TreeNode(P.Trim(charBracket).Replace("=", " = "))
-                ' An entry line before any "[" section goes under the initial DNode, which is
+                ' An entry line before any "[" section goes under the initial SectionNode, which is
                 ' never added to the tree, so it is not shown.
-                DNode.Nodes.Add(NewNode)
-                TNode = NewNode
+                SectionNode.Nodes.Add(NewNode)
+                EntryNode = NewNode
             End If
         Next
 
