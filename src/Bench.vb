@@ -398,8 +398,8 @@ Public Class Bench
         Dim NewViewer As New ViewForm
     End Sub
     'YAY works (ish)
-    Private Sub NewGrid(ByVal sender As Object, ByVal e As EventArgs) Handles tbNewStat.Click, mnuNewStat.Click
-        Dim NewGrid As New StatisticsForm
+    Private Sub NewStatistics(ByVal sender As Object, ByVal e As EventArgs) Handles tbNewStat.Click, mnuNewStat.Click
+        Dim NewStats As New StatisticsForm
     End Sub
     Private Sub NewTimeGraph(ByVal sender As Object, ByVal e As EventArgs) Handles tbNewTimeGraph.Click, mnuNewTimeGraph.Click
         'Create a new TimeGraph
