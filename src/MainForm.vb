@@ -528,7 +528,7 @@ Public Class MainForm
             DBData = e.Node.Parent.Name
             ' Subject nodes are named with the subject index as text, as AddCdta creates them.
             Subject = CInt(e.Node.Name)
-            Dim A, cid, clbl As String
+            Dim A, cinfo, clbl As String
             gridSubjectInfo.Rows.Clear()
             lblCdtaSubject.Text = Bench.DataFiles.C(DBData).Header.CageConfig(Subject).SubjectID
             lblCdtaSubject.ForeColor = Color.FromArgb(Bench.DataFiles.C(DBData).Data.Colors(Subject))
@@ -549,16 +549,16 @@ Public Class MainForm
             infoText(1) = Bench.DataFiles.C(DBData).Header.CageConfig(Subject).SubjectMass & " " & Bench.DataFiles.C(DBData).Header.MiscConfig.SubjectMassUnits
             gridSubjectInfo.Rows.Add(infoText)
 
-            cid = ""
+            cinfo = ""
             clbl = ""
             ' Label and Info are read in step by index. A row is added only when either one has
             ' text.
             For X = 0 To UBound(Bench.DataFiles.C(DBData).Header.CageConfig(Subject).Label)
-                cid = Bench.DataFiles.C(DBData).Header.CageConfig(Subject).Info(X)
+                cinfo = Bench.DataFiles.C(DBData).Header.CageConfig(Subject).Info(X)
                 clbl = Bench.DataFiles.C(DBData).Header.CageConfig(Subject).Label(X)
-                If Len(clbl) > 0 Or Len(cid) > 0 Then
+                If Len(clbl) > 0 Or Len(cinfo) > 0 Then
                     infoText(0) = clbl
-                    infoText(1) = cid
+                    infoText(1) = cinfo
                     gridSubjectInfo.Rows.Add(infoText)
                 End If
             Next
