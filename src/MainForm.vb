@@ -432,16 +432,16 @@ Public Class MainForm
         ' Split on LF only. Trimming the CR as well means CRLF text gives the same nodes.
         Dim ParseText() As String = Text.Split(New Char() {ControlChars.Lf})
         Dim charBracket() As Char = {"["c, "]"c, ControlChars.Lf, ControlChars.Cr}
-        Dim ENode As New TreeNode
-        Dim DNode As New TreeNode
-        Dim TNode As New TreeNode
+        Dim TopNode As New TreeNode
+        Dim SectionNode As New TreeNode
+        Dim EntryNode As New TreeNode
         Dim NewNode As TreeNode
         Dim P As String
         treeConfig.Nodes.Clear()
 
         ' ROOT collects sections that appear before the first "[[" line.
-        ENode = New TreeNode("ROOT")
-        treeConfig.Nodes.Add(ENode)
+        TopNode = New TreeNode("ROOT")
+        treeConfig.Nodes.Add(TopNode)
         For Each P In ParseText
             ' "[[" is tested before "[" because "[[" lines also contain "[". "[[" lines become
             ' top-level nodes, "[" lines become sections under the current top node, and other
@@ -449,20 +449,20 @@ Public Class MainForm
             If P.Contains("[[") Then 'Instrument level node
                 NewNode = New TreeNode(P.Trim(charBracket))
                 treeConfig.Nodes.Add(NewNode)
-                ENode = NewNode
+                TopNode = NewNode
 
             ElseIf P.Contains("[") Then 'Subnode level
                 NewNode = New TreeNode(P.Trim(charBracket))
-                ENode.Nodes.Add(NewNode)
-                DNode = NewNode
+                TopNode.Nodes.Add(NewNode)
+                SectionNode = NewNode
 
             ElseIf P.Trim.Length > 0 Then
                 ' Spaces out every "=" for display, e.g. "Rate=5" shows as "Rate = 5".
                 NewNode = New TreeNode(P.Trim(charBracket).Replace("=", " = "))
-                ' An entry line before any "[" section goes under the initial DNode, which is
+                ' An entry line before any "[" section goes under the initial SectionNode, which is
                 ' never added to the tree, so it is not shown.
-                DNode.Nodes.Add(NewNode)
-                TNode = NewNode
+                SectionNode.Nodes.Add(NewNode)
+                EntryNode = NewNode
             End If
         Next
 
@@ -528,7 +528,7 @@ Public Class MainForm
             DBData = e.Node.Parent.Name
             ' Subject nodes are named with the subject index as text, as AddCdta creates them.
             Subject = CInt(e.Node.Name)
-            Dim A, cid, clbl As String
+            Dim A, cinfo, clbl As String
             gridSubjectInfo.Rows.Clear()
             lblCdtaSubject.Text = Bench.DataFiles.C(DBData).Header.CageConfig(Subject).SubjectID
             lblCdtaSubject.ForeColor = Color.FromArgb(Bench.DataFiles.C(DBData).Data.Colors(Subject))
@@ -549,16 +549,16 @@ Public Class MainForm
             infoText(1) = Bench.DataFiles.C(DBData).Header.CageConfig(Subject).SubjectMass & " " & Bench.DataFiles.C(DBData).Header.MiscConfig.SubjectMassUnits
             gridSubjectInfo.Rows.Add(infoText)
 
-            cid = ""
+            cinfo = ""
             clbl = ""
             ' Label and Info are read in step by index. A row is added only when either one has
             ' text.
             For X = 0 To UBound(Bench.DataFiles.C(DBData).Header.CageConfig(Subject).Label)
-                cid = Bench.DataFiles.C(DBData).Header.CageConfig(Subject).Info(X)
+                cinfo = Bench.DataFiles.C(DBData).Header.CageConfig(Subject).Info(X)
                 clbl = Bench.DataFiles.C(DBData).Header.CageConfig(Subject).Label(X)
-                If Len(clbl) > 0 Or Len(cid) > 0 Then
+                If Len(clbl) > 0 Or Len(cinfo) > 0 Then
                     infoText(0) = clbl
-                    infoText(1) = cid
+                    infoText(1) = cinfo
                     gridSubjectInfo.Rows.Add(infoText)
                 End If
             Next
@@ -596,9 +596,8 @@ Public Class MainForm
                 Bench.DataFiles.C(DBData).Data.Colors(Subject) = colorPicker.Color.ToArgb
                 treeSubjects.Nodes(DBData).Nodes(Subject.ToString).ForeColor = colorPicker.Color
                 lblCdtaSubject.ForeColor = colorPicker.Color
-                ' (1, 0) is the same cell as COL_SETCOLOR, ROW_SETCOLOR.
-                gridSubjectInfo(1, 0).Style.BackColor = colorPicker.Color
-                gridSubjectInfo(1, 0).Style.SelectionBackColor = colorPicker.Color
+                gridSubjectInfo(COL_SETCOLOR, ROW_SETCOLOR).Style.BackColor = colorPicker.Color
+                gridSubjectInfo(COL_SETCOLOR, ROW_SETCOLOR).Style.SelectionBackColor = colorPicker.Color
                 Bench.DirtyFlag = True
             End If
         End If
@@ -698,9 +697,9 @@ Public Class MainForm
 
     Public Sub AddCustom(ByVal custMeas As CustomMeasurement)
         Dim row As New DataGridViewRow
-        Dim earg(0) As Char
+        Dim charComma(0) As Char
         Dim lblExtra As String = " ["
-        earg(0) = CChar(",")
+        charComma(0) = CChar(",")
 
         ' AddCustom registers the measurement in AllMeasurements, CustomMeasurements and the name
         ' lookup. Each step is guarded, so a repeat call does not duplicate those entries, but it
@@ -729,7 +728,7 @@ Public Class MainForm
         End If
         ' Drops the trailing comma, e.g. X only: " [ X = A," becomes " [ X = A", then " ]" is
         ' appended.
-        lblExtra = lblExtra.TrimEnd(earg)
+        lblExtra = lblExtra.TrimEnd(charComma)
         ' A sum of -3 means X, Y and Z are all -1, so no bracket text is shown.
         lblExtra = IIf(custMeas.XMeas + custMeas.YMeas + custMeas.ZMeas <> -3, lblExtra & " ]", "")
 

@@ -106,7 +106,7 @@ Public Class StatisticsForm
         Dim sa As Bench.SubjectAddress
         ' Measurements of every file type pass through here, so this is a plain number; an enum
         ' value outside CdtaMeasurementsEnum cannot be shown in the key column.
-        Dim var As Integer
+        Dim intMeasurement As Integer
         Dim r As DataGridViewRow
         Dim S As String
         Dim L As String
@@ -130,29 +130,29 @@ Public Class StatisticsForm
                 Next
             End If
 
-            For Each var In Bench.AllMeasurements
-                Select Case Bench.MeasurementFile(var)
+            For Each intMeasurement In Bench.AllMeasurements
+                Select Case Bench.MeasurementFile(intMeasurement)
                     ' Only measurements from these four file types get a dropdown entry or a row;
                     ' all others are skipped.
                     Case ".CDTA", ".MDTA", ".ADTA", ".FDTA"
                     Case Else : Continue For
                 End Select
-                cboPivot.Items.Add(Bench.MeasurementName(var))
-                _Measurements.Add(var)
-            Next var
+                cboPivot.Items.Add(Bench.MeasurementName(intMeasurement))
+                _Measurements.Add(intMeasurement)
+            Next intMeasurement
 
         ElseIf _PivotMode = PivotType.Subjects Then 'setup one row for each measurement
-            For Each var In Bench.AllMeasurements
-                Select Case Bench.MeasurementFile(var)
+            For Each intMeasurement In Bench.AllMeasurements
+                Select Case Bench.MeasurementFile(intMeasurement)
                     Case ".CDTA", ".MDTA", ".ADTA", ".FDTA"
                     Case Else : Continue For
                 End Select
                 r = New DataGridViewRow
                 r.CreateCells(gridStats)
-                r.Cells(colHeader.Index).Value = Bench.MeasurementName(var)
-                r.Cells(colKey.Index).Value = var
+                r.Cells(colHeader.Index).Value = Bench.MeasurementName(intMeasurement)
+                r.Cells(colKey.Index).Value = intMeasurement
                 gridStats.Rows.Add(r)
-                _Measurements.Add(var)
+                _Measurements.Add(intMeasurement)
             Next
 
             If _SubjectMode = SubjectType.Subject Then 'add entry to the dropdown for each subject
@@ -189,7 +189,7 @@ Public Class StatisticsForm
         Dim lngMeasurement As Integer
         Dim data As DataFileCollection.Samples
         Dim u As String = ""
-        Dim usample As Byte
+        Dim bytCondition As Byte
 
         data = Nothing
         gridStats.Sort(colKey, System.ComponentModel.ListSortDirection.Ascending) 'always sort the grid by the order in which the measurements/subjects were loaded
@@ -217,8 +217,8 @@ Public Class StatisticsForm
                     Else
                         ' The light or dark choice is read from the menu check marks, not from
                         ' alLightDark; LightDark_Switch keeps both in step.
-                        Dim momma As AmbientLightEnum = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
-                        st = modMath.CalcStats(data.LightDarkValue(momma).Values, False)
+                        Dim alCondition As AmbientLightEnum = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
+                        st = modMath.CalcStats(data.LightDarkValue(alCondition).Values, False)
                     End If
 
                 ElseIf _SubjectMode = SubjectType.Label Then
@@ -241,8 +241,8 @@ Public Class StatisticsForm
                             If mnuLDAll.Checked Then
                                 lstData.AddRange(data.Value.Values)
                             Else
-                                usample = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
-                                lstData.AddRange(data.LightDarkValue(usample).Values)
+                                bytCondition = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
+                                lstData.AddRange(data.LightDarkValue(bytCondition).Values)
                             End If
                         End If
                     Next sa
@@ -251,7 +251,7 @@ Public Class StatisticsForm
                     Else
                         ClearStats(dr)
                         ' Jumps past the write-back so the row stays blank.
-                        GoTo CleanUp
+                        GoTo NextRow
                     End If
                 End If
 
@@ -269,7 +269,7 @@ Public Class StatisticsForm
                     dr.Cells(colStdDev.Index).Value = st.StdDev
                     dr.Cells(colUnits.Index).Value = u
                 End If
-CleanUp:
+NextRow:
             Next
         ElseIf _PivotMode = PivotType.Subjects Then
             Dim sa As New Bench.SubjectAddress
@@ -292,8 +292,8 @@ CleanUp:
                     If mnuLDAll.Checked Then
                         st = modMath.CalcStats(data.Value.Values, False)
                     Else
-                        Dim momma As AmbientLightEnum = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
-                        st = modMath.CalcStats(data.LightDarkValue(momma).Values, False)
+                        Dim alCondition As AmbientLightEnum = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
+                        st = modMath.CalcStats(data.LightDarkValue(alCondition).Values, False)
                     End If
 
                 ElseIf _SubjectMode = SubjectType.Label Then
@@ -309,8 +309,8 @@ CleanUp:
                             If mnuLDAll.Checked Then
                                 lstData.AddRange(data.Value.Values)
                             Else
-                                usample = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
-                                lstData.AddRange(data.LightDarkValue(usample).Values)
+                                bytCondition = IIf(mnuLDLight.Checked, AmbientLightEnum.Light, AmbientLightEnum.Dark)
+                                lstData.AddRange(data.LightDarkValue(bytCondition).Values)
                             End If
                         End If
                     Next sa
@@ -318,7 +318,7 @@ CleanUp:
                         st = modMath.CalcStats(lstData, False)
                     Else
                         ClearStats(dr)
-                        GoTo CleanUp2
+                        GoTo NextRow2
                     End If
                 End If
                 dr.Cells(colN.Index).Value = st.N
@@ -330,7 +330,7 @@ CleanUp:
                 dr.Cells(colThirdQ.Index).Value = st.ThirdQ
                 dr.Cells(colStdDev.Index).Value = st.StdDev
                 dr.Cells(colUnits.Index).Value = u
-CleanUp2:
+NextRow2:
             Next dr
         End If
 
