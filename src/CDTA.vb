@@ -576,16 +576,16 @@ Public Class CDTA
           ' which ReadEnabledMeasurements tests for. UBound records the last index stored, not the
           ' array size.
           ReDim Preserve Me.chHeader.MetabolicLabel.Label(Index)
-          Me.chHeader.MetabolicLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.MetabolicLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.MetabolicLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.MetabolicLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.MetabolicLabel.Label(Index).Format = strTemp(2)
           Me.chHeader.MetabolicLabel.Label(Index).ColWidth = CShort(strTemp(3))
           Me.chHeader.MetabolicLabel.UBound = CShort(Index)
         Case "FEEDLABELS"
           ReDim Preserve Me.chHeader.FeedLabel.Label(Index)
-          Me.chHeader.FeedLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.FeedLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.FeedLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.FeedLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.FeedLabel.Label(Index).Format = strTemp(2)
           ' A zero width on the feed TIME column is raised to 5 so that column does not end up
           ' zero width.
           If (strTemp(0) = "TIME") AndAlso (strTemp(3) = "0") Then
@@ -595,44 +595,44 @@ Public Class CDTA
           Me.chHeader.FeedLabel.UBound = CShort(Index)
         Case "URINELABELS"
           ReDim Preserve Me.chHeader.UrineLabel.Label(Index)
-          Me.chHeader.UrineLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.UrineLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.UrineLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.UrineLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.UrineLabel.Label(Index).Format = strTemp(2)
           Me.chHeader.UrineLabel.Label(Index).ColWidth = CShort(strTemp(3))
           Me.chHeader.UrineLabel.UBound = CShort(Index)
         Case "DRINKLABELS"
           ReDim Preserve Me.chHeader.DrinkLabel.Label(Index)
-          Me.chHeader.DrinkLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.DrinkLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.DrinkLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.DrinkLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.DrinkLabel.Label(Index).Format = strTemp(2)
           Me.chHeader.DrinkLabel.Label(Index).ColWidth = CShort(strTemp(3))
           Me.chHeader.DrinkLabel.UBound = CShort(Index)
         Case "ACTIVITYLABELS"
           ReDim Preserve Me.chHeader.ActivityLabel.Label(Index)
-          Me.chHeader.ActivityLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.ActivityLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.ActivityLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.ActivityLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.ActivityLabel.Label(Index).Format = strTemp(2)
           Me.chHeader.ActivityLabel.Label(Index).ColWidth = CShort(strTemp(3))
           Me.chHeader.ActivityLabel.UBound = CShort(Index)
         Case "TEMPERATURELABELS"
           ReDim Preserve Me.chHeader.TemperatureLabel.Label(Index)
-          Me.chHeader.TemperatureLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.TemperatureLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.TemperatureLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.TemperatureLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.TemperatureLabel.Label(Index).Format = strTemp(2)
           Me.chHeader.TemperatureLabel.Label(Index).ColWidth = CShort(strTemp(3))
           Me.chHeader.TemperatureLabel.UBound = CShort(Index)
         Case "UDTLABELS"
           ReDim Preserve Me.chHeader.UDTLabel.Label(Index)
-          Me.chHeader.UDTLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.UDTLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.UDTLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.UDTLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.UDTLabel.Label(Index).Format = strTemp(2)
           Me.chHeader.UDTLabel.Label(Index).ColWidth = CShort(strTemp(3))
           Me.chHeader.UDTLabel.UBound = CShort(Index)
         Case "ENVMONLABELS"
           ReDim Preserve Me.chHeader.UDTLabel.Label(Index)
-          Me.chHeader.UDTLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.UDTLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.UDTLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.UDTLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.UDTLabel.Label(Index).Format = strTemp(2)
           Me.chHeader.UDTLabel.Label(Index).ColWidth = CShort(strTemp(3))
           Me.chHeader.UDTLabel.UBound = CShort(Index)
       End Select
