@@ -57,7 +57,7 @@ Namespace Util
         Public Function PadFile(ByVal FileName As String, ByVal RecordSize As Integer) As String
             Dim strTemp As String = IO.Path.GetTempFileName()
             Dim bytData As Byte() = IO.File.ReadAllBytes(FileName)
-            ReDim Preserve bytData(CInt((bytData.Length \ RecordSize + 1) * RecordSize) - 1)
+            ReDim Preserve bytData((bytData.Length \ RecordSize + 1) * RecordSize - 1)
             IO.File.WriteAllBytes(strTemp, bytData)
             Return strTemp
         End Function
