@@ -550,9 +550,9 @@ Public Class CDTA
           ' cycle boundary gives 0 and counts as light.
           If (ldAtTicks >= 0 And ldAtTicks < tsDurationLight.Ticks) Or (ldAtTicks < 0 - tsDurationDark.Ticks And ldAtTicks >= 0 - dbScheduleLength) Then
             ' In the User schedule, light is stored as 255 and dark as 0.
-            ldTable(subjectID).Add(datasetID, 255)
+            ldTable(subjectID).Add(datasetID, AmbientLightEnum.Light)
           ElseIf (ldAtTicks < 0 And ldAtTicks >= 0 - tsDurationDark.Ticks) Or (ldAtTicks >= tsDurationLight.Ticks And ldAtTicks < dbScheduleLength) Then
-            ldTable(subjectID).Add(datasetID, 0)
+            ldTable(subjectID).Add(datasetID, AmbientLightEnum.Dark)
           End If
         Next
       Next
