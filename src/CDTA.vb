@@ -510,8 +510,8 @@ Public Class CDTA
     Me.ldTable.Clear()
     Dim subjectID As Integer
     Dim datasetID As Integer
-    Dim ldAtTime As Int64
-    Dim ldAtTicks As Int64
+    Dim lngSinceStart As Int64
+    Dim lngPhase As Int64
     ' Light values are copied per dataset from M. A dataset with no matching entry there gets no
     ' row, and a subject missing there keeps an empty list.
     If LightDarkSource = LightDark.MDTA Then
@@ -530,17 +530,17 @@ Public Class CDTA
       ' date part are dropped. Each duration can be at most 23 h 59 min.
       Dim tsDurationDark As New TimeSpan(Me.DarkDuration.Hour, Me.DarkDuration.Minute, 0)
       Dim tsDurationLight As New TimeSpan(Me.LightDuration.Hour, Me.LightDuration.Minute, 0)
-      Dim dbScheduleLength As Int64 = tsDurationDark.Ticks + tsDurationLight.Ticks
+      Dim lngScheduleLength As Int64 = tsDurationDark.Ticks + tsDurationLight.Ticks
       For Each subjectID In Me.cdAllData.Subjects
         ldTable.Add(subjectID, New SortedList(Of Integer, AmbientLightEnum))
         For Each datasetID In Me.cdAllData.Timestamps(subjectID).Keys
           ' LightStart.Ticks includes its date. With a 24 h schedule the date only shifts the
           ' phase by whole cycles, but with any other length the date also moves the light and
           ' dark windows.
-          ldAtTime = Me.cdAllData.Timestamps(subjectID)(datasetID).Ticks - Me.LightStart.Ticks
+          lngSinceStart = Me.cdAllData.Timestamps(subjectID)(datasetID).Ticks - Me.LightStart.Ticks
           ' If both durations are zero the schedule length is zero, and Long Mod by zero raises
           ' DivideByZeroException.
-          ldAtTicks = ldAtTime Mod dbScheduleLength
+          lngPhase = lngSinceStart Mod lngScheduleLength
 
           ' Mod keeps the sign of the dividend, so a timestamp before LightStart gives a negative
           ' phase, and the second half of each test covers that side. Example with 12 h light and
@@ -548,10 +548,10 @@ Public Class CDTA
           ' after gives dark (0). 2 h before gives -2 h, which falls in the dark window just
           ' before the start. 14 h before gives -14 h, which is light. A timestamp exactly on a
           ' cycle boundary gives 0 and counts as light.
-          If (ldAtTicks >= 0 And ldAtTicks < tsDurationLight.Ticks) Or (ldAtTicks < 0 - tsDurationDark.Ticks And ldAtTicks >= 0 - dbScheduleLength) Then
+          If (lngPhase >= 0 And lngPhase < tsDurationLight.Ticks) Or (lngPhase < 0 - tsDurationDark.Ticks And lngPhase >= 0 - lngScheduleLength) Then
             ' In the User schedule, light is stored as 255 and dark as 0.
             ldTable(subjectID).Add(datasetID, AmbientLightEnum.Light)
-          ElseIf (ldAtTicks < 0 And ldAtTicks >= 0 - tsDurationDark.Ticks) Or (ldAtTicks >= tsDurationLight.Ticks And ldAtTicks < dbScheduleLength) Then
+          ElseIf (lngPhase < 0 And lngPhase >= 0 - tsDurationDark.Ticks) Or (lngPhase >= tsDurationLight.Ticks And lngPhase < lngScheduleLength) Then
             ldTable(subjectID).Add(datasetID, AmbientLightEnum.Dark)
           End If
         Next
