@@ -228,10 +228,10 @@ Public Class CDTA
     ' anything yet. Once the reader buffers, seeking the base stream no longer moves where it
     ' reads from.
     trailerFile.Seek(lngTrailerPos, SeekOrigin.Begin)
-    Dim strTempExpFilename As String
+    Dim strTempStartupFilename As String
     Dim strTempIniFilename As String
     Dim outputFile As FileStream
-    Dim strInputFilename As String
+    Dim strTempExpFilename As String
     strBuffer = trailerReader.ReadLine
     ' One blank line before the marker is tolerated. Any other line marks the file invalid.
     If (strBuffer = "") Then
@@ -263,8 +263,8 @@ Public Class CDTA
       Loop While strBuffer <> ":EXP START:"
       ' INIGetString reads by file path, so the EXP and INI blocks are copied to temp files for
       ' ReadHeader. strExp and strIni keep the same text in memory.
-      strInputFilename = FileIO.FileSystem.GetTempFileName()
-      outputFile = New FileStream(strInputFilename, FileMode.Create)
+      strTempExpFilename = FileIO.FileSystem.GetTempFileName()
+      outputFile = New FileStream(strTempExpFilename, FileMode.Create)
       Dim outputWriter As StreamWriter = New StreamWriter(outputFile)
       ' The first line after the start marker is kept before any marker test. As a result, an
       ' empty section still stores its end marker line.
@@ -306,7 +306,7 @@ Public Class CDTA
           outputWriter.Close()
           trailerFile.Close()
           outputFile.Close()
-          FileIO.FileSystem.DeleteFile(strInputFilename)
+          FileIO.FileSystem.DeleteFile(strTempExpFilename)
           FileIO.FileSystem.DeleteFile(strTempIniFilename)
           Return
         End If
@@ -329,10 +329,10 @@ Public Class CDTA
         StartExp = True
       End If
       If StartExp Then
-        ' The STARTUP copy goes to strTempExpFilename. The EXP copy is in strInputFilename, which
-        ' ReadHeader receives as ExpFile.
-        strTempExpFilename = FileIO.FileSystem.GetTempFileName()
-        outputFile = New FileStream(strTempExpFilename, FileMode.Create)
+        ' The STARTUP copy goes to strTempStartupFilename. The EXP copy is in strTempExpFilename,
+        ' which ReadHeader receives as ExpFile.
+        strTempStartupFilename = FileIO.FileSystem.GetTempFileName()
+        outputFile = New FileStream(strTempStartupFilename, FileMode.Create)
         outputWriter = New StreamWriter(outputFile)
         strBuffer = trailerReader.ReadLine
         Do
@@ -350,12 +350,12 @@ Public Class CDTA
         outputWriter.Close()
         outputFile.Close()
       End If
-      Me.ReadHeader(strInputFilename, strTempIniFilename)
+      Me.ReadHeader(strTempExpFilename, strTempIniFilename)
       ' Failed deletes are ignored so they do not abort loading.
       Try
-        FileIO.FileSystem.DeleteFile(strInputFilename)
+        FileIO.FileSystem.DeleteFile(strTempExpFilename)
         FileIO.FileSystem.DeleteFile(strTempIniFilename)
-        If StartExp Then FileIO.FileSystem.DeleteFile(strTempExpFilename)
+        If StartExp Then FileIO.FileSystem.DeleteFile(strTempStartupFilename)
       Catch ex As Exception
       End Try
     Else
