@@ -210,7 +210,7 @@ Public Class CDTA
   End Sub
 
   Private Sub ReadTrailer()
-    Dim StartExp As Boolean = False
+    Dim boolHasStartup As Boolean = False
     Dim trailerFile As FileStream = New FileStream(Me.strFilename, FileMode.Open, FileAccess.Read)
     Dim trailerReader As StreamReader = New StreamReader(trailerFile)
     Dim strBuffer As String
@@ -323,12 +323,12 @@ Public Class CDTA
           Exit Do
         End If
       Loop While strBuffer <> ":STARTUP START:"
-      ' The STARTUP block is optional. If its marker never appears, StartExp stays False and the
-      ' header is still read.
+      ' The STARTUP block is optional. If its marker never appears, boolHasStartup stays False
+      ' and the header is still read.
       If (strBuffer = ":STARTUP START:") Then
-        StartExp = True
+        boolHasStartup = True
       End If
-      If StartExp Then
+      If boolHasStartup Then
         ' The STARTUP copy goes to strTempStartupFilename. The EXP copy is in strTempExpFilename,
         ' which ReadHeader receives as ExpFile.
         strTempStartupFilename = FileIO.FileSystem.GetTempFileName()
@@ -355,7 +355,7 @@ Public Class CDTA
       Try
         FileIO.FileSystem.DeleteFile(strTempExpFilename)
         FileIO.FileSystem.DeleteFile(strTempIniFilename)
-        If StartExp Then FileIO.FileSystem.DeleteFile(strTempStartupFilename)
+        If boolHasStartup Then FileIO.FileSystem.DeleteFile(strTempStartupFilename)
       Catch ex As Exception
       End Try
     Else
