@@ -379,7 +379,7 @@ Public Class CDTA
     Dim strTemp As String
     Dim intGroupCount As Integer
     Dim intLabel As Integer
-    Dim intNumChannels As Integer
+    Dim intChannel As Integer
     ' NumberOfChannels bounds the cage loop below, so CageConfig must have at least that many
     ' entries.
     Me.iniInfo.NumberOfChannels = CShort(INIGetString(IniFile, "MISC", "NUMBEROFCHANNELS", 32))
@@ -438,18 +438,18 @@ Public Class CDTA
         End If
       Loop While (intLabel <= 31)
     Next intGroupCount
-    For intNumChannels = 0 To (Me.iniInfo.NumberOfChannels - 1)
-      strTemp = BuildID("CAGE", intNumChannels, Me.iniInfo.GroupSize, -1)
-      Me.chHeader.CageConfig(intNumChannels).ENA = INIGetString(ExpFile, strTemp, "ENA", "NO")
-      Me.chHeader.CageConfig(intNumChannels).SubjectID = INIGetString(ExpFile, strTemp, "SUBJECTID", "")
-      Me.chHeader.CageConfig(intNumChannels).SubjectMass = CSng(INIGetString(ExpFile, strTemp, "SUBJECTMASS", 0))
-      Me.chHeader.CageConfig(intNumChannels).Flow = CSng(INIGetString(ExpFile, strTemp, "FLOW", 0.6))
-      For intGroupCount = LBound(Me.chHeader.CageConfig(intNumChannels).Label) To UBound(Me.chHeader.CageConfig(intNumChannels).Label)
+    For intChannel = 0 To (Me.iniInfo.NumberOfChannels - 1)
+      strTemp = BuildID("CAGE", intChannel, Me.iniInfo.GroupSize, -1)
+      Me.chHeader.CageConfig(intChannel).ENA = INIGetString(ExpFile, strTemp, "ENA", "NO")
+      Me.chHeader.CageConfig(intChannel).SubjectID = INIGetString(ExpFile, strTemp, "SUBJECTID", "")
+      Me.chHeader.CageConfig(intChannel).SubjectMass = CSng(INIGetString(ExpFile, strTemp, "SUBJECTMASS", 0))
+      Me.chHeader.CageConfig(intChannel).Flow = CSng(INIGetString(ExpFile, strTemp, "FLOW", 0.6))
+      For intGroupCount = LBound(Me.chHeader.CageConfig(intChannel).Label) To UBound(Me.chHeader.CageConfig(intChannel).Label)
         ' LAB and INFO keys are 1-based: slot 0 reads LAB1 and INFO1.
-        Me.chHeader.CageConfig(intNumChannels).Label(intGroupCount) = INIGetString(ExpFile, strTemp, ("LAB" & (intGroupCount + 1)), "")
-        Me.chHeader.CageConfig(intNumChannels).Info(intGroupCount) = INIGetString(ExpFile, strTemp, ("INFO" & (intGroupCount + 1)), "")
+        Me.chHeader.CageConfig(intChannel).Label(intGroupCount) = INIGetString(ExpFile, strTemp, ("LAB" & (intGroupCount + 1)), "")
+        Me.chHeader.CageConfig(intChannel).Info(intGroupCount) = INIGetString(ExpFile, strTemp, ("INFO" & (intGroupCount + 1)), "")
       Next intGroupCount
-    Next intNumChannels
+    Next intChannel
   End Sub
 
   ''' <summary>
