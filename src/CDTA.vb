@@ -1011,21 +1011,21 @@ Public Class CDTA
     Dim cdtaV1 As CdtaRecord
     Dim V4_1 As CdtaRecordV410
     Dim V4_93 As CdtaRecordV493
-    Dim V4_98 As CdtaRecordV558
+    Dim V5_58 As CdtaRecordV558
     Dim ctrfData As CdtaRecordV558
     Dim boolSucceeded As Boolean
     cdtaV1 = Nothing
     V4_1 = Nothing
     V4_93 = Nothing
-    V4_98 = Nothing
+    V5_58 = Nothing
     If (Me.boolValidFile = True) Then
       Try
         ' Comparing CInt(version * 100) avoids Single rounding. For example, 4.93 is held as about
         ' 4.9299998, and times 100 this rounds to 493.
         If (CInt(Me.sngVersion * 100) >= 558) Then
           ' FileGet record numbers are 1-based, hence intRecord + 1.
-          FileGet(FileNumber, V4_98, (intRecord + 1))
-          ctrfData = V4_98
+          FileGet(FileNumber, V5_58, (intRecord + 1))
+          ctrfData = V5_58
         ElseIf (CInt(Me.sngVersion * 100) >= 493) And (CInt(Me.sngVersion * 100) < 558) Then
           FileGet(FileNumber, V4_93, (intRecord + 1))
           ctrfData = Me.UpdateRecord493(V4_93)
