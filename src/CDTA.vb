@@ -1012,7 +1012,7 @@ Public Class CDTA
     Dim V4_1 As CdtaRecordV410
     Dim V4_93 As CdtaRecordV493
     Dim V5_58 As CdtaRecordV558
-    Dim ctrfData As CdtaRecordV558
+    Dim crResult As CdtaRecordV558
     Dim boolSucceeded As Boolean
     cdtaV1 = Nothing
     V4_1 = Nothing
@@ -1025,21 +1025,21 @@ Public Class CDTA
         If (CInt(Me.sngVersion * 100) >= 558) Then
           ' FileGet record numbers are 1-based, hence intRecord + 1.
           FileGet(FileNumber, V5_58, (intRecord + 1))
-          ctrfData = V5_58
+          crResult = V5_58
         ElseIf (CInt(Me.sngVersion * 100) >= 493) And (CInt(Me.sngVersion * 100) < 558) Then
           FileGet(FileNumber, V4_93, (intRecord + 1))
-          ctrfData = Me.UpdateRecord493(V4_93)
+          crResult = Me.UpdateRecord493(V4_93)
         ElseIf (CInt(Me.sngVersion * 100) >= 410) Then
           FileGet(FileNumber, V4_1, (intRecord + 1))
-          ctrfData = Me.UpdateRecord(V4_1.Record)
+          crResult = Me.UpdateRecord(V4_1.Record)
         Else
           FileGet(FileNumber, cdtaV1, (intRecord + 1))
-          ctrfData = Me.UpdateRecord(cdtaV1)
+          crResult = Me.UpdateRecord(cdtaV1)
         End If
       Catch ex As Exception
         Return False
       End Try
-      Me.crRecord = ctrfData
+      Me.crRecord = crResult
       cdtaV1 = Nothing
       Me.intCurrentRecord = intRecord
       boolSucceeded = True
