@@ -210,7 +210,7 @@ Public Class CDTA
   End Sub
 
   Private Sub ReadTrailer()
-    Dim StartExp As Boolean = False
+    Dim boolHasStartup As Boolean = False
     Dim trailerFile As FileStream = New FileStream(Me.strFilename, FileMode.Open, FileAccess.Read)
     Dim trailerReader As StreamReader = New StreamReader(trailerFile)
     Dim strBuffer As String
@@ -228,10 +228,10 @@ Public Class CDTA
     ' anything yet. Once the reader buffers, seeking the base stream no longer moves where it
     ' reads from.
     trailerFile.Seek(lngTrailerPos, SeekOrigin.Begin)
-    Dim strTempExpFilename As String
+    Dim strTempStartupFilename As String
     Dim strTempIniFilename As String
     Dim outputFile As FileStream
-    Dim strInputFilename As String
+    Dim strTempExpFilename As String
     strBuffer = trailerReader.ReadLine
     ' One blank line before the marker is tolerated. Any other line marks the file invalid.
     If (strBuffer = "") Then
@@ -263,8 +263,8 @@ Public Class CDTA
       Loop While strBuffer <> ":EXP START:"
       ' INIGetString reads by file path, so the EXP and INI blocks are copied to temp files for
       ' ReadHeader. strExp and strIni keep the same text in memory.
-      strInputFilename = FileIO.FileSystem.GetTempFileName()
-      outputFile = New FileStream(strInputFilename, FileMode.Create)
+      strTempExpFilename = FileIO.FileSystem.GetTempFileName()
+      outputFile = New FileStream(strTempExpFilename, FileMode.Create)
       Dim outputWriter As StreamWriter = New StreamWriter(outputFile)
       ' The first line after the start marker is kept before any marker test. As a result, an
       ' empty section still stores its end marker line.
@@ -306,7 +306,7 @@ Public Class CDTA
           outputWriter.Close()
           trailerFile.Close()
           outputFile.Close()
-          FileIO.FileSystem.DeleteFile(strInputFilename)
+          FileIO.FileSystem.DeleteFile(strTempExpFilename)
           FileIO.FileSystem.DeleteFile(strTempIniFilename)
           Return
         End If
@@ -323,16 +323,16 @@ Public Class CDTA
           Exit Do
         End If
       Loop While strBuffer <> ":STARTUP START:"
-      ' The STARTUP block is optional. If its marker never appears, StartExp stays False and the
-      ' header is still read.
+      ' The STARTUP block is optional. If its marker never appears, boolHasStartup stays False
+      ' and the header is still read.
       If (strBuffer = ":STARTUP START:") Then
-        StartExp = True
+        boolHasStartup = True
       End If
-      If StartExp Then
-        ' The STARTUP copy goes to strTempExpFilename. The EXP copy is in strInputFilename, which
-        ' ReadHeader receives as ExpFile.
-        strTempExpFilename = FileIO.FileSystem.GetTempFileName()
-        outputFile = New FileStream(strTempExpFilename, FileMode.Create)
+      If boolHasStartup Then
+        ' The STARTUP copy goes to strTempStartupFilename. The EXP copy is in strTempExpFilename,
+        ' which ReadHeader receives as ExpFile.
+        strTempStartupFilename = FileIO.FileSystem.GetTempFileName()
+        outputFile = New FileStream(strTempStartupFilename, FileMode.Create)
         outputWriter = New StreamWriter(outputFile)
         strBuffer = trailerReader.ReadLine
         Do
@@ -350,12 +350,12 @@ Public Class CDTA
         outputWriter.Close()
         outputFile.Close()
       End If
-      Me.ReadHeader(strInputFilename, strTempIniFilename)
+      Me.ReadHeader(strTempExpFilename, strTempIniFilename)
       ' Failed deletes are ignored so they do not abort loading.
       Try
-        FileIO.FileSystem.DeleteFile(strInputFilename)
+        FileIO.FileSystem.DeleteFile(strTempExpFilename)
         FileIO.FileSystem.DeleteFile(strTempIniFilename)
-        If StartExp Then FileIO.FileSystem.DeleteFile(strTempExpFilename)
+        If boolHasStartup Then FileIO.FileSystem.DeleteFile(strTempStartupFilename)
       Catch ex As Exception
       End Try
     Else
@@ -379,7 +379,7 @@ Public Class CDTA
     Dim strTemp As String
     Dim intGroupCount As Integer
     Dim intLabel As Integer
-    Dim intNumChannels As Integer
+    Dim intChannel As Integer
     ' NumberOfChannels bounds the cage loop below, so CageConfig must have at least that many
     ' entries.
     Me.iniInfo.NumberOfChannels = CShort(INIGetString(IniFile, "MISC", "NUMBEROFCHANNELS", 32))
@@ -438,18 +438,18 @@ Public Class CDTA
         End If
       Loop While (intLabel <= 31)
     Next intGroupCount
-    For intNumChannels = 0 To (Me.iniInfo.NumberOfChannels - 1)
-      strTemp = BuildID("CAGE", intNumChannels, Me.iniInfo.GroupSize, -1)
-      Me.chHeader.CageConfig(intNumChannels).ENA = INIGetString(ExpFile, strTemp, "ENA", "NO")
-      Me.chHeader.CageConfig(intNumChannels).SubjectID = INIGetString(ExpFile, strTemp, "SUBJECTID", "")
-      Me.chHeader.CageConfig(intNumChannels).SubjectMass = CSng(INIGetString(ExpFile, strTemp, "SUBJECTMASS", 0))
-      Me.chHeader.CageConfig(intNumChannels).Flow = CSng(INIGetString(ExpFile, strTemp, "FLOW", 0.6))
-      For intGroupCount = LBound(Me.chHeader.CageConfig(intNumChannels).Label) To UBound(Me.chHeader.CageConfig(intNumChannels).Label)
+    For intChannel = 0 To (Me.iniInfo.NumberOfChannels - 1)
+      strTemp = BuildID("CAGE", intChannel, Me.iniInfo.GroupSize, -1)
+      Me.chHeader.CageConfig(intChannel).ENA = INIGetString(ExpFile, strTemp, "ENA", "NO")
+      Me.chHeader.CageConfig(intChannel).SubjectID = INIGetString(ExpFile, strTemp, "SUBJECTID", "")
+      Me.chHeader.CageConfig(intChannel).SubjectMass = CSng(INIGetString(ExpFile, strTemp, "SUBJECTMASS", 0))
+      Me.chHeader.CageConfig(intChannel).Flow = CSng(INIGetString(ExpFile, strTemp, "FLOW", 0.6))
+      For intGroupCount = LBound(Me.chHeader.CageConfig(intChannel).Label) To UBound(Me.chHeader.CageConfig(intChannel).Label)
         ' LAB and INFO keys are 1-based: slot 0 reads LAB1 and INFO1.
-        Me.chHeader.CageConfig(intNumChannels).Label(intGroupCount) = INIGetString(ExpFile, strTemp, ("LAB" & (intGroupCount + 1)), "")
-        Me.chHeader.CageConfig(intNumChannels).Info(intGroupCount) = INIGetString(ExpFile, strTemp, ("INFO" & (intGroupCount + 1)), "")
+        Me.chHeader.CageConfig(intChannel).Label(intGroupCount) = INIGetString(ExpFile, strTemp, ("LAB" & (intGroupCount + 1)), "")
+        Me.chHeader.CageConfig(intChannel).Info(intGroupCount) = INIGetString(ExpFile, strTemp, ("INFO" & (intGroupCount + 1)), "")
       Next intGroupCount
-    Next intNumChannels
+    Next intChannel
   End Sub
 
   ''' <summary>
@@ -510,8 +510,8 @@ Public Class CDTA
     Me.ldTable.Clear()
     Dim subjectID As Integer
     Dim datasetID As Integer
-    Dim ldAtTime As Int64
-    Dim ldAtTicks As Int64
+    Dim lngSinceStart As Int64
+    Dim lngPhase As Int64
     ' Light values are copied per dataset from M. A dataset with no matching entry there gets no
     ' row, and a subject missing there keeps an empty list.
     If LightDarkSource = LightDark.MDTA Then
@@ -530,17 +530,17 @@ Public Class CDTA
       ' date part are dropped. Each duration can be at most 23 h 59 min.
       Dim tsDurationDark As New TimeSpan(Me.DarkDuration.Hour, Me.DarkDuration.Minute, 0)
       Dim tsDurationLight As New TimeSpan(Me.LightDuration.Hour, Me.LightDuration.Minute, 0)
-      Dim dbScheduleLength As Int64 = tsDurationDark.Ticks + tsDurationLight.Ticks
+      Dim lngScheduleLength As Int64 = tsDurationDark.Ticks + tsDurationLight.Ticks
       For Each subjectID In Me.cdAllData.Subjects
         ldTable.Add(subjectID, New SortedList(Of Integer, AmbientLightEnum))
         For Each datasetID In Me.cdAllData.Timestamps(subjectID).Keys
           ' LightStart.Ticks includes its date. With a 24 h schedule the date only shifts the
           ' phase by whole cycles, but with any other length the date also moves the light and
           ' dark windows.
-          ldAtTime = Me.cdAllData.Timestamps(subjectID)(datasetID).Ticks - Me.LightStart.Ticks
+          lngSinceStart = Me.cdAllData.Timestamps(subjectID)(datasetID).Ticks - Me.LightStart.Ticks
           ' If both durations are zero the schedule length is zero, and Long Mod by zero raises
           ' DivideByZeroException.
-          ldAtTicks = ldAtTime Mod dbScheduleLength
+          lngPhase = lngSinceStart Mod lngScheduleLength
 
           ' Mod keeps the sign of the dividend, so a timestamp before LightStart gives a negative
           ' phase, and the second half of each test covers that side. Example with 12 h light and
@@ -548,11 +548,11 @@ Public Class CDTA
           ' after gives dark (0). 2 h before gives -2 h, which falls in the dark window just
           ' before the start. 14 h before gives -14 h, which is light. A timestamp exactly on a
           ' cycle boundary gives 0 and counts as light.
-          If (ldAtTicks >= 0 And ldAtTicks < tsDurationLight.Ticks) Or (ldAtTicks < 0 - tsDurationDark.Ticks And ldAtTicks >= 0 - dbScheduleLength) Then
+          If (lngPhase >= 0 And lngPhase < tsDurationLight.Ticks) Or (lngPhase < 0 - tsDurationDark.Ticks And lngPhase >= 0 - lngScheduleLength) Then
             ' In the User schedule, light is stored as 255 and dark as 0.
-            ldTable(subjectID).Add(datasetID, 255)
-          ElseIf (ldAtTicks < 0 And ldAtTicks >= 0 - tsDurationDark.Ticks) Or (ldAtTicks >= tsDurationLight.Ticks And ldAtTicks < dbScheduleLength) Then
-            ldTable(subjectID).Add(datasetID, 0)
+            ldTable(subjectID).Add(datasetID, AmbientLightEnum.Light)
+          ElseIf (lngPhase < 0 And lngPhase >= 0 - tsDurationDark.Ticks) Or (lngPhase >= tsDurationLight.Ticks And lngPhase < lngScheduleLength) Then
+            ldTable(subjectID).Add(datasetID, AmbientLightEnum.Dark)
           End If
         Next
       Next
@@ -576,16 +576,16 @@ Public Class CDTA
           ' which ReadEnabledMeasurements tests for. UBound records the last index stored, not the
           ' array size.
           ReDim Preserve Me.chHeader.MetabolicLabel.Label(Index)
-          Me.chHeader.MetabolicLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.MetabolicLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.MetabolicLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.MetabolicLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.MetabolicLabel.Label(Index).Format = strTemp(2)
           Me.chHeader.MetabolicLabel.Label(Index).ColWidth = CShort(strTemp(3))
           Me.chHeader.MetabolicLabel.UBound = CShort(Index)
         Case "FEEDLABELS"
           ReDim Preserve Me.chHeader.FeedLabel.Label(Index)
-          Me.chHeader.FeedLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.FeedLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.FeedLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.FeedLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.FeedLabel.Label(Index).Format = strTemp(2)
           ' A zero width on the feed TIME column is raised to 5 so that column does not end up
           ' zero width.
           If (strTemp(0) = "TIME") AndAlso (strTemp(3) = "0") Then
@@ -595,44 +595,44 @@ Public Class CDTA
           Me.chHeader.FeedLabel.UBound = CShort(Index)
         Case "URINELABELS"
           ReDim Preserve Me.chHeader.UrineLabel.Label(Index)
-          Me.chHeader.UrineLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.UrineLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.UrineLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.UrineLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.UrineLabel.Label(Index).Format = strTemp(2)
           Me.chHeader.UrineLabel.Label(Index).ColWidth = CShort(strTemp(3))
           Me.chHeader.UrineLabel.UBound = CShort(Index)
         Case "DRINKLABELS"
           ReDim Preserve Me.chHeader.DrinkLabel.Label(Index)
-          Me.chHeader.DrinkLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.DrinkLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.DrinkLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.DrinkLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.DrinkLabel.Label(Index).Format = strTemp(2)
           Me.chHeader.DrinkLabel.Label(Index).ColWidth = CShort(strTemp(3))
           Me.chHeader.DrinkLabel.UBound = CShort(Index)
         Case "ACTIVITYLABELS"
           ReDim Preserve Me.chHeader.ActivityLabel.Label(Index)
-          Me.chHeader.ActivityLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.ActivityLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.ActivityLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.ActivityLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.ActivityLabel.Label(Index).Format = strTemp(2)
           Me.chHeader.ActivityLabel.Label(Index).ColWidth = CShort(strTemp(3))
           Me.chHeader.ActivityLabel.UBound = CShort(Index)
         Case "TEMPERATURELABELS"
           ReDim Preserve Me.chHeader.TemperatureLabel.Label(Index)
-          Me.chHeader.TemperatureLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.TemperatureLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.TemperatureLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.TemperatureLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.TemperatureLabel.Label(Index).Format = strTemp(2)
           Me.chHeader.TemperatureLabel.Label(Index).ColWidth = CShort(strTemp(3))
           Me.chHeader.TemperatureLabel.UBound = CShort(Index)
         Case "UDTLABELS"
           ReDim Preserve Me.chHeader.UDTLabel.Label(Index)
-          Me.chHeader.UDTLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.UDTLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.UDTLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.UDTLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.UDTLabel.Label(Index).Format = strTemp(2)
           Me.chHeader.UDTLabel.Label(Index).ColWidth = CShort(strTemp(3))
           Me.chHeader.UDTLabel.UBound = CShort(Index)
         Case "ENVMONLABELS"
           ReDim Preserve Me.chHeader.UDTLabel.Label(Index)
-          Me.chHeader.UDTLabel.Label(Index).Label = CType(strTemp(0), String)
+          Me.chHeader.UDTLabel.Label(Index).Label = strTemp(0)
           Me.chHeader.UDTLabel.Label(Index).Column = CShort(strTemp(1))
-          Me.chHeader.UDTLabel.Label(Index).Format = CType(strTemp(2), String)
+          Me.chHeader.UDTLabel.Label(Index).Format = strTemp(2)
           Me.chHeader.UDTLabel.Label(Index).ColWidth = CShort(strTemp(3))
           Me.chHeader.UDTLabel.UBound = CShort(Index)
       End Select
@@ -1011,35 +1011,35 @@ Public Class CDTA
     Dim cdtaV1 As CdtaRecord
     Dim V4_1 As CdtaRecordV410
     Dim V4_93 As CdtaRecordV493
-    Dim V4_98 As CdtaRecordV558
-    Dim ctrfData As CdtaRecordV558
+    Dim V5_58 As CdtaRecordV558
+    Dim crResult As CdtaRecordV558
     Dim boolSucceeded As Boolean
     cdtaV1 = Nothing
     V4_1 = Nothing
     V4_93 = Nothing
-    V4_98 = Nothing
+    V5_58 = Nothing
     If (Me.boolValidFile = True) Then
       Try
         ' Comparing CInt(version * 100) avoids Single rounding. For example, 4.93 is held as about
         ' 4.9299998, and times 100 this rounds to 493.
         If (CInt(Me.sngVersion * 100) >= 558) Then
           ' FileGet record numbers are 1-based, hence intRecord + 1.
-          FileGet(FileNumber, V4_98, (intRecord + 1))
-          ctrfData = V4_98
+          FileGet(FileNumber, V5_58, (intRecord + 1))
+          crResult = V5_58
         ElseIf (CInt(Me.sngVersion * 100) >= 493) And (CInt(Me.sngVersion * 100) < 558) Then
           FileGet(FileNumber, V4_93, (intRecord + 1))
-          ctrfData = Me.UpdateRecord493(V4_93)
+          crResult = Me.UpdateRecord493(V4_93)
         ElseIf (CInt(Me.sngVersion * 100) >= 410) Then
           FileGet(FileNumber, V4_1, (intRecord + 1))
-          ctrfData = Me.UpdateRecord(V4_1.Record)
+          crResult = Me.UpdateRecord(V4_1.Record)
         Else
           FileGet(FileNumber, cdtaV1, (intRecord + 1))
-          ctrfData = Me.UpdateRecord(cdtaV1)
+          crResult = Me.UpdateRecord(cdtaV1)
         End If
       Catch ex As Exception
         Return False
       End Try
-      Me.crRecord = ctrfData
+      Me.crRecord = crResult
       cdtaV1 = Nothing
       Me.intCurrentRecord = intRecord
       boolSucceeded = True
