@@ -38,7 +38,7 @@ Public Class FDTA : Inherits DataFile
     ''' </summary>
     Default Public ReadOnly Property Units(ByVal Measurement As Integer) As Object
         Get
-            Dim Key As Integer = CInt(Measurement Mod 1000)
+            Dim Key As Integer = Measurement Mod 1000
             If C.Data.Units.ContainsKey(CType(Key, CdtaMeasurementsEnum)) Then
                 Return C.Data.Units(CType(Key, CdtaMeasurementsEnum))
             Else
@@ -139,8 +139,8 @@ Public Class FDTA : Inherits DataFile
         ' rather than get a particular measurement, we'll get the record in its entirety
         ' and then loop through it to extract the measurement we need.
 
-        Dim fdtaNEW As New FdtaRecord
-        Dim fdtaOLD As New FdtaRecordV410
+        Dim fdRec As New FdtaRecord
+        Dim fdRec410 As New FdtaRecordV410
 
         If boolValidFile Then
 
@@ -148,20 +148,20 @@ Public Class FDTA : Inherits DataFile
                 ' From version 4.1 the record is wrapped in FdtaRecordV410 and is unwrapped here.
                 ' FileGet record numbers start at 1, hence intRecord + 1.
                 If CInt(sngVersion * 100) >= 410 Then
-                    FileGet(FileNumber, fdtaOLD, intRecord + 1)
-                    fdtaNEW = fdtaOLD.Record
+                    FileGet(FileNumber, fdRec410, intRecord + 1)
+                    fdRec = fdRec410.Record
                 Else
-                    FileGet(FileNumber, fdtaNEW, intRecord + 1)
+                    FileGet(FileNumber, fdRec, intRecord + 1)
                 End If
             Catch ex As Exception
                 ' A failed read returns False and leaves intCurrentRecord unchanged.
                 Return False
             End Try
 
-            fRecord = fdtaNEW
+            fRecord = fdRec
             'these probably are NOT the best way to handle this.
 
-            fdtaNEW = New FdtaRecord
+            fdRec = New FdtaRecord
             intCurrentRecord = intRecord
         Else
             intCurrentRecord = -1
@@ -273,13 +273,13 @@ Public Class FDTA : Inherits DataFile
 
         ldTable.Clear()
         If C.LightDarkSource = CDTA.LightDark.MDTA Then
-            For Each intAniamlNo As Integer In C.Data.Subjects
-                ldTable.Add(intAniamlNo, New SortedList(Of Integer, AmbientLightEnum))
+            For Each intAnimalNo As Integer In C.Data.Subjects
+                ldTable.Add(intAnimalNo, New SortedList(Of Integer, AmbientLightEnum))
                 ' Each record's interval number selects the light state from C.LightDarkTable.
                 ' Records with no matching entry are skipped silently.
                 For Each intRec As Integer In Data.Interval.Keys
                     Try
-                        ldTable(intAniamlNo).Add(intRec, C.LightDarkTable(intAniamlNo).Item(fdAllData.Interval(intRec)))
+                        ldTable(intAnimalNo).Add(intRec, C.LightDarkTable(intAnimalNo).Item(fdAllData.Interval(intRec)))
                     Catch ex As Exception
                     End Try
                 Next
@@ -296,11 +296,11 @@ Public Class FDTA : Inherits DataFile
             For Each intAnimalNo As Integer In C.Data.Subjects
                 ldTable.Add(intAnimalNo, New SortedList(Of Integer, AmbientLightEnum))
                 ' The keys are record numbers, the same keys the other branch uses.
-                For Each intInterval As Integer In Data.Timestamps.Keys
+                For Each intRec As Integer In Data.Timestamps.Keys
                     ' This is the offset from LightStart within one cycle. VB Mod keeps the sign
                     ' of the dividend, so timestamps before LightStart give values between
                     ' -tcDuration and 0.
-                    tcTick = (Data.Timestamps(intInterval).Ticks - C.LightStart.Ticks) Mod tcDuration
+                    tcTick = (Data.Timestamps(intRec).Ticks - C.LightStart.Ticks) Mod tcDuration
 
                     ' The first tsLight of each cycle is light and the rest is dark. Negative
                     ' offsets are counted back from the end of the cycle. For example, with 14 h
@@ -308,10 +308,10 @@ Public Class FDTA : Inherits DataFile
                     ' gives 16 h (dark), and 20 h before gives -20 h (light).
                     If (tcTick >= 0 And tcTick < tsLight.Ticks) _
                     Or (tcTick < -tsDark.Ticks And tcTick >= -tcDuration) Then
-                        ldTable(intAnimalNo).Add(intInterval, CType(255, AmbientLightEnum))
+                        ldTable(intAnimalNo).Add(intRec, AmbientLightEnum.Light)
                     ElseIf (tcTick < 0 And tcTick >= -tsDark.Ticks) _
                     Or (tcTick >= tsLight.Ticks And tcTick < tcDuration) Then
-                        ldTable(intAnimalNo).Add(intInterval, CType(0, AmbientLightEnum))
+                        ldTable(intAnimalNo).Add(intRec, AmbientLightEnum.Dark)
                     End If
                 Next
             Next
