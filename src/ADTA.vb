@@ -335,37 +335,37 @@
         If C.LightDarkSource = CDTA.LightDark.MDTA Then
             For Each intSubject As Integer In C.Data.Subjects
                 ldTable.Add(intSubject, New SortedList(Of Integer, AmbientLightEnum))
-                For Each intInterval As Integer In Data.Interval.Keys
+                For Each intRecord As Integer In Data.Interval.Keys
                     Try
-                        ' Maps this file's interval to the CDTA interval via Data.Interval; a
+                        ' Maps this file's record to the CDTA interval via Data.Interval; a
                         ' missing subject or interval, or a repeated key, is skipped and leaves a
                         ' gap.
-                        ldTable(intSubject).Add(intInterval, C.LightDarkTable(intSubject)(Data.Interval(intInterval)))
+                        ldTable(intSubject).Add(intRecord, C.LightDarkTable(intSubject)(Data.Interval(intRecord)))
                     Catch ex As Exception
                     End Try
                 Next
             Next
         ElseIf C.LightDarkSource = CDTA.LightDark.User Then
             ' Only hours and minutes of each duration count; seconds are dropped.
-            Dim DarkTicks As TimeSpan = New TimeSpan(C.DarkDuration.Hour, C.DarkDuration.Minute, 0)
-            Dim LightTicks As TimeSpan = New TimeSpan(C.LightDuration.Hour, C.LightDuration.Minute, 0)
-            Dim total As Long = DarkTicks.Ticks + LightTicks.Ticks
-            Dim temp As Long
+            Dim tsDark As TimeSpan = New TimeSpan(C.DarkDuration.Hour, C.DarkDuration.Minute, 0)
+            Dim tsLight As TimeSpan = New TimeSpan(C.LightDuration.Hour, C.LightDuration.Minute, 0)
+            Dim total As Long = tsDark.Ticks + tsLight.Ticks
+            Dim offset As Long
 
             For Each intSubject As Integer In C.Data.Subjects
                 ldTable.Add(intSubject, New SortedList(Of Integer, AmbientLightEnum))
-                For Each IntInterval As Integer In Data.Timestamps.Keys
-                    temp = Data.Timestamps(IntInterval).Ticks - C.LightStart.Ticks
-                    ' VB Mod keeps the dividend's sign, so temp falls between -total and total and
+                For Each intRecord As Integer In Data.Timestamps.Keys
+                    offset = Data.Timestamps(intRecord).Ticks - C.LightStart.Ticks
+                    ' VB Mod keeps the dividend's sign, so offset falls between -total and total and
                     ' timestamps before LightStart give negative values.
-                    temp = temp Mod total
+                    offset = offset Mod total
                     ' And binds tighter than Or. E.g. 12 h light, 12 h dark, LightStart 07:00:
                     ' 20:00 gives 13 h (dark), 06:00 the same day gives -1 h (dark), 10:00 gives 3
                     ' h (light).
-                    If temp >= 0L And temp < LightTicks.Ticks Or temp < -DarkTicks.Ticks And temp >= -total Then
-                        ldTable(intSubject).Add(IntInterval, AmbientLightEnum.Light)
-                    ElseIf temp < 0L And temp >= -DarkTicks.Ticks Or temp >= LightTicks.Ticks And temp < total Then
-                        ldTable(intSubject).Add(IntInterval, AmbientLightEnum.Dark)
+                    If offset >= 0L And offset < tsLight.Ticks Or offset < -tsDark.Ticks And offset >= -total Then
+                        ldTable(intSubject).Add(intRecord, AmbientLightEnum.Light)
+                    ElseIf offset < 0L And offset >= -tsDark.Ticks Or offset >= tsLight.Ticks And offset < total Then
+                        ldTable(intSubject).Add(intRecord, AmbientLightEnum.Dark)
                     End If
                 Next
             Next
