@@ -10,7 +10,7 @@ Public Class EquationParser
 
     Private boolError As Boolean
     Private snum As String
-    Private error_Renamed As String
+    Private strError As String
     Private Xval As Double
     Private Yval As Double
     Private Zval As Double
@@ -24,9 +24,9 @@ Public Class EquationParser
     Private op(500) As String
     Private opbackup(500) As String
     Private temp(500) As String
-    Private pa1(50) As String
-    Private pa2(50) As String
-    Private pnum1 As Short
+    Private openPos(50) As String
+    Private closePos(50) As String
+    Private bracketCount As Short
     Private boolNegative As Boolean = False
 
     ''' <summary>
@@ -84,7 +84,7 @@ Public Class EquationParser
 
     Public Sub Parse(ByVal Equation As String)
         Clear()
-        ' The outer bracket becomes pa1(1). Its closing position is set in GetValue, not by AddP2.
+        ' The outer bracket becomes openPos(1). Its closing position is set in GetValue, not by AddCloseBracket.
         Equation = "(" + Equation + ")"
         Dim character As Char
         For n As Integer = 0 To Equation.Length - 1
@@ -97,19 +97,19 @@ Public Class EquationParser
                 Case "["c
                     ' [ ] negates: [5] is stored as (0-(5)) and gives -5. The 0 is needed because
                     ' AddOperator drops an operator that directly follows "(".
-                    AddP1()
+                    AddOpenBracket()
                     AddNum("0"c)
                     AddOperator("-"c)
-                    AddP1()
+                    AddOpenBracket()
                 Case "]"c
-                    AddP2()
-                    AddP2()
+                    AddCloseBracket()
+                    AddCloseBracket()
                 Case "^"c, "/"c, "*"c, "+"c, "-"c
                     AddOperator(character)
                 Case "("c
-                    AddP1()
+                    AddOpenBracket()
                 Case ")"c
-                    AddP2()
+                    AddCloseBracket()
                 Case " "c
                     ' pass
                 Case Else
@@ -180,7 +180,7 @@ Public Class EquationParser
     End Sub
 
     ''' <summary>
-    ''' Only the first pnum1 bracket slots are cleared, so pnum1 must still hold the previous count
+    ''' Only the first bracketCount bracket slots are cleared, so bracketCount must still hold the previous count
     ''' here.
     ''' </summary>
     Public Sub Clear()
@@ -190,14 +190,14 @@ Public Class EquationParser
         For n = 0 To UBound(op)
             op(n) = ""
         Next n
-        For n = 1 To pnum1
-            pa1(n) = ""
-            pa2(n) = ""
+        For n = 1 To bracketCount
+            openPos(n) = ""
+            closePos(n) = ""
         Next n
-        pnum1 = 0
+        bracketCount = 0
         opnum = 0
         snum = ""
-        error_Renamed = ""
+        strError = ""
         boolError = False
     End Sub
 
@@ -283,9 +283,9 @@ Public Class EquationParser
         hyp = 0
     End Sub
     ''' <summary>
-    ''' Records the token position of each "(" in pa1, in order of opening.
+    ''' Records the token position of each "(" in openPos, in order of opening.
     ''' </summary>
-    Private Sub AddP1()
+    Private Sub AddOpenBracket()
         If boolNegative = True Then
             AddOperator("-"c)
             boolNegative = False
@@ -302,14 +302,14 @@ Public Class EquationParser
         End If
         opnum = opnum + 1
         op(opnum) = "("
-        ' pa1 holds 50 entries, counting the outer bracket and two for each [ ]; more brackets run
+        ' openPos holds 50 entries, counting the outer bracket and two for each [ ]; more brackets run
         ' past the array.
-        pnum1 = CShort(pnum1 + 1)
-        pa1(pnum1) = CStr(opnum)
+        bracketCount = CShort(bracketCount + 1)
+        openPos(bracketCount) = CStr(opnum)
         hyp = 0
     End Sub
-    Private Sub AddP2()
-        'add p2 to opnum
+    Private Sub AddCloseBracket()
+        'add ) to opnum
         If boolNegative = True Then
             AddOperator("-"c)
             boolNegative = False
@@ -328,13 +328,13 @@ Public Class EquationParser
         Dim inum As Object = 0
         ' Pair this ")" with the most recently opened bracket that is still unclosed. Index 1 is
         ' the outer bracket and is skipped, so the final ")" added by Parse finds no partner.
-        For n As Object = pnum1 To 2 Step -1
+        For n As Object = bracketCount To 2 Step -1
 
-            If pa2(CInt(n)) = "" Then
+            If closePos(CInt(n)) = "" Then
                 ' Brackets opened past token position 50 never get a closing position, and
                 ' GetValue skips them.
-                If CDbl(pa1(CInt(n))) <= 50 Then
-                    pa2(CInt(n)) = CStr(opnum)
+                If CDbl(openPos(CInt(n))) <= 50 Then
+                    closePos(CInt(n)) = CStr(opnum)
                     inum = 1
                     Exit For
                 End If
@@ -383,15 +383,15 @@ Public Class EquationParser
         ' Close the outer bracket opened in Parse.
         opnum = opnum + 1
         op(opnum) = ")"
-        pa2(1) = CStr(opnum)
+        closePos(1) = CStr(opnum)
         opnum = opnum + 1
         op(opnum) = snum
         snum = ""
         hyp = 0
         ' Stops at the first bracket opened past position 50.
-        For CNT = pnum1 To 1 Step -1
-            If CDbl(pa1(CNT)) > 50 Then Exit For
-            If pa2(CNT) = "" Then
+        For CNT = bracketCount To 1 Step -1
+            If CDbl(openPos(CNT)) > 50 Then Exit For
+            If closePos(CNT) = "" Then
                 ansnum = 0
                 GoTo restore
             End If
@@ -406,12 +406,12 @@ Public Class EquationParser
 
         ' Brackets are reduced in reverse order of opening, so a nested bracket is finished before
         ' the one around it and leaves a single number between two "n" marks.
-        For CNT = pnum1 To 1 Step -1
-            If CDbl(pa1(CNT)) > 50 Then GoTo donthandle
+        For CNT = bracketCount To 1 Step -1
+            If CDbl(openPos(CNT)) > 50 Then GoTo donthandle
             CNT1 = CNT
             ' First pass: functions and root. Each function takes the first number to its right,
             ' so sin2+3 is sin(2)+3. Angles are in radians.
-            For CNT2 = CInt(pa1(CNT)) To CInt(pa2(CNT1))
+            For CNT2 = CInt(openPos(CNT)) To CInt(closePos(CNT1))
                 If op(CNT2) = "root" Then
                     CNT4 = CNT2 + 1
                     CNT3 = CNT2 - 1
@@ -421,7 +421,7 @@ Public Class EquationParser
                     Do Until IsNumeric(op(CNT3))
                         CNT3 = CNT3 - 1
                     Loop
-                    op(CNT3) = CStr(Math.Pow(CDbl(op(CNT4)), CDbl(1 / CDbl(op(CNT3)))))
+                    op(CNT3) = CStr(Math.Pow(CDbl(op(CNT4)), 1 / CDbl(op(CNT3))))
                     op(CNT2) = "n"
                     op(CNT4) = "n"
                 End If
@@ -506,7 +506,7 @@ Public Class EquationParser
                 End If
             Next CNT2
             ' Powers are reduced left to right, so 2^3^2 = 8^2 = 64.
-            For CNT2 = CInt(pa1(CNT)) To CInt(pa2(CNT1))
+            For CNT2 = CInt(openPos(CNT)) To CInt(closePos(CNT1))
                 If op(CNT2) = "^" Then
                     CNT4 = CNT2 + 1
                     CNT3 = CNT2 - 1
@@ -522,7 +522,7 @@ Public Class EquationParser
                 End If
             Next CNT2
             ' * and / share one left-to-right pass: 8/4*2 = 2*2 = 4.
-            For CNT2 = CInt(pa1(CNT)) To CInt(pa2(CNT1))
+            For CNT2 = CInt(openPos(CNT)) To CInt(closePos(CNT1))
                 If op(CNT2) = "*" Then
                     CNT4 = CNT2 + 1
                     CNT3 = CNT2 - 1
@@ -555,7 +555,7 @@ Public Class EquationParser
                 End If
             Next CNT2
             ' + and - share one left-to-right pass: 5-2+1 = 3+1 = 4.
-            For CNT2 = CInt(pa1(CNT)) To CInt(pa2(CNT1))
+            For CNT2 = CInt(openPos(CNT)) To CInt(closePos(CNT1))
                 If op(CNT2) = "+" Then
                     CNT4 = CNT2 + 1
                     CNT3 = CNT2 - 1
@@ -584,8 +584,8 @@ Public Class EquationParser
                 End If
             Next CNT2
             ' Mark the brackets as used so the enclosing level sees only the result.
-            op(CInt(pa1(CNT))) = "n"
-            op(CInt(pa2(CNT1))) = "n"
+            op(CInt(openPos(CNT))) = "n"
+            op(CInt(closePos(CNT1))) = "n"
 donthandle:
         Next CNT
         ' The first surviving token is the result; the ")" added by Parse may also survive after
