@@ -296,7 +296,7 @@ Public Class DataFileCollection
         Dim Filespec As String = e.Argument
         Dim iFile As Integer
         Dim i As Long
-        Dim FirstLoad As Boolean = False
+        Dim StartTimeSet As Boolean = False
         Dim SkipCount As Integer = 0
         Dim LastProgress As Single = 0
         Dim CurrentProgress As Single
@@ -328,11 +328,11 @@ Public Class DataFileCollection
                     CurrentProgress = LastProgress
                 Else
                     ' Record i is the (i - SkipCount)th loaded record. A failed lookup is swallowed
-                    ' and FirstLoad stays False, so the next loaded record tries again.
-                    If Not FirstLoad And CInt(thisCDTA.Version * 100) >= 410 Then
+                    ' and StartTimeSet stays False, so the next loaded record tries again.
+                    If Not StartTimeSet And CInt(thisCDTA.Version * 100) >= 410 Then
                         Try
                             thisCDTA.SetStartTime(thisCDTA.Data.Timestamps.Item(thisCDTA.Data.Subjects(0)).Item(i - SkipCount))
-                            FirstLoad = True
+                            StartTimeSet = True
                         Catch tmpException
                         End Try
                     End If
