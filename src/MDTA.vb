@@ -388,7 +388,7 @@ Public Class MDTA
 		Dim intFile As Integer
 		Dim boolSuccess As Boolean
 
-		Dim intElement As Integer
+		Dim intSubject As Integer
 
 		' State is cleared first, so any early exit leaves the file empty and invalid.
 		Me.strFilename = ""
@@ -441,8 +441,8 @@ Public Class MDTA
 		' below the full measurement list.
 		mdAllData.Subjects = C.Data.Subjects
 
-		For Each intElement In mdAllData.Subjects
-			mdAllData.AddSubject(intElement)
+		For Each intSubject In mdAllData.Subjects
+			mdAllData.AddSubject(intSubject)
 		Next
 
 	End Sub
