@@ -241,7 +241,8 @@ End Class
                 ' Rounds to an integer to avoid Single error, as in ADTA: 5.22 * 100 may not be
                 ' exactly 522.
                 If CType(Me.sngVersion * 100, Integer) >= 522 Then
-                    ' intRecord is zero-based while FileGet positions start at 1.
+                    ' The first 128-byte slot holds the header, so record intRecord is at slot
+                    ' intRecord + 1.
                     FileGet(FileNumber, NewVer, intRecord + 1)
                 Else
                     FileGet(FileNumber, OldVer, intRecord + 1)
