@@ -47,7 +47,7 @@ Public Class CDTA
 
 #Region "Properties"
 
-  Public ReadOnly Property OtherInfo() As CdtaInfo
+  Public ReadOnly Property TrailerInfo() As CdtaInfo
     Get
       Return datInfo
     End Get

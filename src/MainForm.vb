@@ -251,7 +251,7 @@ Public Class MainForm
                 gridFileInfo.Rows.Add(infoText)
 
                 infoText(0) = "Calibration Info"
-                infoText(1) = Bench.DataFiles.C(DBData).OtherInfo.CalInfo
+                infoText(1) = Bench.DataFiles.C(DBData).TrailerInfo.CalInfo
                 gridFileInfo.Rows.Add(infoText)
 
                 infoText(0) = "Comments"
