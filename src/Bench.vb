@@ -458,7 +458,7 @@ Public Class Bench
             Case DataFormType.BoxPlot 'These don't need files
                 Dim BoxPlot As New BoxPlotForm(Subjects, Measurement, AmbientLightEnum.[Default])
             Case DataFormType.Histogram ' same
-                Dim Histogram As New HistogramForm(Subjects, Measurement, AmbientLightEnum.GlucoseMolarFromCalibration)
+                Dim Histogram As New HistogramForm(Subjects, Measurement, AmbientLightEnum.All)
         End Select
     End Sub
     Public Sub CreateForm(ByVal Type As DataFormType, _
@@ -488,7 +488,7 @@ Public Class Bench
                 If Files.Count > 0 Then
                     Dim Histogram As New HistogramForm(New Dictionary(Of String, List(Of String)) From {{Files(0), Labels}}, Measurement)
                 Else
-                    Dim Histogram As New HistogramForm(Labels, Measurement, AmbientLightEnum.GlucoseMolarFromCalibration)
+                    Dim Histogram As New HistogramForm(Labels, Measurement, AmbientLightEnum.All)
                 End If
         End Select
     End Sub

@@ -151,7 +151,6 @@ Public Enum AmbientLightEnum As Byte
     All = 2
     Both = 3
     [Default] = 4
-    GlucoseMolarFromCalibration = 22
     Light = 255
 End Enum
 
